@@ -9,9 +9,9 @@ Public Class Class_LAN
 
 #Region "定数"
 
-    Private Const sURI_Database As String = "http://192.168.7.2/alvotec/database"
-    Private Const sURI_LanExist As String = "http://192.168.7.2/alvotec/database/logindex.idx"
-    Private Const sURI_AscEnding As String = "http://192.168.7.2/alvotec/database/ascending.bin"
+    Private Const sURI_Database As String = "/alvotec/database"
+    Private Const sURI_LanExist As String = "/alvotec/database/logindex.idx"
+    Private Const sURI_AscEnding As String = "/alvotec/database/ascending.bin"
 
 #End Region
 
@@ -37,7 +37,7 @@ Public Class Class_LAN
             proc.StartInfo.RedirectStandardInput = False
             proc.StartInfo.CreateNoWindow = True
             ' One echo with a 500 ms wait. Only a reply line contains "TTL=".
-            proc.StartInfo.Arguments = "/c ping 192.168.7.2 -w 500 -n 1"
+            proc.StartInfo.Arguments = "/c ping " & LAN_Address & " -w 500 -n 1"
             proc.Start()
 
             Dim results As String = proc.StandardOutput.ReadToEnd()
@@ -420,7 +420,7 @@ Public Class Class_LAN
                 '10回Retry
                 For i = 0 To 10
                     Try
-                        buf = objWebClient.DownloadData(sURI_AscEnding)
+                        buf = objWebClient.DownloadData("http://" & LAN_Address & sURI_AscEnding)
                         Exit For
                     Catch WebException
                     End Try
@@ -437,7 +437,7 @@ Public Class Class_LAN
                         If (buf(index) = 0) And (buf(index + 1) = 0) Then
                             If index >= 2 Then
                                 k = buf(index - 2) + buf(index - 1) * 256
-                                strURI = "http://192.168.7.2/alvotec/database/" & k.ToString("00000") & "/"
+                                strURI = "http://" & LAN_Address & "/alvotec/database/" & k.ToString("00000") & "/"
                             Else
                                 strURI = ""
                             End If
@@ -445,7 +445,7 @@ Public Class Class_LAN
                         End If
                     Else
                         j = buf(19998) + buf(19999) * 256
-                        strURI = "http://192.168.7.2/alvotec/database/" & j.ToString("00000") & "/"
+                        strURI = "http://" & LAN_Address & "/alvotec/database/" & j.ToString("00000") & "/"
                         Exit For
                     End If
                 Next
@@ -476,7 +476,7 @@ Public Class Class_LAN
                 '10回Retry
                 For i = 0 To 10
                     Try
-                        buf = objWebClient.DownloadData(sURI_AscEnding)
+                        buf = objWebClient.DownloadData("http://" & LAN_Address & sURI_AscEnding)
                         Exit For
                     Catch
                     End Try
@@ -494,7 +494,7 @@ Public Class Class_LAN
                             Return True
                         Else
                             k = buf(index) + (buf(index + 1) * 256)
-                            lst.Add("http://192.168.7.2/alvotec/database/" & k.ToString("00000") & "/")
+                            lst.Add("http://" & LAN_Address & "/alvotec/database/" & k.ToString("00000") & "/")
                         End If
                     Else
                         Return True

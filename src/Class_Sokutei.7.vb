@@ -134,7 +134,7 @@ Partial Public Class Class_Sokutei
         End Select
         ' With cmdsw1 = 1 and nSyurui = 3, this gives the detail folder followed by "\B_3.jpg". An
         ' unknown cmdsw1 gives "".
-        Get_Gazou_Path = sPath & "_" & nSyurui & ".jpg"
+        Get_Gazou_Path = Replace(sPath & "_" & nSyurui & ".jpg", "\", IO.Path.DirectorySeparatorChar)
     End Function
     '//　機能　：一括測定転送処理開始
     Public Function Ikkatu_Start() As Collection

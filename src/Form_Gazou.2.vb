@@ -21,6 +21,8 @@ Partial Public Class Form_Gazou
     Dim HinsyuCode1 As String
     Dim fontSet As Font
 
+    Private Declare Function GlobalFree Lib "kernel32.dll" (ByVal hMem As IntPtr) As IntPtr
+
     '--------------------------------------------------------------------
     '   機能    :    画像一覧表示処理
     '--------------------------------------------------------------------

@@ -27,6 +27,7 @@ Partial Class Form_Main
         Me.SSRibbon_Menu_2 = New GrapeCity.Win.Buttons.GcShapeButton
         Me.SSRibbon_Menu_3 = New GrapeCity.Win.Buttons.GcShapeButton
         Me.SSRibbon_Menu_4 = New GrapeCity.Win.Buttons.GcShapeButton
+        Me.SSRibbon_Menu_5 = New GrapeCity.Win.Buttons.GcShapeButton
         Me.SSRibbon_Menu_6 = New GrapeCity.Win.Buttons.GcShapeButton
         Me.SSRibbon_Menu_7 = New GrapeCity.Win.Buttons.GcShapeButton
         Me.Label3 = New System.Windows.Forms.Label
@@ -117,6 +118,16 @@ Partial Class Form_Main
         Me.SSRibbon_Menu_4.TabStop = False
         Me.SSRibbon_Menu_4.UseVisualStyleBackColor = True
         '
+        'SSRibbon_Menu_5
+        '
+        Me.SSRibbon_Menu_5.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.SSRibbon_Menu_5.DefaultImage = CType(resources.GetObject("SSRibbon_Menu_5.DefaultImage"), System.Drawing.Image)
+        Me.SSRibbon_Menu_5.FlatAppearance.BorderSize = 0
+        resources.ApplyResources(Me.SSRibbon_Menu_5, "SSRibbon_Menu_5")
+        Me.SSRibbon_Menu_5.Name = "SSRibbon_Menu_5"
+        Me.SSRibbon_Menu_5.TabStop = False
+        Me.SSRibbon_Menu_5.UseVisualStyleBackColor = True
+        '
         'SSRibbon_Menu_6
         '
         Me.SSRibbon_Menu_6.Cursor = System.Windows.Forms.Cursors.Hand
@@ -157,6 +168,7 @@ Partial Class Form_Main
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.SSRibbon_Menu_7)
         Me.Controls.Add(Me.SSRibbon_Menu_6)
+        Me.Controls.Add(Me.SSRibbon_Menu_5)
         Me.Controls.Add(Me.Image1)
         Me.Controls.Add(Me.SSRibbon_Menu_0)
         Me.Controls.Add(Me.SSRibbon_Menu_4)
@@ -180,6 +192,7 @@ Partial Class Form_Main
     Private WithEvents SSRibbon_Menu_2 As GrapeCity.Win.Buttons.GcShapeButton
     Private WithEvents SSRibbon_Menu_3 As GrapeCity.Win.Buttons.GcShapeButton
     Private WithEvents SSRibbon_Menu_4 As GrapeCity.Win.Buttons.GcShapeButton
+    Private WithEvents SSRibbon_Menu_5 As GrapeCity.Win.Buttons.GcShapeButton
     Private WithEvents SSRibbon_Menu_6 As GrapeCity.Win.Buttons.GcShapeButton
     Private WithEvents SSRibbon_Menu_7 As GrapeCity.Win.Buttons.GcShapeButton
     Friend WithEvents Label3 As System.Windows.Forms.Label

@@ -96,7 +96,7 @@ Public Class Form_Main
 
 
     'メニューボタンクリック時の処理
-    Private Sub SSRibbon_Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SSRibbon_Menu_0.Click, SSRibbon_Menu_1.Click, SSRibbon_Menu_2.Click, SSRibbon_Menu_3.Click, SSRibbon_Menu_4.Click, SSRibbon_Menu_6.Click, SSRibbon_Menu_7.Click
+    Private Sub SSRibbon_Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SSRibbon_Menu_0.Click, SSRibbon_Menu_1.Click, SSRibbon_Menu_2.Click, SSRibbon_Menu_3.Click, SSRibbon_Menu_4.Click, SSRibbon_Menu_5.Click, SSRibbon_Menu_6.Click, SSRibbon_Menu_7.Click
         Check_USBKEY()
         Dim gss1 As New GrapeCity.Win.Buttons.GcShapeButton
         Dim Quit_Mes As String
@@ -170,6 +170,10 @@ Public Class Form_Main
                 If setMessage(2, Quit_Mes) = True Then
                     App_End()
                 End If
+            Case "SSRibbon_Menu_5" 'ロット集計
+                frmS004.ShowDialog(Me)
+                frmS004.Dispose()
+                GC.Collect()
             Case "SSRibbon_Menu_6" '食味醸造玄米
                 With frmS0000
                     .Image_Genmai.Visible = False

@@ -135,7 +135,7 @@ Partial Public Class frmS001
         End Select
     End Function
 
-    Private Sub txtSokuteitm_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub txtSokuteitm_ValueChanged(sender As Object, e As EventArgs) Handles txtSokuteitm.ValueChanged
 
         Dim strMsg As String
 
@@ -159,7 +159,7 @@ Partial Public Class frmS001
         dspSokutei()
     End Sub
 
-    Private Sub txtTubust_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub txtTubust_ValueChanged(sender As Object, e As EventArgs) Handles txtTubust.ValueChanged
 
         Dim strMsg As String
 
@@ -181,7 +181,7 @@ Partial Public Class frmS001
         dspSokutei()
     End Sub
 
-    Private Sub chkAtumi_Click(sender As Object, e As EventArgs)
+    Private Sub chkAtumi_Click(sender As Object, e As EventArgs) Handles chkAtumi.Click
         dspSokutei()
     End Sub
 
@@ -190,7 +190,7 @@ Partial Public Class frmS001
     End Sub
 
 
-    Private Sub optSmode_Click(sender As Object, e As EventArgs)
+    Private Sub optSmode_Click(sender As Object, e As EventArgs) Handles optSmode_0.Click, optSmode_1.Click, optSmode_2.Click
 
         Dim strMsg As String
 
@@ -246,16 +246,16 @@ Partial Public Class frmS001
         Return True
     End Function
 
-    Private Sub chkDoukatu_Click(sender As Object, e As EventArgs)
+    Private Sub chkDoukatu_Click(sender As Object, e As EventArgs) Handles chkDoukatu.Click
         dspSokutei()
     End Sub
 
-    Private Sub chkOmote_Click(sender As Object, e As EventArgs)
+    Private Sub chkOmote_Click(sender As Object, e As EventArgs) Handles chkOmote.Click
         dspSokutei()
 
     End Sub
 
-    Private Sub chkOmote2_Click(sender As Object, e As EventArgs)
+    Private Sub chkOmote2_Click(sender As Object, e As EventArgs) Handles chkOmote2.Click
         dspSokutei()
     End Sub
 
@@ -328,7 +328,7 @@ Partial Public Class frmS001
 
     End Sub
 
-    Private Sub cmdKensaku1_Click(sender As Object, e As EventArgs)
+    Private Sub cmdKensaku1_Click(sender As Object, e As EventArgs) Handles cmdKensaku1_0.Click, cmdKensaku1_1.Click, cmdKensaku1_2.Click, cmdKensaku1_3.Click
 
         Dim KoumokuO As GrapeCity.Win.Buttons.GcShapeButton = CType(sender, GrapeCity.Win.Buttons.GcShapeButton)
 
@@ -483,20 +483,20 @@ Partial Public Class frmS001
             lngJiyuucode23 = MenuData5(idx).lngCode
         End If
     End Sub
-    Private Sub txtNensan_0_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txtNensan_0_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtNensan_0.KeyPress
 
         e.KeyChar = Module_Panda.Proc_Input_Number_Only(e.KeyChar)
 
     End Sub
 
 
-    Private Sub txtUketukecd_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txtUketukecd_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtUketukecd.KeyPress
 
         e.KeyChar = Module_Panda.Proc_Input_Number_Only(e.KeyChar)
 
     End Sub
 
-    Private Sub txtUketukecd_Validated(sender As Object, e As EventArgs)
+    Private Sub txtUketukecd_Validated(sender As Object, e As EventArgs) Handles txtUketukecd.Validated
 
         Dim strData As String
         Dim strFormat As String
@@ -508,7 +508,7 @@ Partial Public Class frmS001
 
         ' Left-pads with zeros to 12 digits, e.g. "345" becomes "000000000345". Input longer than
         ' 12 keeps only its rightmost 12 characters. Blank input is left as it is.
-        strData = Right(strFormat & Trim(txtUketukecd.Text), 12)
+        strData = Strings.Right(strFormat & Trim(txtUketukecd.Text), 12)
         txtUketukecd.Text = strData
 
     End Sub
@@ -594,7 +594,7 @@ Partial Public Class frmS001
         lblHakudobunpu.Text = strGtype & " 白度分布"
 
     End Sub
-    Private Sub optSokutei2_Click(sender As Object, e As EventArgs)
+    Private Sub optSokutei2_Click(sender As Object, e As EventArgs) Handles optSokutei2.Click
 
         Form_Ikkatu.ShowDialog(Me)
         Form_Ikkatu.Dispose()

@@ -486,14 +486,14 @@ Partial Public Class frmS001
         cmdKensaku1_3.Enabled = Not blnJiyuuRendou
 
     End Sub
-    Private Sub Frame_精米小分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Frame_精米小分類_Paint(sender As Object, e As PaintEventArgs) Handles Frame_精米小分類.Paint
         '精米小分類画面を描く
         穀粒判別器_日付_Paint(e.Graphics, 200, 16)
         食味計_日付_Paint(e.Graphics, 470, 16)
         食味判定値_Paint(False, e.Graphics, 20)
     End Sub
 
-    Private Sub Panel_精米小分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Panel_精米小分類_Paint(sender As Object, e As PaintEventArgs) Handles Panel_精米小分類.Paint
         ' The scroll offset is passed so the drawing moves with the panel's vertical scroll
         ' position.
         Draw_精米小分類(e.Graphics, Panel_精米小分類.VerticalScroll.Value)

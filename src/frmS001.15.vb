@@ -191,7 +191,7 @@ Partial Public Class frmS001
     End Sub
 
 
-    Private Sub Frame_玄米小分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Frame_玄米小分類_Paint(sender As Object, e As PaintEventArgs) Handles Frame_玄米小分類.Paint
 
         穀粒判別器_日付_Paint(e.Graphics, 200, 16)
         食味計_日付_Paint(e.Graphics, 470, 16)
@@ -199,7 +199,7 @@ Partial Public Class frmS001
 
     End Sub
 
-    Private Sub Panel_玄米小分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Panel_玄米小分類_Paint(sender As Object, e As PaintEventArgs) Handles Panel_玄米小分類.Paint
 
         ' Passes the current scroll position, so each repaint follows the scrollbar.
         Draw_玄米小分類(e.Graphics, Panel_玄米小分類.VerticalScroll.Value)

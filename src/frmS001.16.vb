@@ -305,7 +305,7 @@ Partial Public Class frmS001
     ''' <summary>
     ''' セクションパネル描画（醸造小分類）
     ''' </summary>
-    Private Sub Frame_醸造小分類_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Frame_醸造小分類_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Frame_醸造小分類.Paint
         穀粒判別器_日付_Paint(e.Graphics, 200, 16)   '穀粒判別器 
         食味計_日付_Paint(e.Graphics, 470, 16) '食味計
         食味判定値_Paint(True, e.Graphics, 20)
@@ -313,7 +313,7 @@ Partial Public Class frmS001
     ''' <summary>
     ''' 醸造小分類
     ''' </summary>
-    Private Sub Panel_醸造小分類_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Panel_醸造小分類_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel_醸造小分類.Paint
 		' The panel's current vertical scroll value is passed as the drawing offset so the content
 		' moves with the scrollbar.
 		Draw_醸造小分類(e.Graphics, Panel_醸造小分類.VerticalScroll.Value)

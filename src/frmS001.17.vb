@@ -291,7 +291,7 @@ Partial Class frmS001
     ''' Paint order matters: the panel is drawn first, so the two analyser dates and the taste score
     ''' paint over it rather than being covered.
     ''' </summary>
-    Private Sub Frame_精米中分類_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Frame_精米中分類_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Frame_精米中分類.Paint
         Draw_精米中分類(e.Graphics())
 
         穀粒判別器_日付_Paint(e.Graphics, 200, 16)

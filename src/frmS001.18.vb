@@ -143,7 +143,7 @@ Partial Public Class frmS001
 
 
     '玄米中分類表示
-    Private Sub Frame_玄米中分類_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Frame_玄米中分類_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Frame_玄米中分類.Paint
         ' Draw_玄米中分類 fills the whole frame white, so the device dates and the taste judgement must
         ' be painted after it or they would be covered.
         Draw_玄米中分類(e.Graphics)
@@ -279,7 +279,7 @@ Partial Public Class frmS001
     End Sub
 
     '醸造中分類表示
-    Private Sub Frame_醸造中分類_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Frame_醸造中分類_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Frame_醸造中分類.Paint
         ' The device dates and the taste judgement come after the table draw, in the same order as
         ' for brown rice, so they stay on top of it.
         Draw_醸造中分類(e.Graphics)

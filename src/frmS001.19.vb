@@ -199,7 +199,7 @@ Partial Public Class frmS001
     ''' Draw_精米大分類 fills the frame white, so it must run before the dates and taste score are drawn,
     ''' or they would be painted over.
     ''' </summary>
-    Private Sub Frame_精米大分類_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Frame_精米大分類_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Frame_精米大分類.Paint
 
         '精米大分類用のGraphics作成
         Draw_精米大分類(e.Graphics)
@@ -213,7 +213,7 @@ Partial Public Class frmS001
     ''' <summary>
     ''' This uses the same order as above: the classification table first, then the overlays.
     ''' </summary>
-    Private Sub Frame_玄米大分類_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Frame_玄米大分類_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Frame_玄米大分類.Paint
 
         '玄米大分類用のGraphics作成
         Draw_玄米大分類(e.Graphics)

@@ -23,23 +23,23 @@ Partial Public Class frmS001
     Dim blnSsokutei As Boolean = False 'True:採用測定項目を入力済　False:未入力
     Dim flgSeimaiWet As Boolean = False
     'グリッドの列に出荷の識別コード保管　04.12.09
-    Dim txtWSbunrui(100) As String '量試験/製品に試験　Ｗｅｔ面　最大１００ｒｏｗ
+    Public txtWSbunrui(100) As String '量試験/製品に試験　Ｗｅｔ面　最大１００ｒｏｗ
     ''' <summary>
     ''' A bound of (100) is inclusive in VB, so each of these arrays holds 101 entries, indices 0 to
     ''' 100. A loop running to 100 stays in range; one running to 101 does not.
     ''' </summary>
-    Dim txtWTbunrui(100) As String '量試験/製品に試験　Ｗｅｔ面　最大１００ｒｏｗ
-    Dim txtWDbunrui(100) As String '量試験/製品に試験　Ｗｅｔ面　最大１００ｒｏｗ
-    Dim txtBSbunrui(100) As String '量試験/製品に試験　Ｂａｃｋ面　最大１００ｒｏｗ
-    Dim txtBTbunrui(100) As String '量試験/製品に試験　Ｂａｃｋ面　最大１００ｒｏｗ
-    Dim txtBDbunrui(100) As String '量試験/製品に試験　Ｂａｃｋ面　最大１００ｒｏｗ
+    Public txtWTbunrui(100) As String '量試験/製品に試験　Ｗｅｔ面　最大１００ｒｏｗ
+    Public txtWDbunrui(100) As String '量試験/製品に試験　Ｗｅｔ面　最大１００ｒｏｗ
+    Public txtBSbunrui(100) As String '量試験/製品に試験　Ｂａｃｋ面　最大１００ｒｏｗ
+    Public txtBTbunrui(100) As String '量試験/製品に試験　Ｂａｃｋ面　最大１００ｒｏｗ
+    Public txtBDbunrui(100) As String '量試験/製品に試験　Ｂａｃｋ面　最大１００ｒｏｗ
     ''' <summary>
     ''' All nine code arrays share the same bound. If the limit of 100 changes, change it in every
     ''' declaration so the sets stay in step.
     ''' </summary>
-    Dim txtJSbunrui(100) As String '量試験/製品に試験　Ｂａｃｋ面　最大１００ｃｏｌ
-    Dim txtJTbunrui(100) As String '量試験/製品に試験　Ｂａｃｋ面　最大１００ｃｏｌ
-    Dim txtJDbunrui(100) As String '量試験/製品に試験　Ｂａｃｋ面　最大１００ｃｏｌ
+    Public txtJSbunrui(100) As String '量試験/製品に試験　Ｂａｃｋ面　最大１００ｃｏｌ
+    Public txtJTbunrui(100) As String '量試験/製品に試験　Ｂａｃｋ面　最大１００ｃｏｌ
+    Public txtJDbunrui(100) As String '量試験/製品に試験　Ｂａｃｋ面　最大１００ｃｏｌ
 
 #Region "Windows フォーム デザイナで生成されたコード "
     ''' <summary>

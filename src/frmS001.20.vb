@@ -112,7 +112,7 @@ Partial Public Class frmS001
     ''' Draw_醸造大分類 fills the frame white, so it has to run before the date and judgement painters or
     ''' it would cover their output.
     ''' </summary>
-    Private Sub Frame_醸造大分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Frame_醸造大分類_Paint(sender As Object, e As PaintEventArgs) Handles Frame_醸造大分類.Paint
         Call Draw_醸造大分類(e.Graphics)
         Call 穀粒判別器_日付_Paint(e.Graphics, 200, 16)
         Call 食味計_日付_Paint(e.Graphics, 470, 16)
@@ -288,7 +288,7 @@ Partial Public Class frmS001
     ''' <summary>
     ''' No Draw call here, so this handler does not clear the background first.
     ''' </summary>
-    Private Sub Frame_その他_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Frame_その他_Paint(sender As Object, e As PaintEventArgs) Handles Frame_その他.Paint
         Call 食味計_日付_Paint(e.Graphics, 470, 16)
         Call 食味判定値_Paint(True, e.Graphics, 20)
     End Sub

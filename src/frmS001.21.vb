@@ -227,7 +227,7 @@ Partial Public Class frmS001
         End With
     End Sub
 
-    Private Sub Image_SonohokaS_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Image_SonohokaS_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Image_SonohokaS.Paint
 
         Dim SF As New StringFormat
         SF.Alignment = StringAlignment.Center

@@ -360,6 +360,23 @@ Partial Public Class frmS001
         mRs6.Close()
 
     End Sub
+
+    '--------------------------------------------------------------------------------
+    '   処理概要：バーグラフを画面に表示する（描画は印刷用の frmS0034.DrawBarChart と共通）
+    '   引数　　：vd 表示先, cd データセット
+    '   戻り値　：なし
+    '--------------------------------------------------------------------------------
+    Sub DrawBarChart(ByVal vd As PictureBox, ByVal cd(,) As Double)
+        Dim img As New Bitmap(vd.Width, vd.Height)
+        '1ポイント＝1ピクセルとし、印刷の座標（幅285×高さ115ポイント）を表示先の大きさに合わせる
+        img.SetResolution(72, 72)
+        Dim g As Graphics = Graphics.FromImage(img)
+        g.Clear(Color.White)
+        g.ScaleTransform(vd.Width / 285, vd.Height / 115)
+        frmS0034.DrawBarChart(New System.Drawing.Printing.PrintPageEventArgs(g, Nothing, Nothing, Nothing), 22, 95, cd)
+        g.Dispose()
+        vd.Image = img
+    End Sub
     ''' <summary>
     ''' Refills the grade, variety and free-item lists from MenuData1 to MenuData6 and preselects
     ''' the entry whose code matches the current one.

@@ -419,7 +419,7 @@ Partial Public Class frmS001
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub SSRibbon4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SSRibbon4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SSRibbon4_0.Click, SSRibbon4_1.Click, SSRibbon4_2.Click, SSRibbon4_3.Click
 
         Dim objSelButton As GrapeCity.Win.Buttons.GcShapeButton
 

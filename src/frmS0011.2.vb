@@ -406,7 +406,7 @@ Partial Public Class frmS0011
         End With
 
     End Sub
-    Private Sub SSRibbon6_Click(sender As Object, e As EventArgs)
+    Private Sub SSRibbon6_Click(sender As Object, e As EventArgs) Handles SSRibbon6_0.Click, SSRibbon6_1.Click, SSRibbon6_2.Click, SSRibbon6_3.Click, SSRibbon6_4.Click, SSRibbon6_5.Click
 
         ' Runs on every click, before any button action.
         Check_USBKEY()

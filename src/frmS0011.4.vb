@@ -203,36 +203,12 @@ Partial Public Class frmS0011
     End Function
 
 
-    Private Sub txtRS232C_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtRS232C_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtRS232C.KeyPress, txtRS232CS.KeyPress
 
         e.KeyChar = Proc_Input_Number_Only(CChar(e.KeyChar))
     End Sub
 
-    ''' <summary>
-    ''' Swaps the pressed and normal images to show the option's other state. Tag keeps the last
-    ''' ChgKbn applied, so a repeat call with the same value changes nothing instead of swapping
-    ''' back.
-    ''' </summary>
-    Sub SSR_ImageChg(ByVal OptionCtl As GrapeCity.Win.Buttons.GcShapeButton, ByVal ChgKbn As Short)
-        Dim UpImage As Image
-        Dim DownImage As Image
-        With OptionCtl
-            ' Both images are read before any assignment, because otherwise the second would
-            ' already be overwritten.
-            UpImage = .PressedImage
-            DownImage = .NormalImage
-            If .Tag <> ChgKbn Then
-                .PressedImage = DownImage
-                .Image = UpImage
-                .DefaultImage = UpImage
-                .NormalImage = UpImage
-                .HoverImage = UpImage
-                .Tag = ChgKbn
-            End If
-        End With
-    End Sub
-
-    Private Sub txtRS232C_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtRS232C_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtRS232C.Validated, txtRS232CS.Validated
         Dim wtxtBox As GrapeCity.Win.Editors.GcTextBox
         wtxtBox = CType(sender, GrapeCity.Win.Editors.GcTextBox)
         ' Non-numeric text is left as typed. Numbers are clamped to 1..999 and rewritten as a
@@ -280,7 +256,7 @@ Partial Public Class frmS0011
     '********************************************************************************
     '　機能     : OKボタンのクリックイベント
     '********************************************************************************
-    Private Sub SSCommand1_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SSCommand1_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SSCommand1_5.Click
 
         Dim files As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
         Dim i As Integer
@@ -297,12 +273,12 @@ Partial Public Class frmS0011
         Dim inPath As String
         ' A trailing backslash is added to both paths so that "C:\Data" and "C:\Data\" count as
         ' the same folder.
-        If Right(filePath4, 1) <> "\" Then
+        If Strings.Right(filePath4, 1) <> "\" Then
             filePath = filePath4 + "\"
         Else
             filePath = filePath4
         End If
-        If Right(txtDirname.Text, 1) <> "\" Then
+        If Strings.Right(txtDirname.Text, 1) <> "\" Then
             inPath = txtDirname.Text + "\"
         Else
             inPath = txtDirname.Text
@@ -404,12 +380,12 @@ DisplayError:
         '保存先のフォルダのチェック
         Dim filePath As String
         Dim inPath As String
-        If Right(filePath4, 1) <> "\" Then
+        If Strings.Right(filePath4, 1) <> "\" Then
             filePath = filePath4 + "\"
         Else
             filePath = filePath4
         End If
-        If Right(txtDirname2.Text, 1) <> "\" Then
+        If Strings.Right(txtDirname2.Text, 1) <> "\" Then
             inPath = txtDirname2.Text + "\"
         Else
             inPath = txtDirname2.Text
@@ -474,7 +450,7 @@ DisplayError:
         Form_Main.Hide()
     End Sub
 
-    Private Sub vaSpread_SubEditorOpening(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.SubEditorOpeningEventArgs)
+    Private Sub vaSpread_SubEditorOpening(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.SubEditorOpeningEventArgs) Handles vaSpread1_0.SubEditorOpening, vaSpread1_1.SubEditorOpening, vaSpread1_2.SubEditorOpening, vaSpread1_3.SubEditorOpening, vaSpread1_4.SubEditorOpening, vaSpread1_5.SubEditorOpening, vaSpread1_6.SubEditorOpening
         Dim Spd As FarPoint.Win.Spread.FpSpread = CType(sender, FarPoint.Win.Spread.FpSpread)
         ' The popup sub-editor is suppressed for number cells, so their values are typed straight
         ' into the cell. Other cell types keep theirs.
@@ -483,7 +459,7 @@ DisplayError:
         End If
     End Sub
 
-    Private Sub txtDirname_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtDirname_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDirname.TextChanged
 
     End Sub
 End Class

@@ -189,7 +189,7 @@ Partial Public Class frmS0011
     End Sub
 
 
-    Private Sub SSCommand1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SSCommand1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SSCommand1_0.Click, SSCommand1_1.Click, SSCommand1_2.Click, SSCommand1_3.Click, SSCommand1_6.Click
 
         ' The key check runs before any page switch or save, so it also covers clicks that only
         ' change the visible page.
@@ -207,7 +207,7 @@ Partial Public Class frmS0011
 
     End Sub
 
-    Private Sub SSRibbon_Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SSRibbon_Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SSRibbon4_0.Click, SSRibbon4_1.Click, SSRibbon4_2.Click, SSRibbon4_3.Click, SSRibbon4_4.Click, SSRibbon4_5.Click, SSRibbon4_6.Click
 
         Dim ctlname As String
 
@@ -343,7 +343,7 @@ Partial Public Class frmS0011
         Call SSR_ImageChg(SSRibbon5_5, SSR_Type(5))
 
     End Sub
-    Private Sub SSRibbon5_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub SSRibbon5_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SSRibbon5_0.MouseDown, SSRibbon5_1.MouseDown, SSRibbon5_2.MouseDown, SSRibbon5_3.MouseDown, SSRibbon5_4.MouseDown, SSRibbon5_5.MouseDown
 
         Dim ctlname As String
 
@@ -445,7 +445,7 @@ Partial Public Class frmS0011
 
     End Sub
 
-    Private Sub cmdFsentaku_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdFsentaku_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdFsentaku.Click
 
         ' The form is disabled while the folder dialog is open, so no other control can be clicked
         ' until it returns, and it is re-enabled before the result is checked.

@@ -222,7 +222,7 @@ Partial Public Class frmS0014
     '
     '
     '
-    Private Sub vaSpread1_ColumnWidthChanged(ByVal sender As System.Object, ByVal e As FarPoint.Win.Spread.ColumnWidthChangedEventArgs)
+    Private Sub vaSpread1_ColumnWidthChanged(ByVal sender As System.Object, ByVal e As FarPoint.Win.Spread.ColumnWidthChangedEventArgs) Handles vaSpread1.ColumnWidthChanged
 
         'GradeCity SpreadのColumnWidthChanged Event
 

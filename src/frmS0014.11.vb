@@ -426,7 +426,7 @@ dspSpreadChange_Err:
     ''' 精米 screens pass False to 食味判定値_Paint, while 玄米, 醸造 and その他 pass True. Keep each frame's
     ''' value when editing.
     ''' </summary>
-    Private Sub Frame_精米小分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Frame_精米小分類_Paint(sender As Object, e As PaintEventArgs) Handles Frame_精米小分類.Paint
         With frmS001
             .穀粒判別器_日付_Paint(e.Graphics, 200, 16)
             .食味計_日付_Paint(e.Graphics, 470, 16)
@@ -435,7 +435,7 @@ dspSpreadChange_Err:
 
     End Sub
 
-    Private Sub Panel_精米小分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Panel_精米小分類_Paint(sender As Object, e As PaintEventArgs) Handles Panel_精米小分類.Paint
         With frmS001
             ' Passing the scroll offset keeps the drawing aligned with the panel's scrolled
             ' content.
@@ -444,7 +444,7 @@ dspSpreadChange_Err:
 
     End Sub
 
-    Private Sub Frame_玄米小分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Frame_玄米小分類_Paint(sender As Object, e As PaintEventArgs) Handles Frame_玄米小分類.Paint
         With frmS001
             .穀粒判別器_日付_Paint(e.Graphics, 200, 16)
             .食味計_日付_Paint(e.Graphics, 470, 16)
@@ -453,13 +453,13 @@ dspSpreadChange_Err:
 
     End Sub
 
-    Private Sub Panel_玄米小分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Panel_玄米小分類_Paint(sender As Object, e As PaintEventArgs) Handles Panel_玄米小分類.Paint
         With frmS001
             .Draw_玄米小分類(e.Graphics, Panel_玄米小分類.VerticalScroll.Value)
         End With
     End Sub
 
-    Private Sub Frame_醸造小分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Frame_醸造小分類_Paint(sender As Object, e As PaintEventArgs) Handles Frame_醸造小分類.Paint
         With frmS001
             .穀粒判別器_日付_Paint(e.Graphics, 200, 16)
             .食味計_日付_Paint(e.Graphics, 470, 16)
@@ -467,14 +467,14 @@ dspSpreadChange_Err:
         End With
     End Sub
 
-    Private Sub Panel_醸造小分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Panel_醸造小分類_Paint(sender As Object, e As PaintEventArgs) Handles Panel_醸造小分類.Paint
         With frmS001
             .Draw_醸造小分類(e.Graphics, Panel_醸造小分類.VerticalScroll.Value)
         End With
     End Sub
 
 
-    Private Sub Frame_精米中分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Frame_精米中分類_Paint(sender As Object, e As PaintEventArgs) Handles Frame_精米中分類.Paint
         With frmS001
             ' The chart is drawn first, so the dates and judgement values are painted over it.
             .Draw_精米中分類(e.Graphics)
@@ -485,7 +485,7 @@ dspSpreadChange_Err:
         End With
     End Sub
 
-    Private Sub Frame_玄米中分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Frame_玄米中分類_Paint(sender As Object, e As PaintEventArgs) Handles Frame_玄米中分類.Paint
         With frmS001
             .Draw_玄米中分類(e.Graphics)
             .穀粒判別器_日付_Paint(e.Graphics, 200, 16)
@@ -494,7 +494,7 @@ dspSpreadChange_Err:
         End With
     End Sub
 
-    Private Sub Frame_醸造中分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Frame_醸造中分類_Paint(sender As Object, e As PaintEventArgs) Handles Frame_醸造中分類.Paint
         With frmS001
             .Draw_醸造中分類(e.Graphics)
             .穀粒判別器_日付_Paint(e.Graphics, 200, 16)
@@ -503,7 +503,7 @@ dspSpreadChange_Err:
         End With
     End Sub
 
-    Private Sub Frame_精米大分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Frame_精米大分類_Paint(sender As Object, e As PaintEventArgs) Handles Frame_精米大分類.Paint
         With frmS001
             .Draw_精米大分類(e.Graphics)
             .穀粒判別器_日付_Paint(e.Graphics, 200, 16)
@@ -512,7 +512,7 @@ dspSpreadChange_Err:
         End With
     End Sub
 
-    Private Sub Frame_玄米大分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Frame_玄米大分類_Paint(sender As Object, e As PaintEventArgs) Handles Frame_玄米大分類.Paint
         With frmS001
             .Draw_玄米大分類(e.Graphics)
             .穀粒判別器_日付_Paint(e.Graphics, 200, 16)
@@ -521,7 +521,7 @@ dspSpreadChange_Err:
         End With
     End Sub
 
-    Private Sub Frame_醸造大分類_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Frame_醸造大分類_Paint(sender As Object, e As PaintEventArgs) Handles Frame_醸造大分類.Paint
         With frmS001
             .Draw_醸造大分類(e.Graphics)
             .穀粒判別器_日付_Paint(e.Graphics, 200, 16)
@@ -533,7 +533,7 @@ dspSpreadChange_Err:
     ''' <summary>
     ''' This frame draws no 穀粒判別器 date, only the 食味計 date and judgement values.
     ''' </summary>
-    Private Sub Frame_その他_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Frame_その他_Paint(sender As Object, e As PaintEventArgs) Handles Frame_その他.Paint
         With frmS001
             .食味計_日付_Paint(e.Graphics, 470, 16)
             .食味判定値_Paint(True, e.Graphics, 20)
@@ -541,7 +541,7 @@ dspSpreadChange_Err:
 
     End Sub
 
-    Private Sub Image_SonohokaS_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Image_SonohokaS_Paint(sender As Object, e As PaintEventArgs) Handles Image_SonohokaS.Paint
         Dim fmt As New System.Drawing.StringFormat
         fmt.Alignment = System.Drawing.StringAlignment.Center
         fmt.LineAlignment = System.Drawing.StringAlignment.Center

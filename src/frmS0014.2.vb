@@ -16,7 +16,7 @@ Partial Public Class frmS0014
     ''' Handles every command button by its Name. The list actions first check that the sheet has
     ''' rows and that at least one row is ticked.
     ''' </summary>
-    Private Sub SSRibbon1_Click(sender As Object, e As EventArgs)
+    Private Sub SSRibbon1_Click(sender As Object, e As EventArgs) Handles SSRibbon1_0.Click, SSRibbon1_1.Click, SSRibbon1_2.Click, SSRibbon1_3.Click, SSRibbon1_4.Click, SSRibbon1_5.Click, SSRibbon1_6.Click, SSRibbon1_7.Click, SSRibbon1_8.Click
 
         '------------------------------------------------------------------------------------------------------------------------------------------
         'å‚™è€ƒ      : ï½ºï¾Œï½°ï¾™ï¾Œï¾žï¾€ï¾ï¾‚å¤‰æ›´
@@ -404,7 +404,7 @@ Proc_fin4:
     End Sub
 
 
-    Private Sub SSRibbon4_0_Click(sender As Object, e As EventArgs)
+    Private Sub SSRibbon4_0_Click(sender As Object, e As EventArgs) Handles SSRibbon4_0.Click, SSRibbon4_1.Click
 
         Dim spAC As GrapeCity.Win.Buttons.GcShapeButton = CType(sender, GrapeCity.Win.Buttons.GcShapeButton)
         Select Case spAC.Name
@@ -482,7 +482,7 @@ Proc_fin4:
 
     End Function
 
-    Private Sub vaSpread1_CellClick(sender As Object, e As CellClickEventArgs)
+    Private Sub vaSpread1_CellClick(sender As Object, e As CellClickEventArgs) Handles vaSpread1.CellClick
 
         Dim sp As SheetView = vaSpread1_Sheet1
         If sp.RowCount = 0 Then Exit Sub
@@ -519,7 +519,7 @@ Proc_fin4:
         End Select
     End Sub
 
-    Private Sub vaSpread1_SelectionChanged(sender As Object, e As SelectionChangedEventArgs)
+    Private Sub vaSpread1_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles vaSpread1.SelectionChanged
         Dim sp As SheetView = vaSpread1_Sheet1
         If sp.RowCount = 0 Then Exit Sub
 

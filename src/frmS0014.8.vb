@@ -157,7 +157,7 @@ Partial Public Class frmS0014
     End Sub
 
     'スプレッド変更ボタンクリック時
-    Private Sub SSCommand1_0_Click(sender As Object, e As EventArgs)
+    Private Sub SSCommand1_0_Click(sender As Object, e As EventArgs) Handles SSCommand1_0.Click, SSCommand1_1.Click
         ' DirectCast throws if the sender is not a GcShapeButton.
         Dim objBtn As GrapeCity.Win.Buttons.GcShapeButton = DirectCast(sender, GrapeCity.Win.Buttons.GcShapeButton)
         Dim i As Integer            '汎用ループカウンタ

@@ -93,7 +93,7 @@ Partial Public Class frmS0014
     ''' Handles both move buttons. SSCommand2_0 moves the active row up, and any other sender moves
     ''' it down.
     ''' </summary>
-    Private Sub SSCommand2_0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SSCommand2_0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SSCommand2_0.Click, SSCommand2_1.Click
         With vaSpread2_1_Sheet1
             ' No row is selected.
             If .ActiveRowIndex < 0 Then Exit Sub

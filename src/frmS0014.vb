@@ -862,7 +862,7 @@ Exit_Handler:
     '##################################################################################
     '　行選択
     '##################################################################################
-    Private Sub SSCommand3_0_Click(sender As Object, e As EventArgs)
+    Private Sub SSCommand3_0_Click(sender As Object, e As EventArgs) Handles SSCommand3_0.Click, SSCommand3_1.Click
         ' DirectCast throws if this handler receives a sender that is not a GcShapeButton.
         Dim cmdName As GrapeCity.Win.Buttons.GcShapeButton = DirectCast(sender, GrapeCity.Win.Buttons.GcShapeButton)
         Dim i As Long

@@ -291,7 +291,7 @@ Partial Public Class frmS0015
         End If
 
     End Sub
-    Private Sub SSRibbon4_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SSRibbon4_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SSRibbon4_0.Click, SSRibbon4_1.Click
         Dim SSRibbon4Obj As GrapeCity.Win.Buttons.GcShapeButton
         SSRibbon4Obj = sender
         ' Layout is suspended so both panels change visibility in a single layout pass.

@@ -626,11 +626,13 @@ Partial Public Class frmS0015
 #End Region
 
     ''' <summary>
-    ''' This has no Handles clause, so it runs only for controls attached with AddHandler. Every
-    ''' typed character is replaced with the null character, so typing does not change the text and
-    ''' entries come from the list.
+    ''' Every typed character is replaced with the null character, so typing does not change the
+    ''' text and entries come from the list.
     ''' </summary>
-    Private Sub ComboBox_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ComboBox_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles _
+        imText1_F9.KeyPress, imText1_T9.KeyPress, imText1_F10.KeyPress, imText1_T10.KeyPress, imText1_F15.KeyPress, imText1_T15.KeyPress, _
+        imText1_F16.KeyPress, imText1_T16.KeyPress, imText1_F17.KeyPress, imText1_T17.KeyPress, imText1_F18.KeyPress, imText1_T18.KeyPress, _
+        imText1_F1120.KeyPress, imText1_F1121.KeyPress
         If (e.KeyChar) <> "" Then e.KeyChar = Nothing
     End Sub
 

@@ -296,7 +296,7 @@ Partial Public Class frmS0015
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub SSRibbon1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SSRibbon1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SSRibbon1_0.Click
 
         Dim wStr As String = ""
         Dim oSsRibbon As GcShapeButton

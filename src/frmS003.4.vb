@@ -801,4 +801,27 @@ Partial Public Class frmS003
         Call HyoKensaku3(VSDraw1, Hyou4)
     End Sub
 
+    '****************************************
+    '　　　　　グラフ作成（ピッチ・最小値・最大値を取り込み、選択中の項目で検索・描画）
+    '****************************************
+    Private Sub GraphSakusei()
+        txt2 = Text1_2.Text
+        txt3 = Text1_3.Text
+        txt4 = Text1_4.Text
+        Call HyoKensaku()
+    End Sub
+
+    '****************************************
+    '　　　　　検索項目の設定（テーブル、項目、表示グラフ名、縦軸、横軸、タイトル）
+    '****************************************
+    Private Sub HyoKensakuSub(ByVal strTable As String, ByVal strKoumoku As String, ByVal strHyoji As String, _
+                              ByVal strTate As String, ByVal strYoko As String, ByVal strTitle As String)
+        Select1 = strTable
+        Select2 = strKoumoku
+        HyojiSen = strHyoji
+        Label3_0.Text = strTate
+        Label3_1.Text = strYoko
+        Label3_2.Text = strTitle
+    End Sub
+
 End Class

@@ -1,12 +1,6 @@
 Partial Public Class frmS003
     Inherits System.Windows.Forms.Form
 
-#Region "定数宣言および変数宣言"
-
-    '対象のグローバルメモリを開放する。
-    Private Declare Function GlobalFree Lib "kernel32.dll" (ByVal hMem As IntPtr) As IntPtr
-#End Region
-
     ''' <summary>
     ''' Draws a histogram of KensakuDataHyo2 into a new bitmap sized to vd, for the range txt3 to
     ''' txt4 in steps of txt2.

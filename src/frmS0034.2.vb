@@ -671,7 +671,7 @@ EXIT1:
 
     End Sub
 
-    Sub DrawBarChart(ByRef e As System.Drawing.Printing.PrintPageEventArgs, ByVal intX As Single, ByVal intY As Single, ByVal cd(,) As Double)
+    Shared Sub DrawBarChart(ByRef e As System.Drawing.Printing.PrintPageEventArgs, ByVal intX As Single, ByVal intY As Single, ByVal cd(,) As Double)
 
         '-----------------------------------------
         '   機　　能：　棒グラフとして印刷する

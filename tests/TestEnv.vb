@@ -1,0 +1,66 @@
+Imports System.IO
+
+' Starts the program behind the USB-key licence check, doing what Form_Main_Load does after it
+' (getInifile, setConect, db_ver_proc) on fresh databases made from src/Database, and answers the
+' message boxes the program shows.
+Friend Module TestEnv
+    Public DataDir As String
+    Public Messages As New List(Of String)
+    Private answerWith As DialogResult = DialogResult.OK
+    Private WithEvents tmrAnswer As Timer
+
+    Public ReadOnly Property RepoDir As String
+        Get
+            Return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../.."))
+        End Get
+    End Property
+
+    ' Makes the five .mdb files from the shipped SQL, as the README step does.
+    Public Sub MakeDatabases(ByVal strDir As String)
+        Directory.CreateDirectory(strDir)
+        For Each d In {"Master", "WData", "BData", "JData", "OData"}
+            File.Delete(Path.Combine(strDir, d & ".mdb"))
+            Dim p As New Process
+            p.StartInfo = New ProcessStartInfo("sh", "-c ""sqlite3 '" & Path.Combine(strDir, d & ".mdb") & "' < '" & Path.Combine(RepoDir, "src/Database/" & d & ".sql") & "'""")
+            p.StartInfo.UseShellExecute = False
+            p.Start()
+            p.WaitForExit()
+            If p.ExitCode <> 0 Then Throw New Exception("sqlite3 failed for " & d)
+        Next
+    End Sub
+
+    Public Sub Start(Optional ByVal rice As Integer = 0)
+        For Each cn In {mCn1, mCn2, mCn3, mCn4, mCn5, mCn6, mCn7, mCn8, mCn9}
+            If cn.State <> 0 Then cn.Close()
+        Next
+        DataDir = Path.Combine(Path.GetTempPath(), "s001test", Guid.NewGuid.ToString("N"))
+        MakeDatabases(DataDir)
+        File.WriteAllText(Path.Combine(Application.StartupPath, "alvotec.ini"), _
+            "[SaveFolder]" & vbCrLf & "Save=" & DataDir & vbCrLf & "[LAN]" & vbCrLf & "Address=127.0.0.1" & vbCrLf)
+        getInifile()
+        SOFTNO = 12345          ' what the USB key gives behind the check
+        setConect()
+        If Not db_ver_proc() Then Throw New Exception("db_ver_proc refused the shipped databases")
+        cmdsw1 = rice
+        Messages.Clear()
+        Answer(DialogResult.OK)
+    End Sub
+
+    ' Every message box shown from now on is recorded in Messages and closed with this answer.
+    Public Sub Answer(ByVal result As DialogResult)
+        answerWith = result
+        If tmrAnswer Is Nothing Then
+            tmrAnswer = New Timer With {.Interval = 50}
+            tmrAnswer.Start()
+        End If
+    End Sub
+
+    Private Sub tmrAnswer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrAnswer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            If f.GetType.Name = "MessageBoxForm" Then
+                Messages.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                f.DialogResult = answerWith
+            End If
+        Next
+    End Sub
+End Module
