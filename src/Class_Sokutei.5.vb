@@ -318,7 +318,7 @@ Partial Public Class Class_Sokutei
             Next j
         Next i
 
-        XP = (nGazouNo - 1) Mod 20 * 66
+        XP = ((nGazouNo - 1) Mod 20) * 66
         ' A new row of thumbnails starts every 20 marks, 66 pixels lower. For example, mark 23
         ' gives Int(22/20) = 1, so it is drawn at y = 66.
         YP = Int((nGazouNo - 1) / 20) * 66

@@ -34,7 +34,7 @@ Public Class Form_Discharge
         Me.Close()
     End Sub
 
-    Private Sub Form_Discharge_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Form_Discharge_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         If m_bDischarge Then
             SSRibbon_Stop_Click(SSRibbon_Stop, EventArgs.Empty)
         End If

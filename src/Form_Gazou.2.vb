@@ -190,7 +190,6 @@ Partial Public Class Form_Gazou
             Else
                 obj.Visible = False
                 objDDA.Visible = False
-                DoEvents()
             End If
         Next i
         Me.Update()
@@ -336,6 +335,8 @@ Partial Public Class Form_Gazou
             pdc1.PrinterSettings.SetHdevmode(hwndCurrent)
             pdc1.PrinterSettings.SetHdevnames(hwndBackup)
 
+        Catch ex As NotImplementedException
+            ' Mono keeps no DEVMODE for a printer: the default printer's settings stay as they are.
         Finally
             If (hwndCurrent <> IntPtr.Zero) Then
                 GlobalFree(hwndCurrent)
@@ -398,9 +399,9 @@ Partial Public Class Form_Gazou
         '20140316標準ベースから追加 ++++++START
         '標準ベース，食味計ベースどちらも長辺に余白が入ってしまう
         '長辺の原点の補正を行う。
-        e.Graphics.TranslateTransform(-5, -5)   '用紙の原点を左上5mmに補正
-        '20140316標準ベースから追加 ++++++END
         e.Graphics.PageUnit = GraphicsUnit.Millimeter
+        '20140316標準ベースから追加 ++++++END
+        e.Graphics.TranslateTransform(-5, -5)   '用紙の原点を左上5mmに補正
 
         '測定のモードを設定する
         Mode = Gamen

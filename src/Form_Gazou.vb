@@ -430,7 +430,7 @@ dberror:
 
         Dim Img3() As System.Drawing.Image
 
-        Img = System.Drawing.Image.FromFile(strFile)
+        Img = System.Drawing.Image.FromFile(Replace(strFile, "\", IO.Path.DirectorySeparatorChar))
         ' Pictures up to 5940 rows (297*20) are cut into two 2970-row strips; taller ones into
         ' four. Only those first 2970 or 11880 rows are used.
         If Img.Height <= 297 * 20 Then

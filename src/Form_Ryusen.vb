@@ -1178,6 +1178,8 @@ Public Class Form_Ryusen
             pdc1.DefaultPageSettings.PrinterSettings.SetHdevnames(hNames)
             pdc1.PrinterSettings.SetHdevmode(hMode)
             pdc1.PrinterSettings.SetHdevnames(hNames)
+        Catch ex As NotImplementedException
+            ' Mono keeps no DEVMODE for a printer: the default printer's settings stay as they are.
         Finally
             If hMode <> IntPtr.Zero Then
                 GlobalFree(hMode)
@@ -1191,8 +1193,6 @@ Public Class Form_Ryusen
         Dim Psd As System.Drawing.Printing.PrinterSettings
 
         Psd = New System.Drawing.Printing.PrinterSettings
-
-        Psd.PrinterName = System.Drawing.Printing.PaperKind.A4Rotated.ToString
 
         pdc1.DefaultPageSettings.Landscape = True
 

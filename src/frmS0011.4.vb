@@ -347,7 +347,7 @@ Partial Public Class frmS0011
 
         '終了メッセージ表示
         If setMessage(3, "保存フォルダの変更が完了しました。" + vbCrLf _
-                 + "保存フォルダを変更したため、アプリケーションを終了します。") = True Then
+                 + "保存フォルダを変更したため、アプリケーションを終了します。") = False Then
 
             '全プログラム終了
             App_End()
@@ -427,7 +427,7 @@ DisplayError:
 
         '終了メッセージ表示
         If setMessage(3, "保存フォルダの変更が完了しました。" + vbCrLf _
-                 + "保存フォルダを変更したため、アプリケーションを終了します。") = True Then
+                 + "保存フォルダを変更したため、アプリケーションを終了します。") = False Then
 
             '全プログラム終了
             App_End()

@@ -692,6 +692,7 @@ Partial Public Class frmS0014
 
         'データソート
         frmS0015.ShowDialog(Me)
+        Me.Enabled = True   ' Mono leaves a form disabled after a dialog shown during its Load
         ' ShowDialog is modal, so this runs only after the sort dialog has closed.
         fnc_SpreadChg()
 

@@ -258,6 +258,8 @@ Partial Public Class frmS003
 					Me.pdc1.DefaultPageSettings.PrinterSettings.SetHdevnames(hdevnames)
 					Me.pdc1.PrinterSettings.SetHdevmode(hdevmode)
 					Me.pdc1.PrinterSettings.SetHdevnames(hdevnames)
+				Catch ex As NotImplementedException
+					' Mono keeps no DEVMODE for a printer: the default printer's settings stay as they are.
 				Finally
 					' グローバルメモリの開放
 					If hdevmode <> IntPtr.Zero Then
@@ -276,7 +278,6 @@ Partial Public Class frmS003
 
                 Dim frmP As New frmS0021
 
-                frmP.ptg1.PrinterSettings.PrinterName = System.Drawing.Printing.PaperKind.A4Rotated.ToString
                 pdc1.DefaultPageSettings.Landscape = True       '横向き設定
 
                 frmP.ppc1.Zoom = 0.6

@@ -817,12 +817,13 @@ Public Class frmS0032
                     lngSoftKey = CLng(rsSokutei.Fields("ソフトNo").Value)
                     lngSampleKey = CLng(rsSokutei.Fields("サンプルNo").Value)
 
-                    ' Only soft numbers already present in h are updated, and h keeps the largest
-                    ' サンプルNo seen for each.
+                    ' h keeps the largest サンプルNo seen for each soft number.
                     If h.ContainsKey(lngSoftKey) Then
                         If h.Item(lngSoftKey) < lngSampleKey Then
                             h.Item(lngSoftKey) = lngSampleKey
                         End If
+                    Else
+                        h.Item(lngSoftKey) = lngSampleKey
                     End If
 
                     rsSokutei.MoveNext()

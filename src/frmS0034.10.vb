@@ -45,7 +45,6 @@ Partial Public Class frmS0034
         SQLstr &= ", 初期値.自由項目日付名称 "               '自由項目日付名称
         SQLstr &= ", 初期値.自由項目小数点名称１ "           '自由項目小数点名称１
         SQLstr &= ", 初期値.自由項目小数点名称２ "           '自由項目小数点名称２
-        SQLstr &= ", 初期値.自由項目日付名称 "               '自由項目日付名称
         SQLstr &= "FROM 初期値 "
 
         ' Only the first row of 初期値 is read. An empty table leaves no current record, and the

@@ -294,6 +294,8 @@ Partial Public Class frmS0034
 			'PrinterSettings への設定
 			pdc1.PrinterSettings.SetHdevmode(PrinterMemHandle)
 			pdc1.PrinterSettings.SetHdevnames(PrinterMemNamesHandle)
+		Catch ex As NotImplementedException
+			' Mono keeps no DEVMODE for a printer: the default printer's settings stay as they are.
 		Finally
 			'メモリ解放
 			If PrinterMemHandle <> System.IntPtr.Zero Then
@@ -306,7 +308,6 @@ Partial Public Class frmS0034
 		
 		If Check1.Checked = True Then
 			
-			PreviewForm.ptg1.PrinterSettings.PrinterName = PaperKind.A4Rotated.ToString()
 			pdc1.DefaultPageSettings.Landscape = True
 			
 			PreviewForm.ppc1.AutoZoom = True

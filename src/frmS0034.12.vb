@@ -74,7 +74,7 @@ Partial Public Class frmS0034
                 Call SetSibori("中粉状質粒", "中粉状質粒", J)
                 Call SetSibori("中被害粒", "中被害粒", J)
                 Call SetSibori("中着色粒", "中着色粒", J)
-                Call SetSibori("中異種異物", "中異種異物", J)
+                Call SetSibori("中異種・異物", "中異種異物", J)
                 Call SetSibori("完全粒", "完全粒", J)
                 Call SetSibori("胴割粒", "胴割粒", J)
                 Call SetSibori("砕粒", "砕粒", J)

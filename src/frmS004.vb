@@ -286,6 +286,8 @@ Public Class frmS004
             pdc1.DefaultPageSettings.PrinterSettings.SetHdevnames(pdevname)
             pdc1.PrinterSettings.SetHdevmode(pdevmode)
             pdc1.PrinterSettings.SetHdevnames(pdevname)
+        Catch ex As NotImplementedException
+            ' Mono keeps no DEVMODE for a printer: the default printer's settings stay as they are.
         Finally
             ' メモリの解放
             If pdevmode <> IntPtr.Zero Then
@@ -300,7 +302,6 @@ Public Class frmS004
         If Check1.Checked = True Then
             'プレビューの場合
 
-            PreviewForm.ptg1.PrinterSettings.PrinterName = System.Drawing.Printing.PaperKind.A4Rotated.ToString()
             pdc1.DefaultPageSettings.Landscape = False
 
             PreviewForm.ppc1.AutoZoom = True
@@ -489,8 +490,8 @@ Public Class frmS004
 
         g.DrawString("ロットNo", fontSet, Brushes.Black, New Rectangle(15, 18, 45, 7), Align)
         g.DrawString("サンプル数", fontSet, Brushes.Black, New Rectangle(60, 18, 45, 7), Align)
-        g.DrawString("完全粒Ave", fontSet, Brushes.Black, New Rectangle(105, 18, 45, 7), Align)
-        g.DrawString("タンパク質Ave", fontSet, Brushes.Black, New Rectangle(150, 18, 45, 7), Align)
+        g.DrawString("タンパク質Ave", fontSet, Brushes.Black, New Rectangle(105, 18, 45, 7), Align)
+        g.DrawString("完全粒Ave", fontSet, Brushes.Black, New Rectangle(150, 18, 45, 7), Align)
 
         'データを挿入
         For j = 0 To Count2 - 1

@@ -88,6 +88,8 @@ Public Class frmS0042
             pdc1.PrinterSettings.SetHdevmode(hDevmode)
             pdc1.PrinterSettings.SetHdevnames(hDevnames)
 
+        Catch ex As NotImplementedException
+            ' Mono keeps no DEVMODE for a printer: the default printer's settings stay as they are.
         Finally
             'メモリを解放する
             If hDevmode <> IntPtr.Zero Then
@@ -99,7 +101,6 @@ Public Class frmS0042
         End Try
 
         If Check1.Checked = True Then
-            PreviewForm.ptg1.PrinterSettings.PrinterName = System.Drawing.Printing.PaperKind.A4Rotated.ToString
             pdc1.DefaultPageSettings.Landscape = True
 
             ' PrintPage never sets HasMorePages, so there is always exactly one page and page

@@ -1,3 +1,4 @@
+Imports System.IO
 Imports Xunit
 
 Public Class StartTests
@@ -8,4 +9,113 @@ Public Class StartTests
         Assert.Equal(ADODB.ObjectStateEnum.adStateOpen, CType(mCn1.State, ADODB.ObjectStateEnum))
         Assert.True(db_ver_proc())
     End Sub
+
+    ' The real start: the new-format files a version-up leaves (_BData, _WData, _Master) are merged into the plain
+    ' ones or take their place, and 初期値 gets 画像裏, before the licence check stops the program (no key here).
+    <Fact>
+    Public Sub The_real_start_takes_in_the_new_format_files_before_the_licence_stops_it()
+        Dim dir = MakeDataDir()
+        For Each d In {"BData", "WData", "Master"}
+            File.Copy(Path.Combine(dir, d & ".mdb"), Path.Combine(dir, "_" & d & ".mdb"))
+        Next
+        Edit(Path.Combine(dir, "_BData.mdb"), "SELECT * FROM TDB_検索", "項目1", "新B")
+        Edit(Path.Combine(dir, "_WData.mdb"), "SELECT * FROM TDW_検索", "項目1", "新W")
+        Assert.Contains("Check_USBKEY", RunProgram(dir))
+        Assert.Empty(Directory.GetFiles(dir, "_*"))
+        Assert.Equal({"新B"}, Values(Path.Combine(dir, "BData.mdb"), "SELECT DISTINCT 項目1 FROM TDB_検索"))
+        Assert.Equal({"新W"}, Values(Path.Combine(dir, "WData.mdb"), "SELECT DISTINCT 項目1 FROM TDW_検索"))
+
+        dir = MakeDataDir()
+        For Each d In {"BData", "WData", "Master"}
+            File.Move(Path.Combine(dir, d & ".mdb"), Path.Combine(dir, "_" & d & ".mdb"))
+        Next
+        Edit(Path.Combine(dir, "_Master.mdb"), "ALTER TABLE 初期値 DROP COLUMN 画像裏", Nothing, Nothing)
+        Assert.Contains("Check_USBKEY", RunProgram(dir))
+        Assert.Empty(Directory.GetFiles(dir, "_*"))
+        Assert.Equal({"True"}, Values(Path.Combine(dir, "Master.mdb"), "SELECT 画像裏 FROM 初期値"))
+    End Sub
+
+    ' Form_Main_Load shows "データベースが古いバージョンです" and ends when db_ver_proc answers False without a message.
+    <Fact>
+    Public Sub Db_ver_proc_refuses_a_database_from_before_version_1_5()
+        Start()
+        mCn4.Execute("DROP TABLE TDB_Main")
+        mCn4.Execute("CREATE TABLE TDB_Main (ソフトNo LONG, サンプルNo LONG)")
+        Assert.False(db_ver_proc())
+        Assert.Empty(Messages)
+        mCn4.Execute("DROP TABLE TDB_Main")
+        Assert.False(db_ver_proc())
+        Assert.Single(Messages)
+    End Sub
+
+    ' Form_Main_Load warns when the data drive (the folder's first three characters) has under 500,000,000 bytes free.
+    <Fact>
+    Public Sub Behind_the_licence_the_free_space_of_the_data_drive_is_read()
+        Start()
+        Dim avail, total As Integer, free As ULong
+        Assert.NotEqual(0, Form_Main.GetDiskFreeSpaceEx(filePath5.Substring(0, 3), avail, total, free))
+        Assert.InRange(CDbl(free), New DriveInfo("/").TotalFreeSpace - 100000000.0, New DriveInfo("/").TotalFreeSpace + 100000000.0)
+    End Sub
+
+    <Fact>
+    Public Sub Exit_from_the_menu_ends_the_program_only_when_confirmed()
+        Start()
+        Const Quit As String = "米品質管理データベースソフトを終了します。" & vbCrLf & "よろしいですか？"
+        Dim f = S001.My.MyProject.Forms.frmS0000
+        f.Show()
+        ' what SSRibbon_Menu_4 does after its Check_USBKEY
+        Answer(DialogResult.No)
+        If setMessage(2, Quit) = True Then App_End()
+        Assert.False(f.IsDisposed)
+        Answer(DialogResult.Yes)
+        If setMessage(2, Quit) = True Then App_End()
+        Assert.True(f.IsDisposed)
+        Assert.Equal({Quit, Quit}, Messages)
+        Application.DoEvents()      ' takes the quit message App_End posts, as the menu's message loop would
+    End Sub
+
+    Private Function MakeDataDir() As String
+        Dim dir = Path.Combine(Path.GetTempPath(), "s001test", Guid.NewGuid.ToString("N"))
+        MakeDatabases(dir)
+        Return dir
+    End Function
+
+    ' Runs S001.exe on the data folder dir until it ends; returns what it printed.
+    Private Function RunProgram(ByVal dir As String) As String
+        File.WriteAllText(Path.Combine(Application.StartupPath, "alvotec.ini"), "[SaveFolder]" & vbCrLf & "Save=" & dir & vbCrLf)
+        Dim p = Process.Start(New ProcessStartInfo("mono", "S001.exe") With {.WorkingDirectory = Application.StartupPath,
+            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+        Dim out = p.StandardOutput.ReadToEndAsync, err = p.StandardError.ReadToEndAsync
+        If Not p.WaitForExit(60000) Then p.Kill()
+        Return out.Result & err.Result
+    End Function
+
+    Private Sub Edit(ByVal mdb As String, ByVal sql As String, ByVal field As String, ByVal value As Object)
+        Dim cn As New ADODB.Connection
+        cn.Open("provider=Microsoft.ACE.OLEDB.12.0;data source=" & mdb)
+        If field Is Nothing Then
+            cn.Execute(sql)
+        Else
+            Dim rs As New ADODB.Recordset
+            rs.Open(sql, cn, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+            Do Until rs.EOF
+                rs.Fields(field).Value = value
+                rs.Update()
+                rs.MoveNext()
+            Loop
+        End If
+        cn.Close()
+    End Sub
+
+    Private Function Values(ByVal mdb As String, ByVal sql As String) As String()
+        Dim cn As New ADODB.Connection, list As New List(Of String)
+        cn.Open("provider=Microsoft.ACE.OLEDB.12.0;data source=" & mdb)
+        Dim rs = cn.Execute(sql)
+        Do Until rs.EOF
+            list.Add(CStr(rs.Fields(0).Value))
+            rs.MoveNext()
+        Loop
+        cn.Close()
+        Return list.ToArray
+    End Function
 End Class

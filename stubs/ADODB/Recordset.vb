@@ -8,6 +8,7 @@ Namespace ADODB
     Public Class Recordset
 
         Private cn As Connection
+        Private db As SqliteConnection   ' the connection's session read from: closing the connection closes the recordset
         Private flds As Fields
         Private rows As List(Of Object())
         Private rowids As List(Of Long)
@@ -19,7 +20,7 @@ Namespace ADODB
 
         Public ReadOnly Property State As Integer
             Get
-                Return If(rows Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
+                Return If(IsOpen, ObjectStateEnum.adStateOpen, ObjectStateEnum.adStateClosed)
             End Get
         End Property
 
@@ -60,7 +61,7 @@ Namespace ADODB
         ' Source is SQL, or a table name when Options is adCmdTable. A recordset opened with an
         ' optimistic or pessimistic lock on one table can be edited.
         Public Sub Open(ByVal Source As Object, ByVal ActiveConnection As Object, Optional ByVal CursorType As CursorTypeEnum = CursorTypeEnum.adOpenUnspecified, Optional ByVal LockType As LockTypeEnum = LockTypeEnum.adLockUnspecified, Optional ByVal Options As Integer = -1)
-            If rows IsNot Nothing Then Throw AdoError(3705, "Operation is not allowed when the object is open.")
+            If IsOpen Then Throw AdoError(3705, "Operation is not allowed when the object is open.")
             Dim c As Connection = CType(ActiveConnection, Connection)
             Dim sql As String = CStr(Source)
             If Options = CommandTypeEnum.adCmdTable Then sql = "SELECT * FROM " & sql
@@ -98,6 +99,7 @@ Namespace ADODB
                     Next
                 End If
                 cn = c
+                db = c.Db
                 flds = New Fields(list)
                 rows = New List(Of Object())
                 rowids = New List(Of Long)
@@ -232,8 +234,14 @@ Namespace ADODB
             edit(i) = If(v, DBNull.Value)
         End Sub
 
+        Private ReadOnly Property IsOpen As Boolean
+            Get
+                Return rows IsNot Nothing AndAlso cn.Db Is db
+            End Get
+        End Property
+
         Private Sub CheckOpen()
-            If rows Is Nothing Then Throw AdoError(3704, "Operation is not allowed when the object is closed.")
+            If Not IsOpen Then Throw AdoError(3704, "Operation is not allowed when the object is closed.")
         End Sub
 
         Private Sub NoRecord()

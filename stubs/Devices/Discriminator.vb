@@ -53,7 +53,7 @@ Friend Class Discriminator
             netWeight(p.Key) = p.Value
         Next
         If opt.ContainsKey("logged") Then
-            For Each s As Sample In samples
+            For Each s As Sample In samples.Where(Function(x) Grains(x).Count > 0)
                 Add(s, Grains(s), Now.AddMinutes(Log.Count - samples.Count))
             Next
         End If
@@ -283,11 +283,12 @@ Friend Class Discriminator
         Put(r, 168, U16(Math.Round(Sd(g.Select(AddressOf AreaTop)) * 10000)))
         Put(r, 170, U16(Math.Round(g.Select(AddressOf AreaSide).Average() * 1000)))
         Put(r, 172, U16(Math.Round(Sd(g.Select(AddressOf AreaSide)) * 10000)))
-        ' Histograms of 60 bins: start and step in tenths, then the counts.
-        Histogram(r, 174, 3.0, 0.1, g.Select(Function(x) x.Length))
-        Histogram(r, 297, 1.5, 0.1, g.Select(Function(x) x.Width))
-        Histogram(r, 420, 1.0, 0.1, g.Select(Function(x) x.Thick))
-        Histogram(r, 543, 10, 1, g.Select(Function(x) x.White))
+        ' Histograms of 32, 24, 16 and 56 bins (S001 keeps that many): start and step in tenths, the
+        ' number of bins, the counts.
+        Histogram(r, 174, 3.9, 0.1, 32, g.Select(Function(x) x.Length))
+        Histogram(r, 297, 1.9, 0.1, 24, g.Select(Function(x) x.Width))
+        Histogram(r, 420, 1.4, 0.1, 16, g.Select(Function(x) x.Thick))
+        Histogram(r, 543, 10, 1, 56, g.Select(Function(x) x.White))
         Put(r, 666, U16(Math.Round(s.Num("haiga", 0) * 10)))
         For i As Integer = 0 To 4
             Put(r, 676 + 2 * i, U16(10000))
@@ -297,14 +298,14 @@ Friend Class Discriminator
         Return r
     End Function
 
-    Private Shared Sub Histogram(ByVal r() As Byte, ByVal at As Integer, ByVal start As Double, ByVal stp As Double, ByVal v As IEnumerable(Of Double))
+    ''' <summary>Bin 1 holds values up to start, bin i those up to start + (i - 1) steps, the last all above.</summary>
+    Private Shared Sub Histogram(ByVal r() As Byte, ByVal at As Integer, ByVal start As Double, ByVal stp As Double, ByVal bins As Integer, ByVal v As IEnumerable(Of Double))
         r(at) = CByte(start * 10)
         r(at + 1) = CByte(stp * 10)
-        r(at + 2) = 60
-        For i As Integer = 0 To 59
-            Dim lo As Double = start + i * stp
-            Dim first As Boolean = (i = 0), last As Boolean = (i = 59)
-            Put(r, at + 3 + 2 * i, U16(v.LongCount(Function(x) (x >= lo OrElse first) AndAlso (x < lo + stp OrElse last))))
+        r(at + 2) = CByte(bins)
+        For Each x As Double In v
+            Dim i As Integer = Math.Max(0, Math.Min(bins - 1, CInt(Math.Ceiling(Math.Round((x - start) / stp, 9)))))
+            Put(r, at + 3 + 2 * i, U16(r(at + 3 + 2 * i) * 256 + r(at + 4 + 2 * i) + 1))
         Next
     End Sub
 

@@ -24,16 +24,20 @@ Friend Class WebServer
     Private Sub Serve()
         Do
             Dim ctx As HttpListenerContext = listener.GetContext()
-            Dim path As String = ctx.Request.Url.AbsolutePath
-            Dim body() As Byte = If(path.StartsWith(Root), Content(path.Substring(Root.Length)), Nothing)
-            Console.WriteLine("grain web: " & path & If(body Is Nothing, " not found", ""))
-            If body Is Nothing Then
-                ctx.Response.StatusCode = 404
-            Else
-                ctx.Response.ContentLength64 = body.Length
-                ctx.Response.OutputStream.Write(body, 0, body.Length)
-            End If
-            ctx.Response.Close()
+            Try
+                Dim path As String = ctx.Request.Url.AbsolutePath
+                Dim body() As Byte = If(path.StartsWith(Root), Content(path.Substring(Root.Length)), Nothing)
+                Console.WriteLine("grain web: " & path & If(body Is Nothing, " not found", ""))
+                If body Is Nothing Then
+                    ctx.Response.StatusCode = 404
+                Else
+                    ctx.Response.ContentLength64 = body.Length
+                    ctx.Response.OutputStream.Write(body, 0, body.Length)
+                End If
+                ctx.Response.Close()
+            Catch ex As Exception
+                Console.WriteLine("grain web: " & ex.Message)
+            End Try
         Loop
     End Sub
 

@@ -88,7 +88,8 @@ Namespace GrapeCity.Win.Buttons
             End If
             e.Graphics.Clear(BackColor)
             e.Graphics.DrawImage(img, ClientRectangle)
-            TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, If(Enabled, ForeColor, SystemColors.GrayText),
+            ' The art that would carry the text is a blank placeholder here, so transparent text is drawn plain.
+            TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, If(Not Enabled, SystemColors.GrayText, If(ForeColor.A = 0, SystemColors.ControlText, ForeColor)),
                                   TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.WordBreak)
         End Sub
 

@@ -1,0 +1,179 @@
+Imports System.IO
+Imports System.Drawing.Printing
+Imports System.Reflection
+Imports System.Text.RegularExpressions
+Imports Xunit
+
+' The lot summary (frmS004, menu button SSRibbon_Menu_5) and its lot label (frmS0042).
+Public Class LotTests
+
+    ' Three 精米 samples chosen in the list (DataKey) in lots 101, 101 and 202, with protein given
+    ' dry (D), wet (W) and by moisture (A); sample 4 (lot 303) is not chosen.
+    Private Sub ChooseSamples()
+        Start(0)
+        Dim s = {New Object() {1, 101, 80.0, 6.0, 15.0, "D"}, New Object() {2, 101, 70.0, 6.8, 15.0, "W"},
+                 New Object() {3, 202, 90.0, 5.1, 15.0, "A"}, New Object() {4, 303, 50.0, 9.9, 15.0, "D"}}
+        For Each r In s
+            Put(mCn2, "TDW_Main", True, "ソフトNo", SOFTNO, "サンプルNo", r(0), "ロットNo", r(1))
+            Put(mCn2, "TDW_重比測定値", True, "ソフトNo", SOFTNO, "サンプルNo", r(0), "大完全粒重比", r(2))
+            Put(mCn2, "TDW_食味判定", True, "ソフトNo", SOFTNO, "サンプルNo", r(0), "タンパク質", r(3), "水分", r(4), "DWA区分", r(5))
+        Next
+        Put(mCn2, "TDW_ロット集計", True, "ソフトNo", SOFTNO, "サンプルNo", 9, "ロットNo", "999")   ' left from an earlier run
+        ReDim DataKey(3)
+        For i = 1 To 3
+            DataKey(i).SOFTNO = SOFTNO
+            DataKey(i).SAMPLENO = i
+        Next
+        Put(mCn1, "TM_判定", True, "完全粒１", 85, "完全粒２", 84.9, "完全粒３", 70, "完全粒４", 69.9,
+               "タンパク質１", 8, "タンパク質２", 7.9, "タンパク質３", 6.5, "タンパク質４", 6.4,
+               "品種純度１", 90, "品種純度２", 89, "品種純度３", 70, "品種純度４", 69)
+        Put(mCn1, "初期値", False, "ロット一覧ヘッダー", "ロット集計表")
+        getMaster()     ' as the settings and measurement screens read the masters
+    End Sub
+
+    <Fact>
+    Public Sub Lot_summary_is_rebuilt_from_the_chosen_samples_and_shown()
+        ChooseSamples()
+        Dim f = S001.My.MyProject.Forms.frmS004
+        f.Show()
+        Dim rs = mCn2.Execute("SELECT サンプルNo, ロットNo, 完全粒重比, タンパク質 FROM TDW_ロット集計 ORDER BY サンプルNo")
+        Dim rows As New List(Of String)
+        Do Until rs.EOF
+            rows.Add(rs.Fields(0).Value & " " & rs.Fields(1).Value & " " & rs.Fields(2).Value & " " & rs.Fields(3).Value)
+            rs.MoveNext()
+        Loop
+        Assert.Equal({"1 101 80 6", "2 101 70 8", "3 202 90 6"}, rows)
+        Assert.Equal({"101 2 7.0 75.0", "202 1 6.0 90.0"}, Grid(f))
+        f.GcShapeButton3.PerformClick()
+        Assert.True(f.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub With_no_samples_chosen_the_lot_summary_says_there_is_no_data()
+        ChooseSamples()
+        ReDim DataKey(0)
+        Dim f = S001.My.MyProject.Forms.frmS004
+        f.Show()
+        Assert.Equal({"ロットNoの集計データが0件です。"}, Messages)
+        Assert.Empty(Grid(f))
+        Assert.Equal(0, mCn2.Execute("SELECT COUNT(*) FROM TDW_ロット集計").Fields(0).Value)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Lot_summary_preview_prints_the_lots_to_the_printer()
+        ChooseSamples()
+        Dim f = S001.My.MyProject.Forms.frmS004
+        f.Show()
+        f.FpSpread1_Sheet1.SetActiveCell(0, 0)
+        f.Check1.Checked = True
+        Dim pages As String = ""
+        WhenShown(Function(x) TypeOf x Is frmS0021, Sub(x)
+                                                           pages = CType(x, frmS0021).BindingNavigatorCountItem.Text
+                                                           CType(x, frmS0021).PrintToolStripButton.PerformClick()
+                                                       End Sub)
+        WhenShown(AddressOf IsPrintDialog, AddressOf ClickOK)
+        Dim since = Date.Now
+        ' what GcShapeButton1_Click does after its Check_USBKEY
+        f.pdc1.PrinterSettings = New PrinterSettings
+        CallPrivate(f, "fncGetHeader")
+        SetPrivate(f, "intMaxGyou", f.FpSpread1_Sheet1.RowCount)
+        SetPrivate(f, "intMaxPage", 1)
+        CallPrivate(f, "fncInsatuSyori")
+        Assert.Equal("/ 1", pages)
+        Dim text = PrintedText(since, "ロット集計表")
+        Assert.Matches("ロット集計表[\s\S]*1/1ページ", text)
+        Assert.Matches("タンパク質\S*\s+完全粒Ave\s+101\s+2\s+7.0\s+75.0\s+202\s+1\s+6.0\s+90.0", text)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Lot_label_is_printed_for_the_chosen_lot()
+        ChooseSamples()
+        Dim f = S001.My.MyProject.Forms.frmS004
+        f.Show()
+        f.FpSpread1_Sheet1.SetActiveCell(1, 0)      ' lot 202
+        f.GcShapeButton2.PerformClick()
+        Dim l = S001.My.MyProject.Forms.frmS0042
+        Assert.Equal(4, l.cmbHinsyuJundo.Items.Count)
+        l.cmbHinsyuJundo.SelectedIndex = 1
+        l.cmbHini.SelectedIndex = 1
+        l.Check1.Checked = False
+        WhenShown(AddressOf IsPrintDialog, AddressOf ClickOK)
+        Dim since = Date.Now
+        ' what btnKakutei_Click does after its Check_USBKEY
+        l.pdc1.PrinterSettings = New PrinterSettings
+        CallPrivate(l, "fncInsatuSyori")
+        Dim text = PrintedText(since, "米品質表示")
+        Assert.Equal(4, Regex.Matches(text, "00000000202-12345").Count)
+        Assert.Contains("2等", text)
+        Assert.Contains("85.0%以上", text)
+        l.btnBack.PerformClick()
+        Assert.True(l.IsDisposed)
+        f.Close()
+    End Sub
+
+    Private Function Grid(ByVal f As frmS004) As String()
+        With f.FpSpread1_Sheet1
+            Return Enumerable.Range(0, .RowCount).Select(Function(r) String.Join(" ", Enumerable.Range(0, 4).Select(Function(c) .Cells(r, c).Text))).ToArray
+        End With
+    End Function
+
+    ' Adds a row (or sets the first row) through a recordset, as the program's own saves do.
+    Private Sub Put(ByVal cn As ADODB.Connection, ByVal table As String, ByVal isNew As Boolean, ByVal ParamArray nameValue() As Object)
+        Dim rs As New ADODB.Recordset
+        rs.Open("SELECT * FROM " & table & If(isNew, " WHERE 1=0", ""), cn, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+        If isNew Then rs.AddNew()
+        For i = 0 To UBound(nameValue) Step 2
+            rs.Fields(nameValue(i)).Value = nameValue(i + 1)
+        Next
+        rs.Update()
+        rs.Close()
+    End Sub
+
+    Private Sub CallPrivate(ByVal o As Object, ByVal name As String)
+        o.GetType.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, Nothing)
+    End Sub
+
+    Private Sub SetPrivate(ByVal o As Object, ByVal name As String, ByVal value As Object)
+        o.GetType.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(o, value)
+    End Sub
+
+    ' Once a form that match picks is shown (the program then waits in its modal dialog), act on it.
+    Private Sub WhenShown(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso match(x))
+                               If f Is Nothing Then Return
+                               t.Dispose()
+                               act(f)
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Function IsPrintDialog(ByVal f As Form) As Boolean
+        Return f.GetType.DeclaringType Is GetType(CommonDialog)
+    End Function
+
+    Private Sub ClickOK(ByVal f As Form)
+        CType(f.AcceptButton, Button).PerformClick()
+    End Sub
+
+    ' The text of the PDF holding marker that the printer (stubs/printer.sh: CUPS to ~/PDF) wrote after since.
+    Private Function PrintedText(ByVal since As Date, ByVal marker As String) As String
+        Dim dir = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        For i = 1 To 150
+            For Each pdf In If(Directory.Exists(dir), New DirectoryInfo(dir).GetFiles("*.pdf"), {}).Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1) AndAlso x.Length > 0)
+                Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+                Dim s = p.StandardOutput.ReadToEnd()
+                p.WaitForExit()
+                If s.Contains(marker) Then
+                    pdf.Delete()
+                    Return s
+                End If
+            Next
+            Threading.Thread.Sleep(200)
+        Next
+        Throw New Exception("no PDF was printed to " & dir)
+    End Function
+End Class

@@ -1,0 +1,343 @@
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+
+' The settings screen frmS0011 (jobs 36-42). Its buttons call Check_USBKEY first, which throws here
+' (no WMI); the tests begin behind it with what each handler runs after the check.
+Public Class SettingsTests
+    Implements IDisposable
+    Private WithEvents tmrDialog As Timer
+    Private dialogAction As Action(Of Form)
+
+    Private ReadOnly Property F As frmS0011
+        Get
+            Return S001.My.MyProject.Forms.frmS0011
+        End Get
+    End Property
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If tmrDialog IsNot Nothing Then tmrDialog.Dispose()
+        Dim m = S001.My.MyProject.Forms.m_frmS0011
+        If m IsNot Nothing AndAlso Not m.IsDisposed Then m.Close()
+    End Sub
+
+    ' Runs one of the screen's own private routines or handlers.
+    Private Function Run(ByVal name As String, ParamArray args() As Object) As Object
+        Return GetType(frmS0011).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(F, args)
+    End Function
+
+    Private Function Open() As frmS0011
+        F.Show()
+        Application.DoEvents()
+        Return F
+    End Function
+
+    ' The sheet selector on the master page (no licence check): a mouse press on SSRibbon5_n.
+    Private Sub PickSheet(ByVal n As Integer)
+        Dim b = F.Controls.Find("SSRibbon5_" & n, True)(0)
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(b, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+    End Sub
+
+    ' A click on the button runs its joined handler, which the licence check (no WMI here) stops.
+    Private Sub Stopped(ByVal button As String)
+        Dim b = CType(F.Controls.Find(button, True)(0), Button)
+        Assert.Throws(Of NotImplementedException)(Sub() b.PerformClick())
+    End Sub
+
+    ' What the save button (SSCommand1_Click) runs after the check.
+    Private Function Save() As Integer
+        Save = CInt(Run("updSpread"))
+        If Save = 0 Then F.updData()
+    End Function
+
+    ' Fills the print headers and footers, which the save requires.
+    Private Sub Titles()
+        F.txtTitle_0.Text = "単票H" : F.txtTitle_1.Text = "単票F" : F.txtTitle_2.Text = "帳票H" : F.txtTitle_3.Text = "帳票F"
+    End Sub
+
+    Private Function Rows(ByVal table As String) As String
+        Dim rs = mCn1.Execute("SELECT コード, 名称, 使用フラグ FROM " & table & " ORDER BY コード")
+        Dim l As New List(Of String)
+        Do Until rs.EOF
+            l.Add(rs.Fields(0).Value & ":" & rs.Fields(1).Value & IIf(CBool(rs.Fields(2).Value), "+", "-"))
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        Return String.Join(",", l)
+    End Function
+
+    Private Function Sheet(ByVal s As FarPoint.Win.Spread.SheetView) As String
+        Dim l As New List(Of String)
+        For r = 0 To s.RowCount - 1
+            l.Add(s.Cells(r, 0).Text & ":" & s.Cells(r, 1).Text & IIf(CBool(s.Cells(r, 2).Value), "+", "-"))
+        Next
+        Return String.Join(",", l)
+    End Function
+
+    Private Sub Sql(ByVal text As String, ParamArray values() As Object)
+        Dim cmd As New ADODB.Command With {.ActiveConnection = mCn1, .CommandText = text}
+        For Each v In values
+            cmd.Parameters.Append(cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 50, v))
+        Next
+        cmd.Execute()
+    End Sub
+
+    ' Every dialog the screen opens from now on gets this done to it (as the user would) once shown.
+    Private Sub OnDialog(ByVal a As Action(Of Form))
+        dialogAction = a
+        tmrDialog = New Timer With {.Interval = 50}
+        tmrDialog.Start()
+    End Sub
+
+    Private Sub tmrDialog_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrDialog.Tick
+        For Each d As Form In Application.OpenForms.Cast(Of Form).ToList
+            If d.Modal AndAlso Not d.GetType.Name = "MessageBoxForm" Then tmrDialog.Stop() : dialogAction(d)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Open_shows_the_stored_settings_and_masters()
+        Start()
+        Sql("UPDATE 初期値 SET 単票ヘッダー = ?, ＲＳ２３２Ｃ = ?, 表示年産 = ? WHERE ID = 1", "検査成績", 4, 0)
+        Sql("INSERT INTO TM_品種 (コード, 名称, 使用フラグ) VALUES (?, ?, ?)", 7, "コシヒカリ", 0)
+        Open()
+        Assert.Equal("検査成績", F.txtTitle_0.Text)
+        Assert.Equal("4", F.txtRS232C.Text)
+        Assert.Equal("2", F.txtRS232CS.Text)
+        Assert.False(F.chkHyouji_7.Checked)
+        Assert.True(F.chkHyouji_8.Checked)
+        Assert.Equal("1:1等+,2:2等+,3:3等+,4:規格外+", Sheet(F.vaSpread1_0_Sheet1))
+        Assert.Equal("1:品種１+,7:コシヒカリ-", Sheet(F.vaSpread1_1_Sheet1))
+        Assert.Equal("1:項目４+", Sheet(F.vaSpread1_5_Sheet1))
+        Assert.Equal(DataDir, F.txtDirname.Text)
+        Assert.True(F.SSPanel3_0.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub Page_buttons_reach_the_licence_check_and_the_sheet_selector_switches_master_lists()
+        Start()
+        Open()
+        For Each n In {0, 1, 2, 3, 4, 6}
+            Stopped("SSRibbon4_" & n)
+        Next
+        Assert.False(F.SSPanel3_2.Visible)
+        F.SSPanel3_2.Visible = True     ' what SSRibbon4_2 shows after the check
+        PickSheet(3)
+        Assert.True(F.vaSpread1_3.Visible)
+        Assert.False(F.vaSpread1_0.Visible)
+        Assert.Equal(1, CInt(F.SSRibbon5_3.Tag))
+        Assert.Equal(0, CInt(F.SSRibbon5_0.Tag))
+        PickSheet(0)
+        Assert.True(F.vaSpread1_0.Visible)
+        Assert.False(F.vaSpread1_3.Visible)
+        ' the list buttons (add, delete, CSV, clear, tick all/none) likewise meet the check first
+        For n = 0 To 5
+            Stopped("SSRibbon6_" & n)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Save_writes_initial_values_and_masters_read_back_by_both_screens()
+        Start()
+        Open()
+        Stopped("SSCommand1_0")
+        Titles()
+        F.txtRS232C.Text = "3" : F.txtRS232CS.Text = "12"
+        F.chkHyouji_0.Checked = False
+        F.txtJkoumoku_3.Text = "産地"
+        F.optTsokudo_0.Checked = True
+        F.SSCheck1002.Checked = False
+        F.SSTextBox1300.Text = "食味"
+        For n = 0 To 5
+            PickSheet(n)
+            Run("spTmeisai" & (n + 1))
+            Dim s = CType(F.Controls.Find("vaSpread1_" & n, True)(0), FarPoint.Win.Spread.FpSpread).ActiveSheet
+            s.Cells(s.RowCount - 1, 0).Text = CStr(20 + n)
+            s.Cells(s.RowCount - 1, 1).Text = "新" & n
+        Next
+        Assert.Equal(0, Save())
+        Assert.Empty(Messages)
+        Assert.Equal("1:1等+,2:2等+,3:3等+,4:規格外+,20:新0-", Rows("TM_品位"))
+        Assert.Equal("1:品種１+,21:新1-", Rows("TM_品種"))
+        Assert.Equal("1:項目１+,22:新2-", Rows("TM_自由項目１"))
+        Assert.Equal("1:項目２+,23:新3-", Rows("TM_自由項目２"))
+        Assert.Equal("1:項目３+,24:新4-", Rows("TM_自由項目３"))
+        Assert.Equal("1:項目４+,25:新5-", Rows("TM_自由項目４"))
+        F.Close()
+        ' what the measurement screen reads on opening
+        Assert.Equal(0, getSyokiti())
+        Assert.Equal(0, getMaster())
+        Assert.Equal({3, 12}, {intRs, intRss})
+        Assert.False(blnhukeno)
+        Assert.Equal("単票H", strTanpyou1)
+        Assert.Equal("産地", strJkoumoku1)
+        Assert.Equal(&H1B, MasFlags_B)
+        Assert.Equal("食味", MasName_Syokumi)
+        Assert.Equal({4, 1}, {intCount, intCount2})
+        Assert.Equal("新5", MenuData6(1).strMeisyou)
+        Open()
+        Assert.Equal("12", F.txtRS232CS.Text)
+        Assert.Equal("帳票F", F.txtTitle_3.Text)
+        Assert.False(F.SSCheck1002.Checked)
+        Assert.Equal("1:品種１+,21:新1-", Sheet(F.vaSpread1_1_Sheet1))
+    End Sub
+
+    ' A folder button of the screen (no licence check): the folder dialog is answered with dir and OK.
+    Private Sub ChooseFolder(ByVal handler As String, ByVal dir As String)
+        OnDialog(Sub(d)
+                     Dim fbd = CType(d.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d), FolderBrowserDialog)
+                     fbd.SelectedPath = dir
+                     CType(GetType(FolderBrowserDialog).GetField("okButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fbd), Button).PerformClick()
+                 End Sub)
+        Run(handler, F, EventArgs.Empty)
+        tmrDialog.Dispose()
+    End Sub
+
+    ' Imports csv (written as Shift_JIS) through frmS0036 in CSV mode, as SSRibbon6_2 opens it after the check.
+    Private Sub ImportCsv(ByVal csv As String, Optional ByVal header As Boolean = False, Optional ByVal replace As Boolean = False)
+        Dim file = Path.Combine(DataDir, "codes.csv")
+        IO.File.WriteAllText(file, csv, Text.Encoding.GetEncoding("shift_jis"))
+        OnDialog(Sub(d)
+                     CType(d, frmS0036).Text1.Text = file
+                     CType(d, frmS0036).SSCheck1.Checked = header
+                     CType(d, frmS0036).SSCheck2.Checked = Not replace
+                     CType(d, frmS0036).SSCommand1.PerformClick()
+                 End Sub)
+        Dim lang = Environment.GetEnvironmentVariable("LC_ALL")
+        Environment.SetEnvironmentVariable("LC_ALL", "ja_JP.UTF-8")    ' a Japanese system: OEM code page 932
+        blnGetCSV = True
+        S001.My.MyProject.Forms.frmS0036.ShowDialog(F)
+        blnGetCSV = False
+        Environment.SetEnvironmentVariable("LC_ALL", lang)
+        tmrDialog.Dispose()
+        If blnGetCSVOK = True Then
+            getMaster()
+            Run("dspHyouji3")
+        End If
+        blnGetCSVOK = False
+    End Sub
+
+    <Fact>
+    Public Sub Master_lists_add_delete_and_import_csv_then_save()
+        Start()
+        Open()
+        PickSheet(0)
+        ImportCsv("5,特上" & vbCrLf & "6,等外" & vbCrLf)
+        Assert.Equal("1:1等+,2:2等+,3:3等+,4:規格外+,5:特上+,6:等外+", Rows("TM_品位"))
+        Assert.Equal("1:1等+,2:2等+,3:3等+,4:規格外+,5:特上+,6:等外+", Sheet(F.vaSpread1_0_Sheet1))
+        ImportCsv("7,二等" & vbCrLf & "07,三等" & vbCrLf)
+        Assert.Equal("2行目のコードデータが、9桁以内の整数ではありません。", Messages.Last)
+        Assert.Equal(6, F.vaSpread1_0_Sheet1.RowCount)
+        PickSheet(1)
+        Run("spTmeisai2")
+        F.vaSpread1_1_Sheet1.Cells(1, 0).Text = "2" : F.vaSpread1_1_Sheet1.Cells(1, 1).Text = "ひとめぼれ"
+        Run("spTmeisai2")
+        F.vaSpread1_1_Sheet1.Cells(2, 0).Text = "3" : F.vaSpread1_1_Sheet1.Cells(2, 1).Text = "あきたこまち"
+        F.vaSpread1_1_Sheet1.Cells(2, 2).Value = 1
+        F.vaSpread1_1_Sheet1.SetActiveCell(0, 0)
+        Run("spSmeisai2")
+        Assert.Equal("2:ひとめぼれ-,3:あきたこまち+", Sheet(F.vaSpread1_1_Sheet1))
+        PickSheet(2)
+        Run("spSmeisai3")       ' the only row: the list is left empty
+        Assert.Equal(0, F.vaSpread1_2_Sheet1.RowCount)
+        Titles()
+        Assert.Equal(0, Save())
+        Assert.Equal("2:ひとめぼれ-,3:あきたこまち+", Rows("TM_品種"))
+        Assert.Equal("", Rows("TM_自由項目１"))
+        Assert.Equal("1:1等+,2:2等+,3:3等+,4:規格外+,5:特上+,6:等外+", Rows("TM_品位"))
+    End Sub
+
+    ' Keys typed into a box, each through the control's own message handling (KeyPress joined).
+    Private Sub Type(ByVal box As Control, ByVal keys As String)
+        For Each c In keys
+            GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {Message.Create(box.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Save_refuses_blank_rows_bad_codes_a_port_out_of_range_and_repeated_codes()
+        Start()
+        Open()
+        Titles()
+        F.txtRS232CS.Text = ""
+        Type(F.txtRS232CS, "a0")
+        Assert.Equal("0", F.txtRS232CS.Text)
+        Run("spTmeisai1")
+        Assert.Equal(1, Save())
+        Assert.StartsWith("マスタに空白行が存在します。", Messages.Last)
+        F.vaSpread1_0_Sheet1.Cells(4, 0).Text = "2" : F.vaSpread1_0_Sheet1.Cells(4, 1).Text = "重複"
+        F.vaSpread1_5_Sheet1.Cells(0, 0).Text = "A1"
+        Assert.Equal(1, Save())
+        Assert.StartsWith("自由項目4のコードで、数値以外のデータが入力されています。", Messages.Last)
+        F.vaSpread1_5_Sheet1.Cells(0, 0).Text = "1"
+        Assert.Equal(1, Save())
+        Assert.Equal("入力値が誤っています。", Messages.Last)
+        ' leaving a port box keeps it within 1..999
+        GetType(Control).GetMethod("OnValidated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F.txtRS232CS, {EventArgs.Empty})
+        Assert.Equal("1", F.txtRS232CS.Text)
+        Assert.Equal(1, Save())
+        Assert.StartsWith("マスタに同じコードが存在します。", Messages.Last)
+        Assert.Equal(4, Messages.Count)
+        Assert.Equal("1:1等+,2:2等+,3:3等+,4:規格外+", Rows("TM_品位"))
+        Dim rs = mCn1.Execute("SELECT ＲＳ２３２ＣＳ, 帳票ヘッダー FROM 初期値")
+        Assert.Equal({"2", ""}, {CStr(rs.Fields(0).Value), CStr(rs.Fields(1).Value)})
+        rs.Close()
+    End Sub
+
+    ' 移動 (SSCommand1_5_Click) closes the databases, copies them and rewrites alvotec.ini only after the
+    ' licence check; here its own error path catches the check's failure and ends the program.
+    <Fact>
+    Public Sub Move_data_folder_takes_the_chosen_folder_and_is_stopped_by_the_licence()
+        Start()
+        Dim f = Open()
+        Dim dest = Path.Combine(DataDir, "moved")
+        Directory.CreateDirectory(dest)
+        ChooseFolder("cmdFsentaku_Click", dest)
+        Assert.Equal(dest, f.txtDirname.Text)
+        Dim ini = File.ReadAllText(Path.Combine(Application.StartupPath, "alvotec.ini"))
+        Run("SSCommand1_5_Click", f, EventArgs.Empty)
+        Assert.Equal({"保存先変更中にエラーが発生しました。"}, Messages)
+        Assert.True(f.IsDisposed)
+        Assert.Equal(ini, File.ReadAllText(Path.Combine(Application.StartupPath, "alvotec.ini")))
+        Assert.Empty(Directory.GetFiles(dest))
+        Assert.Equal(ADODB.ObjectStateEnum.adStateOpen, CType(mCn1.State, ADODB.ObjectStateEnum))
+    End Sub
+
+    <Fact>
+    Public Sub Switch_data_folder_takes_the_chosen_folder_and_is_stopped_by_the_licence()
+        Start()
+        Dim f = Open()
+        Dim other = Path.Combine(DataDir, "other")
+        MakeDatabases(other)
+        ChooseFolder("cmdFsentaku2_Click", other)
+        Assert.Equal(other, f.txtDirname2.Text)
+        Dim ini = File.ReadAllText(Path.Combine(Application.StartupPath, "alvotec.ini"))
+        Run("SSCommand1_5_2_Click", f, EventArgs.Empty)
+        Assert.Equal({"保存先変更中にエラーが発生しました。"}, Messages)
+        Assert.True(f.IsDisposed)
+        Assert.Equal(ini, File.ReadAllText(Path.Combine(Application.StartupPath, "alvotec.ini")))
+    End Sub
+
+    ' 戻る (SSRibbon4_5) enables and shows the menu after the check; here the check stops it.
+    <Fact>
+    Public Sub Return_button_is_stopped_by_the_licence()
+        Start()
+        Open()
+        Stopped("SSRibbon4_5")
+        Assert.True(F.Visible)
+        Assert.False(S001.My.MyProject.Forms.Form_Main.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub Csv_import_refuses_a_repeated_code_and_can_replace_the_list_skipping_a_header()
+        Start()
+        Open()
+        PickSheet(5)
+        ImportCsv("30,三十" & vbCrLf & "1,重複" & vbCrLf)
+        Assert.Equal("2行目のコードが重複しています。", Messages.Last)
+        Assert.Equal("1:項目４+", Rows("TM_自由項目４"))
+        ImportCsv("コード,名称" & vbCrLf & "12345678901234567890,長いコード" & vbCrLf & "2,二" & vbCrLf, True, True)
+        Assert.Equal("12345678901234567890:長いコード+,2:二+", Rows("TM_自由項目４"))
+        Assert.Equal("12345678901234567890:長いコード+,2:二+", Sheet(F.vaSpread1_5_Sheet1))
+    End Sub
+End Class
