@@ -399,9 +399,9 @@ Partial Public Class Form_Gazou
         '20140316標準ベースから追加 ++++++START
         '標準ベース，食味計ベースどちらも長辺に余白が入ってしまう
         '長辺の原点の補正を行う。
-        e.Graphics.PageUnit = GraphicsUnit.Millimeter
-        '20140316標準ベースから追加 ++++++END
         e.Graphics.TranslateTransform(-5, -5)   '用紙の原点を左上5mmに補正
+        '20140316標準ベースから追加 ++++++END
+        e.Graphics.PageUnit = GraphicsUnit.Millimeter
 
         '測定のモードを設定する
         Mode = Gamen

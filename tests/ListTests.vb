@@ -11,7 +11,7 @@ Public Class ListTests
 
     ' Registers a sample as 追加 does (insData*), then stores an analyser result for it as the
     ' measurement does (Class_Sokutei.Data_Save): counts Detail1..52 = n, plus detail grains.
-    Private Function AddRecord(ByVal code As String, ByVal n As Integer) As Long
+    Private Sub AddRecord(ByVal code As String, ByVal n As Integer)
         Dim no As Long
         Select Case cmdsw1
             Case 0 : F.frmS001.insDataW() : no = lngReccntW
@@ -53,10 +53,10 @@ Public Class ListTests
             Graphics.FromImage(b).Clear(Color.FromArgb(40 * n, 120, 60))
             F.Form_Sokutei.PicResult.Image = b
             For k = 1 To 5 : s.Gazou_Save_Jpeg(F.Form_Sokutei, k) : Next
+            s.m_bSokuteiGazou1 = True : s.m_bSokuteiGazou2 = True : s.m_bSokuteiGazou3 = True : s.m_bSokuteiGazou4 = True
             s.Gazou_DB_Save({0, 1, 0, 0})
         End If
-        Return no
-    End Function
+    End Sub
 
     ' Calls a member of the program as its handler does, private ones included.
     Private Shared Function Run(ByVal o As Object, ByVal name As String, ParamArray args As Object()) As Object
@@ -122,11 +122,6 @@ Public Class ListTests
         If Failure IsNot Nothing Then Throw New Exception("search dialog", Failure)
     End Sub
 
-    Private Shared Sub Shot(ByVal name As String)
-        For i = 1 To 20 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
-        Process.Start("import", "-window root /tmp/job14_" & name & ".png").WaitForExit()
-    End Sub
-
     ' A left click on a cell of a grid, as the user gives it.
     Private Shared Sub ClickCell(ByVal sp As FarPoint.Win.Spread.FpSpread, ByVal r As Integer, ByVal c As Integer)
         Application.DoEvents()
@@ -147,7 +142,8 @@ Public Class ListTests
         Return fi.GetValue(o)
     End Function
 
-    ' Shows the print preview, prints from it through the print dialog, and returns the text of the PDF.
+    ' Shows the print preview, prints from it through the print dialog, turns the PDF into PNG pages
+    ' and returns its text.
     Private Function PrintThroughPreview(ByVal print As Action) As String
         Dim since = Date.Now, pages = ""
         WhenShown(Function(x) TypeOf x Is frmS0021, Sub(x)
@@ -163,11 +159,12 @@ Public Class ListTests
             Dim pdf = If(Directory.Exists(dir), New DirectoryInfo(dir).GetFiles("*.pdf").FirstOrDefault(Function(x) x.LastWriteTime >= since.AddSeconds(-1)), Nothing)
             If pdf IsNot Nothing AndAlso pdf.Length > 0 Then
                 Threading.Thread.Sleep(500)
-                Process.Start("pdftoppm", "-png -r 50 """ & pdf.FullName & """ /tmp/job14_p" & cmdsw1 & Now.ToString("mmssfff")).WaitForExit()
+                Process.Start("pdftoppm", "-png -r 50 """ & pdf.FullName & """ " & Path.Combine(DataDir, "page")).WaitForExit()
                 Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
                 Dim text = p.StandardOutput.ReadToEnd()
                 p.WaitForExit()
                 pdf.Delete()
+                Assert.True(File.Exists(Path.Combine(DataDir, "page-1.png")))
                 Return text
             End If
             Threading.Thread.Sleep(100)
@@ -354,7 +351,6 @@ Public Class ListTests
         F.frmS0034.ShowDialog(F.frmS0014)
         If Failure IsNot Nothing Then Throw New Exception("in a dialog", Failure)
         Assert.Equal(3, texts.Count)
-        File.WriteAllText("/tmp/job14_print" & rice & ".txt", String.Join(vbLf & "=====" & vbLf, texts))
         Dim t = texts.Select(Function(x) x.Replace(" ", "")).ToList
         Assert.Contains("受付ｺｰﾄﾞ000000000102", t(0)) ' a sheet per sample, with its taste result
         Assert.Contains("食味計52", t(0))
@@ -481,5 +477,122 @@ Public Class ListTests
         Assert.Equal({"2 25.0 75.0", "50.0 50.0", "0.0 66.7 33.3"}, yields.Take(3)) ' 製品歩留: under / (middle) / on top
         Assert.Contains("2段選別", yields(3))
         Assert.Matches("製品歩留 +100 +0.0 +66.7 +33.3", yields(3))
+    End Sub
+
+    <Theory>
+    <InlineData(0), InlineData(3)>
+    Public Sub Move_dialog_sizes_the_ticked_records_and_refuses_no_or_the_open_folder(ByVal rice As Integer)
+        Setup(rice)
+        OpenList()
+        ClickCell(F.frmS0014.vaSpread1, 1, 0)
+        F.frmS0014.sentakuData() ' the list's move button, after the licence check
+        Dim sizes As New List(Of String)
+        WhenShown(F.frmS0036, Sub()
+                                  Dim m = F.frmS0036
+                                  sizes.Add(m.Controls.Find("Label1", True)(0).Text)
+                                  m.SSCheck3.Checked = False ' without the detail and image files
+                                  sizes.Add(m.Controls.Find("Label1", True)(0).Text)
+                                  m.SSCommand1.PerformClick()
+                                  DataFolder = filePath5 ' the folder its folder button (SSRibbon2) returns
+                                  m.SSCommand1.PerformClick()
+                                  DataFolder = "Cancel" ' its cancel button, after the licence check
+                                  m.Close()
+                              End Sub)
+        F.frmS0036.ShowDialog(F.frmS0014)
+        If Failure IsNot Nothing Then Throw New Exception("in a dialog", Failure)
+        Dim db = New FileInfo(Path.Combine(DataDir, "WBJO".Substring(rice, 1) & "Data.mdb")).Length
+        Dim files = If(rice = 3, 0, Directory.GetFiles(GetDatailPath(SOFTNO, 2)).Sum(Function(x) New FileInfo(x).Length))
+        Assert.Equal({CStr((db + files) \ 1000) & "KByte", CStr(db \ 1000) & "KByte"}, sizes)
+        Assert.Equal({"フォルダが選択されていません。", "すでに開かれているファイルなので選択できません。"}, Messages)
+        Assert.Equal(2, Count("Main"))
+    End Sub
+
+    <Theory>
+    <InlineData(0), InlineData(3)>
+    Public Sub Layout_columns_shown_order_and_widths_are_saved_to_TDx_検索(ByVal rice As Integer)
+        Setup(rice)
+        OpenList()
+        With F.frmS0014
+            .SSRibbon4_1.PerformClick()
+            For Each item In {"受付コード", "サンプルNo"} ' shown columns, from list 1 to list 2
+                .vaSpread2_0_Sheet1.ActiveRowIndex = Enumerable.Range(0, .vaSpread2_0_Sheet1.RowCount).First(Function(r) .vaSpread2_0_Sheet1.Cells(r, 0).Text = item)
+                .SSCommand1_0.PerformClick()
+            Next
+            .vaSpread2_1_Sheet1.ActiveRowIndex = 1
+            .SSCommand2_0.PerformClick() ' サンプルNo up, before 受付コード
+            Dim rs = Cn.Execute("SELECT 項目1, 項目2, 項目3 FROM " & Pre(rice) & "_検索 WHERE ID = 3")
+            Assert.Equal({"サンプルNo", "受付コード", ""}, {rs.Fields(0).Value, rs.Fields(1).Value, rs.Fields(2).Value})
+            Dim sheet = .vaSpread1_Sheet1, shown = Enumerable.Range(1, sheet.ColumnCount - 1).Where(Function(c) sheet.Columns(c).Visible).Select(Function(c) sheet.ColumnHeader.Cells(0, c).Text)
+            Assert.Equal({"サンプルNo", "受付コード"}, shown)
+            .SSRibbon4_0.PerformClick()
+            Application.DoEvents()
+            Dim g = CType(GetType(FarPoint.Win.Spread.FpSpread).GetField("_grid", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(.vaSpread1), DataGridView)
+            g.Columns(2).Width = 133 ' the user widens 受付コード
+            Assert.Equal(133, CInt(Cn.Execute("SELECT 幅2 FROM " & Pre(rice) & "_検索 WHERE ID = 3").Fields(0).Value))
+        End With
+    End Sub
+
+    <Theory>
+    <InlineData(0), InlineData(1), InlineData(2), InlineData(3)>
+    Public Sub Return_shows_the_current_record_on_the_measurement_screen(ByVal rice As Integer)
+        Setup(rice)
+        OpenList()
+        ClickCell(F.frmS0014.vaSpread1, 1, 2)
+        Dim current = Cell(1, "サンプルNo")
+        ' the list's close button, after the licence check
+        Dim x = "WBJO".Substring(rice, 1), m = GetType(frmS001).Assembly.GetType("S001.modS001")
+        Dim rs As ADODB.Recordset = {mRs2, mRs4, mRs104, mRs204}(rice)
+        Dim k1 = m.GetField("svKey" & (2 * rice + 1)), k2 = m.GetField("svKey" & (2 * rice + 2)), w2 = k2.GetValue(Nothing)
+        If rs.State <> 0 Then rs.Close()
+        Assert.Equal(0, CInt(m.GetMethod("getMeisai" & x).Invoke(Nothing, Nothing)))
+        Do Until rs.EOF OrElse rs.Fields(Pre(rice) & "_Main.サンプルNo").Value = w2
+            rs.MoveNext()
+        Loop
+        k1.SetValue(Nothing, CLng(rs.Fields(Pre(rice) & "_Main.ソフトNo").Value))
+        k2.SetValue(Nothing, CLng(rs.Fields(Pre(rice) & "_Main.サンプルNo").Value))
+        CallByName(F.frmS001, "dspMeisai" & x, CallType.Method)
+        If rice < 3 AndAlso CInt(m.GetMethod("getGraph" & x).Invoke(Nothing, Nothing)) = 0 Then CallByName(F.frmS001, "dspGraph" & x, CallType.Method)
+        F.frmS001.dspMaster()
+        F.frmS001.Show()
+        F.frmS0015.Close()
+        F.frmS0015.Dispose()
+        F.frmS0014.Close()
+        Assert.True(F.frmS001.Visible)
+        Assert.Equal(current, F.frmS001.txtSampleno.Text)
+        Assert.Equal("10" & current, F.frmS001.txtUketukecd.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Search_refuses_empty_long_or_wrong_entries_and_too_many_conditions_and_keeps_a_search_finding_nothing()
+        Setup(0)
+        Dim codes As New List(Of Integer)
+        OpenList(Sub()
+                     Dim d = F.frmS0015
+                     d.SSCheck1_3.Checked = True
+                     For Each v In {"", "1234567890123", "1x", "500"}
+                         d.imText1_F3.Text = v
+                         d.imText1_T3.Text = "600"
+                         codes.Add(CInt(Run(d, "chkNyuryoku")))
+                     Next
+                     d.SSCheck1_1000.Checked = True
+                     d.SSPanel1_2.Controls("imText1_F1000").Text = "2001"
+                     d.SSPanel1_2.Controls("imText1_T1000").Text = "0"
+                     codes.Add(CInt(Run(d, "chkNyuryoku")))
+                     Dim ticks As New List(Of CheckBox) ' 35 detailed conditions and 受付コード, サンプルNo, 1, 2, then 8: 40
+                     For Each n In Enumerable.Range(1000, 126).Concat({0, 1, 2, 8})
+                         Dim p = If(n < 1000, d.SSPanel1_0, d.SSPanel1_2), t = p.Controls("imText1_T" & n)
+                         If t Is Nothing OrElse (n >= 1000 AndAlso Not TypeOf t Is GrapeCity.Win.Editors.GcNumber) Then Continue For
+                         p.Controls("imText1_F" & n).Text = "1"
+                         t.Text = "2"
+                         ticks.Add(CType(p.Controls("SSCheck1_" & n), CheckBox))
+                         ticks.Last.Checked = True
+                         If n = 2 Then codes.Add(CInt(Run(d, "chkNyuryoku")))
+                     Next
+                     codes.Add(CInt(Run(d, "chkNyuryoku")))
+                     ticks.ForEach(Sub(c) c.Checked = False)
+                 End Sub)
+        Assert.Equal({3, 5, 7, 0, 5, 0, 9}, codes)
+        Assert.Equal(0, F.frmS0014.vaSpread1_Sheet1.RowCount)
+        Assert.Equal(500, CInt(Cn.Execute("SELECT 前受付コード FROM TDW_絞り込み WHERE 受付コード <> 0").Fields(0).Value))
     End Sub
 End Class

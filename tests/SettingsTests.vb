@@ -3,7 +3,9 @@ Imports System.Reflection
 Imports Xunit
 
 ' The settings screen frmS0011 (jobs 36-42). Its buttons call Check_USBKEY first, which throws here
-' (no WMI); the tests begin behind it with what each handler runs after the check.
+' (no WMI); the tests begin behind it with what each handler runs after the check. Page switching,
+' clear, tick all/none, folder move and switch and return do their work inline after the check, so
+' here they are seen to reach it.
 Public Class SettingsTests
     Implements IDisposable
     Private WithEvents tmrDialog As Timer
@@ -82,7 +84,7 @@ Public Class SettingsTests
         cmd.Execute()
     End Sub
 
-    ' Every dialog the screen opens from now on gets this done to it (as the user would) once shown.
+    ' The next dialog the screen opens gets this done to it (as the user would) once shown.
     Private Sub OnDialog(ByVal a As Action(Of Form))
         dialogAction = a
         tmrDialog = New Timer With {.Interval = 50}

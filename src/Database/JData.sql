@@ -421,6 +421,7 @@ VALUES (2,
   '機体番号',80,43,
   'メモ',80,44,
   'ソフトNo',80,45);
+INSERT INTO TDJ_検索 (ID) VALUES (3);
 CREATE TABLE TDJ_絞り込み (
   ID LONG PRIMARY KEY,
   更新日付 DATETIME,

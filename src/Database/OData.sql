@@ -178,6 +178,7 @@ VALUES (2,
   'D/W/A',80,22,
   'メモ',80,23,
   'ソフトNo',80,24);
+INSERT INTO TDO_検索 (ID) VALUES (3);
 CREATE TABLE TDO_絞り込み (
   ID LONG PRIMARY KEY,
   更新日付 DATETIME,

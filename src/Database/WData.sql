@@ -411,6 +411,7 @@ VALUES (2,
   '機体番号',80,41,
   'メモ',80,42,
   'ソフトNo',80,43);
+INSERT INTO TDW_検索 (ID) VALUES (3);
 CREATE TABLE TDW_絞り込み (
   ID LONG PRIMARY KEY,
   更新日付 DATETIME,
