@@ -285,6 +285,17 @@ Namespace FarPoint.Win.Spread
             Apply(e.CellStyle, back, fore, f, h, v, number)
         End Sub
 
+        ''' <summary>Mono's grid draws no text whose font line is taller than the cell (14.25pt in 24px rows): such text is drawn here, centred.</summary>
+        Private Sub grid_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles grid.CellPainting
+            Dim text = TryCast(e.FormattedValue, String), a = CInt(e.CellStyle.Alignment)
+            If String.IsNullOrEmpty(text) OrElse e.CellStyle.Font.Height <= e.CellBounds.Height - 2 OrElse grid.IsCurrentCellInEditMode AndAlso grid.CurrentCellAddress = New Point(e.ColumnIndex, e.RowIndex) Then Return
+            e.Paint(e.ClipBounds, e.PaintParts And Not DataGridViewPaintParts.ContentForeground)
+            Dim flags = TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis Or TextFormatFlags.NoPrefix Or If((a And &H222) <> 0, TextFormatFlags.HorizontalCenter, If((a And &H444) <> 0, TextFormatFlags.Right, TextFormatFlags.Left))
+            Dim fore = If((e.State And DataGridViewElementStates.Selected) <> 0 AndAlso e.RowIndex >= 0, e.CellStyle.SelectionForeColor, e.CellStyle.ForeColor)
+            TextRenderer.DrawText(e.Graphics, text, e.CellStyle.Font, New Rectangle(e.CellBounds.X, e.CellBounds.Y, e.CellBounds.Width - 2, e.CellBounds.Height - 1), fore, flags)
+            e.Handled = True
+        End Sub
+
         ''' <summary>Cells are typed into unless the sheet or the cell's type says otherwise; check boxes are ticked by clicking.</summary>
         Private Sub grid_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles grid.CellBeginEdit
             Dim t = ActiveSheet.GetCellType(e.RowIndex, e.ColumnIndex)
