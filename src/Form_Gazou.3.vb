@@ -30,7 +30,7 @@ Partial Public Class Form_Gazou
             .DrawString(frmS001.txtSampleno.Text, fontSet, Brushes.Black, 46, 22, Align)
             'ソフトNo
             .DrawString("ソフトNo", fontSet, Brushes.Black, 14, 27, Align)
-            .DrawString(svKey3, fontSet, Brushes.Black, 46, 27, Align)
+            .DrawString(frmS001.lblSoftNo.Text, fontSet, Brushes.Black, 46, 27, Align)
 
             '受付No
             If blnhukeno Or blnhukeno_S Then

@@ -431,9 +431,7 @@ Partial Public Class frmS001
             If intRsw6 = 0 Then
                 For bytCount = 0 To UBound(MenuData6)
                     If Not strJiyuucode24 = "" Then
-                        ' Integer.Parse throws on non-numeric text. The catch then shows the
-                        ' message, and no UPDATE is run.
-                        If Integer.Parse(strJiyuucode24) = MenuData6(bytCount).lngCode And MenuData6(bytCount).blnsiyou = True Then
+                        If strJiyuucode24 = MenuData6(bytCount).lngCode And MenuData6(bytCount).blnsiyou = True Then
                             cmbKoumoku4_0.SelectedIndex = bytCount
                             Exit For
                         End If

@@ -89,13 +89,11 @@ Partial Public Class frmS001
 
             If intRsw6 = 0 Then
                 For intIdx = 0 To UBound(MenuData6)
-                    ' strJiyuucode24 must be digits. Integer.Parse throws on other text, which
-                    ' ends in the Catch, so no UPDATE is run at all.
                     If strJiyuucode24 <> "" Then
                         ' Only entries with blnsiyou True can be chosen. SelectedIndex takes the
                         ' MenuData6 index, so the combo items must be in the same order as
                         ' MenuData6.
-                        If Integer.Parse(strJiyuucode24) = MenuData6(intIdx).lngCode And MenuData6(intIdx).blnsiyou = True Then
+                        If strJiyuucode24 = MenuData6(intIdx).lngCode And MenuData6(intIdx).blnsiyou = True Then
                             cmbKoumoku4_0.SelectedIndex = intIdx
                             Exit For
                         End If
@@ -301,9 +299,7 @@ Partial Public Class frmS001
             If intRsw6 = 0 Then
                 For intIdx = 0 To UBound(MenuData6)
                     If strJiyuucode24 <> "" Then
-                        ' As in updDataB, a code that is not numeric throws here, and the whole
-                        ' TDJ_Main update is skipped.
-                        If Integer.Parse(strJiyuucode24) = MenuData6(intIdx).lngCode And MenuData6(intIdx).blnsiyou = True Then
+                        If strJiyuucode24 = MenuData6(intIdx).lngCode And MenuData6(intIdx).blnsiyou = True Then
                             cmbKoumoku4_0.SelectedIndex = intIdx
                             Exit For
                         End If
@@ -499,9 +495,7 @@ Partial Public Class frmS001
             If intRsw6 = 0 Then
                 For intIdx = 0 To UBound(MenuData6)
                     If strJiyuucode24 <> "" Then
-                        ' A code that is not numeric throws here, and the whole TDO_Main update is
-                        ' skipped.
-                        If Integer.Parse(strJiyuucode24) = MenuData6(intIdx).lngCode And MenuData6(intIdx).blnsiyou = True Then
+                        If strJiyuucode24 = MenuData6(intIdx).lngCode And MenuData6(intIdx).blnsiyou = True Then
                             cmbKoumoku4_0.SelectedIndex = intIdx
                             Exit For
                         End If

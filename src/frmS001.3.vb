@@ -302,7 +302,7 @@ Partial Public Class frmS001
                             .nSoftNo = svKey5
                             .nSampleNo = svKey6
                             .nGazouMax = CInt(txtJDbunrui(19))
-                            .nRiceMode = 0
+                            .nRiceMode = 2
                     End Select
 
                     ' And does not short-circuit, so fnc_GazouChk always runs and bGazou is read

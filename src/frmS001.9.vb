@@ -293,8 +293,8 @@ Partial Public Class frmS001
 
 								mRs204.MoveNext()
 
-								svKey3 = mRs204.Fields("TDB_Main.ソフトNo").Value()
-								svKey4 = mRs204.Fields("TDB_Main.サンプルNo").Value()
+								svKey7 = mRs204.Fields("TDO_Main.ソフトNo").Value()
+								svKey8 = mRs204.Fields("TDO_Main.サンプルNo").Value()
 							Next
 						End If
 
