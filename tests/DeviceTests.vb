@@ -74,12 +74,6 @@ Public Class DeviceTests
     Private Shared Function G(ByVal name As String) As Object
         Return GetType(modS001).GetField(name).GetValue(Nothing)
     End Function
-    Private Shared Function Run(ByVal o As Object, ByVal name As String, ParamArray args As Object()) As Object
-        Return o.GetType.GetMethod(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(o, args)
-    End Function
-    Private Shared Sub SetF(ByVal o As Object, ByVal name As String, ByVal v As Object)
-        o.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(o, v)
-    End Sub
     Private Shared Function Q(ByVal sql As String, Optional ByVal cn As ADODB.Connection = Nothing) As String
         Dim rs = If(cn, {mCn2, mCn4, mCn6, mCn8}(cmdsw1)).Execute(sql.Replace("TDx", "TD" & Xs(cmdsw1)))
         Dim l As New List(Of String)
@@ -125,7 +119,7 @@ Public Class DeviceTests
         Dim s = F.frmS001, k = 2 * cmdsw1 + 1
         Class_LAN.Communication_CheckExistLAN()
         Run(s, "fncLockUnlock", False, 1S)
-        SetF(s, "blnKsokutei", True)
+        SetField(s, "blnKsokutei", True)
         Gamen = "測定"
         Assert.False(CBool(Run(s, "CheckRecordNull")))
         Assert.True(Save())
@@ -146,18 +140,6 @@ Public Class DeviceTests
         If act IsNot Nothing Then act(fm)
         Wait(Function() fm.IsDisposed)
         Assert.True(s.SSRibbon1_1.Enabled)
-    End Sub
-
-    ' Runs act on the form shown next that match picks (inside its ShowDialog).
-    Private Shared Sub WhenShown(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               Dim fm = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso match(x))
-                               If fm Is Nothing Then Exit Sub
-                               t.Stop()
-                               act(fm)
-                           End Sub
-        t.Start()
     End Sub
 
     ' What a grain measurement saved for sample no: counts, receipt, length mean; the detail rows (count,
@@ -269,7 +251,7 @@ Public Class DeviceTests
     Private Sub Syokumi()
         Dim s = F.frmS001
         Run(s, "fncLockUnlock", False, 2S)
-        SetF(s, "blnSsokutei", True)
+        SetField(s, "blnSsokutei", True)
         Gamen = "測定"
         Assert.False(CBool(Run(s, "CheckRecordNull")))
         Assert.True(Save())

@@ -58,11 +58,6 @@ Public Class ListTests
         End If
     End Sub
 
-    ' Calls a member of the program as its handler does, private ones included.
-    Private Shared Function Run(ByVal o As Object, ByVal name As String, ParamArray args As Object()) As Object
-        Return o.GetType.GetMethod(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(o, args)
-    End Function
-
     ' Runs act once the form f is shown (inside its ShowDialog); any failure is thrown afterwards.
     Private Shared Sub WhenShown(ByVal f As Form, ByVal act As Action)
         WhenShown(Function(x) x Is f, Sub(x) act())

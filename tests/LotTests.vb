@@ -76,10 +76,10 @@ Public Class LotTests
         Dim since = Date.Now
         ' what GcShapeButton1_Click does after its Check_USBKEY
         f.pdc1.PrinterSettings = New PrinterSettings
-        CallPrivate(f, "fncGetHeader")
-        SetPrivate(f, "intMaxGyou", f.FpSpread1_Sheet1.RowCount)
-        SetPrivate(f, "intMaxPage", 1)
-        CallPrivate(f, "fncInsatuSyori")
+        Run(f, "fncGetHeader")
+        SetField(f, "intMaxGyou", f.FpSpread1_Sheet1.RowCount)
+        SetField(f, "intMaxPage", 1)
+        Run(f, "fncInsatuSyori")
         Assert.Equal("/ 1", pages)
         Dim text = PrintedText(since, "ロット集計表")
         Assert.Matches("ロット集計表[\s\S]*1/1ページ", text)
@@ -103,7 +103,7 @@ Public Class LotTests
         Dim since = Date.Now
         ' what btnKakutei_Click does after its Check_USBKEY
         l.pdc1.PrinterSettings = New PrinterSettings
-        CallPrivate(l, "fncInsatuSyori")
+        Run(l, "fncInsatuSyori")
         Dim text = PrintedText(since, "米品質表示")
         Assert.Equal(4, Regex.Matches(text, "00000000202-12345").Count)
         Assert.Contains("2等", text)
@@ -129,26 +129,6 @@ Public Class LotTests
         Next
         rs.Update()
         rs.Close()
-    End Sub
-
-    Private Sub CallPrivate(ByVal o As Object, ByVal name As String)
-        o.GetType.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, Nothing)
-    End Sub
-
-    Private Sub SetPrivate(ByVal o As Object, ByVal name As String, ByVal value As Object)
-        o.GetType.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(o, value)
-    End Sub
-
-    ' Once a form that match picks is shown (the program then waits in its modal dialog), act on it.
-    Private Sub WhenShown(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso match(x))
-                               If f Is Nothing Then Return
-                               t.Dispose()
-                               act(f)
-                           End Sub
-        t.Start()
     End Sub
 
     Private Function IsPrintDialog(ByVal f As Form) As Boolean

@@ -19,11 +19,6 @@ Public Class MaintenanceTests
         Return f
     End Function
 
-    ' Runs one of the screen's own private routines or handlers; ByRef arguments come back in args.
-    Private Shared Function Run(ByVal f As frmS0032, ByVal name As String, ParamArray args() As Object) As Object
-        Return GetType(frmS0032).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, args)
-    End Function
-
     ' Clicks a folder button; the folder dialog it opens is answered with path and OK, as a user would.
     Private Sub ChooseFolder(ByVal f As frmS0032, ByVal handler As String, ByVal path As String)
         folderAnswer = path

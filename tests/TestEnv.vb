@@ -63,4 +63,24 @@ Friend Module TestEnv
             End If
         Next
     End Sub
+    ' Calls a member of the program as its handler does, private ones included.
+    Public Function Run(ByVal o As Object, ByVal name As String, ParamArray args As Object()) As Object
+        Return o.GetType.GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).Invoke(o, args)
+    End Function
+
+    Public Sub SetField(ByVal o As Object, ByVal name As String, ByVal v As Object)
+        o.GetType.GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(o, v)
+    End Sub
+
+    ' Runs act on the form shown next that match picks (inside its ShowDialog).
+    Public Sub WhenShown(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso match(x))
+                               If f Is Nothing Then Exit Sub
+                               t.Dispose()
+                               act(f)
+                           End Sub
+        t.Start()
+    End Sub
 End Module
