@@ -3,8 +3,9 @@
 # and makes it the default. Each job is written as a PDF to ~/PDF of the user who printed (Out in
 # /etc/cups/cups-pdf.conf). Safe to run again.
 #   stubs/printer.sh [PROGRAM_DIR]
-# With the folder of S001.exe, also writes PROGRAM_DIR/mono.config: Mono's own config with GdipDrawString taken from
-# PROGRAM_DIR/libgdiptext.so (stubs/native/gdiptext.c), so that text on the print pages lands where it is drawn.
+# With the folder of S001.exe, also writes PROGRAM_DIR/mono.config: Mono's own config with GdipDrawString and
+# GdipDrawImageRectRect taken from PROGRAM_DIR/libgdiptext.so (stubs/native/gdiptext.c), so that text and images on
+# the print pages land where they are drawn.
 # S001 then runs with MONO_CONFIG=PROGRAM_DIR/mono.config.
 set -e
 pgrep -x cupsd >/dev/null || cupsd
@@ -20,5 +21,5 @@ lpoptions -d PDF >/dev/null
 dir=$(cd "$1" && pwd)
 # Mono puts the later entries of its config first: this one has to precede the library's own line for gdiplus.
 sed "/<dllmap dll=\"gdiplus\"/i\\
-	<dllmap dll=\"gdiplus\"><dllentry dll=\"$dir/libgdiptext.so\" name=\"GdipDrawString\" target=\"GdipDrawString\"/></dllmap>" \
+	<dllmap dll=\"gdiplus\"><dllentry dll=\"$dir/libgdiptext.so\" name=\"GdipDrawString\" target=\"GdipDrawString\"/><dllentry dll=\"$dir/libgdiptext.so\" name=\"GdipDrawImageRectRect\" target=\"GdipDrawImageRectRect\"/></dllmap>" \
     /etc/mono/config >"$dir/mono.config"

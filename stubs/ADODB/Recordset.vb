@@ -1,5 +1,6 @@
 ' Stands in for ADODB.Recordset, Fields and Field: the rows are read into memory, so every cursor
 ' type scrolls and counts exactly; edits and new rows are written back to the one table read.
+' Keyset and dynamic cursors read a row again when moved onto, as Jet shows others' edits there.
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 
@@ -15,6 +16,7 @@ Namespace ADODB
         Private pos As Integer
         Private table As String       ' the table written back to; Nothing when read-only
         Private head As String        ' SELECT ... FROM table, to read a row again by rowid
+        Private again As String       ' SELECT ... WHERE first table's rowid=?, for keyset cursors; else Nothing
         Private edit As Object()      ' pending values of the current or new row
         Private adding As Boolean
 
@@ -67,6 +69,7 @@ Namespace ADODB
             If Options = CommandTypeEnum.adCmdTable Then sql = "SELECT * FROM " & sql
             sql = c.Translate(sql)
             Dim tbl As String = Nothing
+            again = Nothing
             If LockType = LockTypeEnum.adLockOptimistic OrElse LockType = LockTypeEnum.adLockPessimistic Then
                 Dim m As Match = Regex.Match(sql, "^\s*SELECT\s+(?!DISTINCT\b)(.+?)\s+FROM\s+([^\s,();]+)((?:\s+(?:WHERE|ORDER)\b.*)?)\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
                 If m.Success Then
@@ -75,10 +78,27 @@ Namespace ADODB
                     sql = "SELECT " & tbl & ".rowid, " & m.Groups(1).Value & " FROM " & tbl & m.Groups(3).Value
                 End If
             End If
-            Load(c, sql, Nothing, tbl)
+            Dim key As String = tbl
+            If CursorType = CursorTypeEnum.adOpenKeyset OrElse CursorType = CursorTypeEnum.adOpenDynamic Then
+                If tbl IsNot Nothing Then
+                    again = head & " WHERE " & tbl & ".rowid=?"
+                Else
+                    ' Tables joined in the WHERE clause: rows are keyed by the first table's rowid.
+                    Dim m As Match = Regex.Match(sql, "^\s*SELECT\s+(?!DISTINCT\b)([^()]+?)\s+FROM\s+([^\s,();]+)((?:\s*,\s*[^\s,();]+)*)(?:\s+WHERE\s+([^()]+?))?(\s+ORDER\s+BY\s+[^()]+)?\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+                    If m.Success AndAlso Not Regex.IsMatch(sql, "\b(GROUP|HAVING|UNION)\b", RegexOptions.IgnoreCase) Then
+                        key = m.Groups(2).Value
+                        Dim from As String = " FROM " & key & m.Groups(3).Value
+                        Dim where As String = If(m.Groups(4).Success, " AND (" & m.Groups(4).Value & ")", "")
+                        again = "SELECT " & m.Groups(1).Value & from & " WHERE " & key & ".rowid=?" & where
+                        sql = "SELECT " & key & ".rowid, " & m.Groups(1).Value & from & If(m.Groups(4).Success, " WHERE " & m.Groups(4).Value, "") & m.Groups(5).Value
+                    End If
+                End If
+            End If
+            Load(c, sql, Nothing, key)
+            table = tbl
         End Sub
 
-        ' Reads the result of sql; with a table, its first column is the rowid of each row.
+        ' Reads the result of sql; with a key table, its first column is the rowid of each row.
         Friend Sub Load(ByVal c As Connection, ByVal sql As String, ByVal args As IEnumerable(Of Object), ByVal tbl As String)
             Using r As SqliteDataReader = c.Run(sql, args)
                 If r.FieldCount = 0 Then Return
@@ -103,7 +123,7 @@ Namespace ADODB
                 flds = New Fields(list)
                 rows = New List(Of Object())
                 rowids = New List(Of Long)
-                table = tbl
+                table = Nothing
                 While r.Read()
                     rows.Add(ReadRow(r, first))
                     If tbl IsNot Nothing Then rowids.Add(r.GetInt64(0))
@@ -167,6 +187,10 @@ Namespace ADODB
             If needRows AndAlso rows.Count = 0 Then NoRecord()
             If edit IsNot Nothing Then Update()
             pos = Math.Max(-1, Math.Min(p, rows.Count))
+            If again Is Nothing OrElse pos < 0 OrElse pos >= rows.Count Then Return
+            Using r = cn.Run(again, {CObj(rowids(pos))})
+                If r.Read() Then rows(pos) = ReadRow(r, 0)
+            End Using
         End Sub
 
         Public Sub AddNew()
