@@ -313,6 +313,7 @@ Public Class DeviceTests
                                           d.SSRibbon_Close.PerformClick()
                                       End Sub)
         d.ShowDialog(F.frmS001)
+        CheckDialogs()
         d.Close()
         d.Dispose()
         Dim cmds = Log("grain", "stopped").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Where(Function(l) l.Contains("DISCHARGE"))
@@ -330,6 +331,7 @@ Public Class DeviceTests
                                                            fi.SSRibbon_Close.PerformClick()
                                                        End Sub)
         Ctl("optSokutei2").PerformClick()
+        CheckDialogs()
         Return text
     End Function
 

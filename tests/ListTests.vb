@@ -58,29 +58,6 @@ Public Class ListTests
         End If
     End Sub
 
-    ' Runs act once the form f is shown (inside its ShowDialog); any failure is thrown afterwards.
-    Private Shared Sub WhenShown(ByVal f As Form, ByVal act As Action)
-        WhenShown(Function(x) x Is f, Sub(x) act())
-    End Sub
-
-    Private Shared Sub WhenShown(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
-        Dim t As New Timer With {.Interval = 50}
-        Timers.Add(t)
-        AddHandler t.Tick, Sub()
-                               Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso match(x))
-                               If f Is Nothing Then Exit Sub
-                               t.Dispose()
-                               Try
-                                   act(f)
-                               Catch ex As Exception
-                                   Failure = If(Failure, ex)
-                                   f.Close()
-                               End Try
-                           End Sub
-        t.Start()
-    End Sub
-    Private Shared Failure As Exception, Timers As New List(Of Timer)
-
     ' What frmS0015's search button does after the licence check; returns chkNyuryoku's refusal.
     Private Function Search() As Integer
         Dim d = F.frmS0015, x = "WBJO".Substring(cmdsw1, 1)
@@ -107,14 +84,13 @@ Public Class ListTests
 
     ' The measurement screen's list button: the list opens, its search dialog runs cond then searches.
     Private Sub OpenList(Optional ByVal cond As Action = Nothing)
-        Failure = Nothing
         WhenShown(F.frmS0015, Sub()
                                   If cond IsNot Nothing Then cond()
                                   Search()
                               End Sub)
         F.frmS0014.Show()
         F.frmS001.Hide()
-        If Failure IsNot Nothing Then Throw New Exception("search dialog", Failure)
+        CheckDialogs()
     End Sub
 
     ' A left click on a cell of a grid, as the user gives it.
@@ -145,26 +121,14 @@ Public Class ListTests
                                                        pages = CType(x, frmS0021).BindingNavigatorCountItem.Text
                                                        CType(x, frmS0021).PrintToolStripButton.PerformClick()
                                                    End Sub)
-        WhenShown(Function(x) x.GetType.DeclaringType Is GetType(CommonDialog), Sub(x) CType(x.AcceptButton, Button).PerformClick())
+        AcceptPrintDialog()
         print()
-        If Failure IsNot Nothing Then Throw New Exception("in a dialog", Failure)
+        CheckDialogs()
         Assert.NotEqual("", pages)
-        Dim dir = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
-        For i = 1 To 300
-            Dim pdf = If(Directory.Exists(dir), New DirectoryInfo(dir).GetFiles("*.pdf").FirstOrDefault(Function(x) x.LastWriteTime >= since.AddSeconds(-1)), Nothing)
-            If pdf IsNot Nothing AndAlso pdf.Length > 0 Then
-                Threading.Thread.Sleep(500)
-                Process.Start("pdftoppm", "-png -r 50 """ & pdf.FullName & """ " & Path.Combine(DataDir, "page")).WaitForExit()
-                Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                Dim text = p.StandardOutput.ReadToEnd()
-                p.WaitForExit()
-                pdf.Delete()
-                Assert.True(File.Exists(Path.Combine(DataDir, "page-1.png")))
-                Return text
-            End If
-            Threading.Thread.Sleep(100)
-        Next
-        Throw New Exception("no PDF was printed to " & dir)
+        Dim text = Printed(since, "")
+        Process.Start("pdftoppm", "-png -r 50 """ & Path.Combine(DataDir, "sheet.pdf") & """ " & Path.Combine(DataDir, "page")).WaitForExit()
+        Assert.True(File.Exists(Path.Combine(DataDir, "page-1.png")))
+        Return text
     End Function
 
     ' What frmS0034's print button (SSRibbon1_3) does after the licence check: sheets or the list.
@@ -200,9 +164,6 @@ Public Class ListTests
 
     ' Every screen is closed after each test, so the next one starts on new default instances.
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each t In Timers : t.Dispose() : Next
-        Timers.Clear()
-        Failure = Nothing
         For Each fm In Application.OpenForms.Cast(Of Form).Reverse.ToList ' frmS003 shows the list again when closed
             fm.Close()
         Next
@@ -297,7 +258,7 @@ Public Class ListTests
             Assert.Equal(2, .nSampleNo)
             If .fnc_GazouChk() And .bGazou = True Then .ShowDialog(F.frmS0014)
         End With
-        If Failure IsNot Nothing Then Throw New Exception("in a dialog", Failure)
+        CheckDialogs()
         Assert.True(shown > 0)
     End Sub
 
@@ -344,7 +305,7 @@ Public Class ListTests
                                   p.SSRibbon1_1.PerformClick()
                               End Sub)
         F.frmS0034.ShowDialog(F.frmS0014)
-        If Failure IsNot Nothing Then Throw New Exception("in a dialog", Failure)
+        CheckDialogs()
         Assert.Equal(3, texts.Count)
         Dim t = texts.Select(Function(x) x.Replace(" ", "")).ToList
         Assert.Contains("受付ｺｰﾄﾞ000000000102", t(0)) ' a sheet per sample, with its taste result
@@ -468,7 +429,7 @@ Public Class ListTests
                          r.Close()
                      End Sub)
         r.ShowDialog(F.frmS0014)
-        If Failure IsNot Nothing Then Throw New Exception("in a dialog", Failure)
+        CheckDialogs()
         Assert.Equal({"2 25.0 75.0", "50.0 50.0", "0.0 66.7 33.3"}, yields.Take(3)) ' 製品歩留: under / (middle) / on top
         Assert.Contains("2段選別", yields(3))
         Assert.Matches("製品歩留 +100 +0.0 +66.7 +33.3", yields(3))
@@ -494,7 +455,7 @@ Public Class ListTests
                                   m.Close()
                               End Sub)
         F.frmS0036.ShowDialog(F.frmS0014)
-        If Failure IsNot Nothing Then Throw New Exception("in a dialog", Failure)
+        CheckDialogs()
         Dim db = New FileInfo(Path.Combine(DataDir, "WBJO".Substring(rice, 1) & "Data.mdb")).Length
         Dim files = If(rice = 3, 0, Directory.GetFiles(GetDatailPath(SOFTNO, 2)).Sum(Function(x) New FileInfo(x).Length))
         Assert.Equal({CStr((db + files) \ 1000) & "KByte", CStr(db \ 1000) & "KByte"}, sizes)

@@ -72,7 +72,7 @@ Public Class LotTests
                                                            pages = CType(x, frmS0021).BindingNavigatorCountItem.Text
                                                            CType(x, frmS0021).PrintToolStripButton.PerformClick()
                                                        End Sub)
-        WhenShown(AddressOf IsPrintDialog, AddressOf ClickOK)
+        AcceptPrintDialog()
         Dim since = Date.Now
         ' what GcShapeButton1_Click does after its Check_USBKEY
         f.pdc1.PrinterSettings = New PrinterSettings
@@ -81,7 +81,7 @@ Public Class LotTests
         SetField(f, "intMaxPage", 1)
         Run(f, "fncInsatuSyori")
         Assert.Equal("/ 1", pages)
-        Dim text = PrintedText(since, "ロット集計表")
+        Dim text = Printed(since, "ロット集計表")
         Assert.Matches("ロット集計表[\s\S]*1/1ページ", text)
         Assert.Matches("タンパク質\S*\s+完全粒Ave\s+101\s+2\s+7.0\s+75.0\s+202\s+1\s+6.0\s+90.0", text)
         f.Close()
@@ -99,12 +99,12 @@ Public Class LotTests
         l.cmbHinsyuJundo.SelectedIndex = 1
         l.cmbHini.SelectedIndex = 1
         l.Check1.Checked = False
-        WhenShown(AddressOf IsPrintDialog, AddressOf ClickOK)
+        AcceptPrintDialog()
         Dim since = Date.Now
         ' what btnKakutei_Click does after its Check_USBKEY
         l.pdc1.PrinterSettings = New PrinterSettings
         Run(l, "fncInsatuSyori")
-        Dim text = PrintedText(since, "米品質表示")
+        Dim text = Printed(since, "米品質表示")
         Assert.Equal(4, Regex.Matches(text, "00000000202-12345").Count)
         Assert.Contains("2等", text)
         Assert.Contains("85.0%以上", text)
@@ -130,30 +130,4 @@ Public Class LotTests
         rs.Update()
         rs.Close()
     End Sub
-
-    Private Function IsPrintDialog(ByVal f As Form) As Boolean
-        Return f.GetType.DeclaringType Is GetType(CommonDialog)
-    End Function
-
-    Private Sub ClickOK(ByVal f As Form)
-        CType(f.AcceptButton, Button).PerformClick()
-    End Sub
-
-    ' The text of the PDF holding marker that the printer (stubs/printer.sh: CUPS to ~/PDF) wrote after since.
-    Private Function PrintedText(ByVal since As Date, ByVal marker As String) As String
-        Dim dir = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
-        For i = 1 To 150
-            For Each pdf In If(Directory.Exists(dir), New DirectoryInfo(dir).GetFiles("*.pdf"), {}).Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1) AndAlso x.Length > 0)
-                Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
-                Dim s = p.StandardOutput.ReadToEnd()
-                p.WaitForExit()
-                If s.Contains(marker) Then
-                    pdf.Delete()
-                    Return s
-                End If
-            Next
-            Threading.Thread.Sleep(200)
-        Next
-        Throw New Exception("no PDF was printed to " & dir)
-    End Function
 End Class

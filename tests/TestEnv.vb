@@ -43,6 +43,9 @@ Friend Module TestEnv
         If Not db_ver_proc() Then Throw New Exception("db_ver_proc refused the shipped databases")
         cmdsw1 = rice
         Messages.Clear()
+        For Each t In dialogTimers : t.Dispose() : Next
+        dialogTimers.Clear()
+        dialogFailure = Nothing
         Answer(DialogResult.OK)
     End Sub
 
@@ -72,15 +75,57 @@ Friend Module TestEnv
         o.GetType.GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(o, v)
     End Sub
 
-    ' Runs act on the form shown next that match picks (inside its ShowDialog).
+    ' Runs act on the form shown next that match picks (inside its ShowDialog); a failure closes the
+    ' form and is thrown by CheckDialogs.
     Public Sub WhenShown(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
         Dim t As New Timer With {.Interval = 50}
+        dialogTimers.Add(t)
         AddHandler t.Tick, Sub()
                                Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso match(x))
                                If f Is Nothing Then Exit Sub
                                t.Dispose()
-                               act(f)
+                               Try
+                                   act(f)
+                               Catch ex As Exception
+                                   dialogFailure = If(dialogFailure, ex)
+                                   f.Close()
+                               End Try
                            End Sub
         t.Start()
     End Sub
+    Private dialogFailure As Exception, dialogTimers As New List(Of Timer)
+
+    Public Sub WhenShown(ByVal f As Form, ByVal act As Action)
+        WhenShown(Function(x) x Is f, Sub(x) act())
+    End Sub
+
+    Public Sub CheckDialogs()
+        If dialogFailure IsNot Nothing Then Throw New Exception("in a dialog", dialogFailure)
+    End Sub
+
+    ' The next print dialog is answered OK.
+    Public Sub AcceptPrintDialog()
+        WhenShown(Function(x) x.GetType.DeclaringType Is GetType(CommonDialog), Sub(x) CType(x.AcceptButton, Button).PerformClick())
+    End Sub
+
+    ' The text of the PDF holding marker that the printer (stubs/printer.sh: CUPS to ~/PDF) wrote after
+    ' since; the PDF is moved to DataDir/sheet.pdf.
+    Public Function Printed(ByVal since As Date, ByVal marker As String) As String
+        Dim dir = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF"), sheet = Path.Combine(DataDir, "sheet.pdf")
+        For i = 1 To 300
+            For Each pdf In If(Directory.Exists(dir), New DirectoryInfo(dir).GetFiles("*.pdf"), {}).Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1) AndAlso x.Length > 0)
+                Threading.Thread.Sleep(500)
+                Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                Dim s = p.StandardOutput.ReadToEnd()
+                p.WaitForExit()
+                If s.Contains(marker) Then
+                    File.Delete(sheet)
+                    pdf.MoveTo(sheet)
+                    Return s
+                End If
+            Next
+            Threading.Thread.Sleep(100)
+        Next
+        Throw New Exception("no PDF was printed to " & dir)
+    End Function
 End Module
