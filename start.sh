@@ -2,7 +2,7 @@
 # Starts S001 here: builds it, makes the databases from src/Database in WORK/data when missing, points
 # alvotec.ini at them and at this machine, starts the PDF printer and the instrument stand-ins (their
 # samples in WORK/grain.txt and WORK/taste.txt), then runs the program under Mono and Xvfb.
-# Under Mono the program stops at the USB-key licence check in Form_Main_Load (see README).
+# Here the USB-key licence check in Form_Main_Load refuses (no key), and the program ends (see README).
 #   ./start.sh [WORK]        (default ~/s001)
 set -euo pipefail
 repo=$(cd "$(dirname "$0")" && pwd)

@@ -190,6 +190,7 @@ Partial Public Class Form_Gazou
             Else
                 obj.Visible = False
                 objDDA.Visible = False
+                DoEvents()
             End If
         Next i
         Me.Update()

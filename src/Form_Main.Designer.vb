@@ -21,6 +21,7 @@ Partial Class Form_Main
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Form_Main))
         Me.Image1 = New System.Windows.Forms.PictureBox
+        Me.Image2 = New System.Windows.Forms.PictureBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.SSRibbon_Menu_0 = New GrapeCity.Win.Buttons.GcShapeButton
         Me.SSRibbon_Menu_1 = New GrapeCity.Win.Buttons.GcShapeButton
@@ -33,6 +34,7 @@ Partial Class Form_Main
         Me.Label3 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
         CType(Me.Image1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Image2, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'Image1
@@ -40,6 +42,13 @@ Partial Class Form_Main
         resources.ApplyResources(Me.Image1, "Image1")
         Me.Image1.Name = "Image1"
         Me.Image1.TabStop = False
+        '
+        'Image2
+        '
+        Me.Image2.Image = CType(resources.GetObject("Image2.Image"), System.Drawing.Image)
+        resources.ApplyResources(Me.Image2, "Image2")
+        Me.Image2.Name = "Image2"
+        Me.Image2.TabStop = False
         '
         'Label1
         '
@@ -170,6 +179,7 @@ Partial Class Form_Main
         Me.Controls.Add(Me.SSRibbon_Menu_6)
         Me.Controls.Add(Me.SSRibbon_Menu_5)
         Me.Controls.Add(Me.Image1)
+        Me.Controls.Add(Me.Image2)
         Me.Controls.Add(Me.SSRibbon_Menu_0)
         Me.Controls.Add(Me.SSRibbon_Menu_4)
         Me.Controls.Add(Me.SSRibbon_Menu_3)
@@ -181,11 +191,13 @@ Partial Class Form_Main
         Me.MaximizeBox = False
         Me.Name = "Form_Main"
         CType(Me.Image1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Image2, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
     Friend WithEvents Image1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Image2 As System.Windows.Forms.PictureBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Private WithEvents SSRibbon_Menu_0 As GrapeCity.Win.Buttons.GcShapeButton
     Private WithEvents SSRibbon_Menu_1 As GrapeCity.Win.Buttons.GcShapeButton

@@ -87,7 +87,7 @@ Public Class Form_Main
         Image1.Visible = True
     End Sub
 
-    Private Sub Image2_Click()
+    Private Sub Image2_Click() Handles Image2.Click
 
 
         setMessage(3, "バージョン情報" & vbCrLf & "Ver2.00 2006.08.1")

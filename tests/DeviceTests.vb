@@ -5,7 +5,7 @@ Imports S001
 
 ' The instrument jobs of frmS001: 穀粒測定 (F2, Form_Sokutei), 食味測定 (F5, Form_SokuteiS), 排出 (F6),
 ' 放出 (F3, Form_Discharge) and 一括受信 (Form_Ikkatu), against the stand-ins of stubs/Devices started
-' here on samples the tests describe. The handlers call Check_USBKEY, which throws here (no WMI): the
+' here on samples the tests describe. The handlers call Check_USBKEY, which refuses here (no key): the
 ' tests begin behind it with what each handler runs besides it, and the program's forms then run on
 ' their timers.
 Public Class DeviceTests

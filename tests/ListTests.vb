@@ -437,12 +437,12 @@ Public Class ListTests
 
     <Theory>
     <InlineData(0), InlineData(3)>
-    Public Sub Move_dialog_sizes_the_ticked_records_and_refuses_no_or_the_open_folder(ByVal rice As Integer)
+    Public Sub Move_dialog_sizes_the_ticked_records_and_moves_them_past_its_refusals(ByVal rice As Integer)
         Setup(rice)
         OpenList()
         ClickCell(F.frmS0014.vaSpread1, 1, 0)
         F.frmS0014.sentakuData() ' the list's move button, after the licence check
-        Dim sizes As New List(Of String)
+        Dim sizes As New List(Of String), dest = Path.Combine(DataDir, "moved")
         WhenShown(F.frmS0036, Sub()
                                   Dim m = F.frmS0036
                                   sizes.Add(m.Controls.Find("Label1", True)(0).Text)
@@ -451,16 +451,28 @@ Public Class ListTests
                                   m.SSCommand1.PerformClick()
                                   DataFolder = filePath5 ' the folder its folder button (SSRibbon2) returns
                                   m.SSCommand1.PerformClick()
-                                  DataFolder = "Cancel" ' its cancel button, after the licence check
-                                  m.Close()
+                                  m.SSCheck3.Checked = True
+                                  DataFolder = dest : m.Text1.Text = dest
+                                  Directory.CreateDirectory(dest)
+                                  Answer(DialogResult.Yes)
+                                  m.SSCommand1.PerformClick()
                               End Sub)
         F.frmS0036.ShowDialog(F.frmS0014)
         CheckDialogs()
-        Dim db = New FileInfo(Path.Combine(DataDir, "WBJO".Substring(rice, 1) & "Data.mdb")).Length
-        Dim files = If(rice = 3, 0, Directory.GetFiles(GetDatailPath(SOFTNO, 2)).Sum(Function(x) New FileInfo(x).Length))
+        Dim x = "WBJO".Substring(rice, 1), db = New FileInfo(Path.Combine(DataDir, x & "Data.mdb")).Length
+        Dim files = If(rice = 3, 0, Directory.GetFiles(GetDatailPath(SOFTNO, 2)).Sum(Function(y) New FileInfo(y).Length))
         Assert.Equal({CStr((db + files) \ 1000) & "KByte", CStr(db \ 1000) & "KByte"}, sizes)
-        Assert.Equal({"フォルダが選択されていません。", "すでに開かれているファイルなので選択できません。"}, Messages)
+        Assert.Equal({"フォルダが選択されていません。", "すでに開かれているファイルなので選択できません。", Refusal, Refusal, dest & "へ選択データを移動しますか？", "データを移動しました。"}, Messages)
         Assert.Equal(2, Count("Main"))
+        Dim cn As New ADODB.Connection
+        cn.Open("provider=Microsoft.ACE.OLEDB.12.0;data source=" & Path.Combine(dest, x & "Data.mdb"))
+        Dim rs = cn.Execute("SELECT サンプルNo FROM " & Pre(rice) & "_Main")
+        Assert.Equal(2, CInt(rs.Fields(0).Value))
+        rs.MoveNext()
+        Assert.True(rs.EOF)
+        cn.Close()
+        Assert.True(File.Exists(Path.Combine(dest, "Master.mdb")))
+        Assert.Equal(rice < 3, File.Exists(Path.Combine(dest, "00012345_00000002", x & "Detail.mdb")))
     End Sub
 
     <Theory>

@@ -2,7 +2,8 @@ Imports System.IO
 Imports Xunit
 
 ' The data maintenance screen frmS0032 (jobs 43-48). Its handlers call Check_USBKEY first, which
-' throws here (no WMI); the tests begin behind it, calling the routines the handlers run after it.
+' refuses here (no key); the tests click the buttons past the refusal (TestEnv), or call the routines
+' the handlers run after it.
 Public Class MaintenanceTests
     Implements IDisposable
     Private WithEvents tmrFolder As Timer
@@ -182,20 +183,59 @@ Public Class MaintenanceTests
         Assert.True(File.Exists(Path.Combine(DataDir, "00012345_00000002", "W_1.jpg")))
     End Sub
 
+    ' Each mode button, past the licence check's refusal, shows its job's button and labels; 戻る shows
+    ' the menu again and closes the screen.
     <Fact>
-    Public Sub Here_the_licence_check_stops_mode_change_backup_and_master_export()
+    Public Sub Mode_buttons_show_their_job_and_return_to_the_menu()
         Start()
+        Dim m = Menu()
         Dim f = Screen()
         Assert.True(f.SSCommand4.Visible)
-        Assert.False(f.SSRibbon1_3.Enabled)
-        Assert.Throws(Of NotImplementedException)(Sub() f.SSRibbon1_2.PerformClick())
-        Assert.False(f.SSCommand1.Visible)
-        Dim dest = Path.Combine(DataDir, "backup")
-        Directory.CreateDirectory(dest)
-        f.Text1.Text = dest
-        Run(f, "SSCommand1_Click1", f, EventArgs.Empty)
-        Run(f, "SSCommand6_Click1", f, EventArgs.Empty)
-        Assert.Empty(Directory.GetFiles(dest))
-        Assert.Equal(2, Messages.Where(Function(m) m.StartsWith("エラーが発生しました。")).Count)
+        For Each b In {New With {.Mode = f.SSRibbon1_1, .Job = f.SSCommand3, .Label = "読込むマスターデータ："},
+                       New With {.Mode = f.SSRibbon1_2, .Job = f.SSCommand1, .Label = "バックアップ先："},
+                       New With {.Mode = f.SSRibbon1_3, .Job = f.SSCommand4, .Label = "読込む測定データ："},
+                       New With {.Mode = f.SSRibbon1_4, .Job = f.SSCommand6, .Label = "マスターデータ移動先："}}
+            b.Mode.PerformClick()
+            Assert.False(b.Mode.Enabled)
+            Assert.Equal({b.Job}, {f.SSCommand1, f.SSCommand3, f.SSCommand4, f.SSCommand6}.Where(Function(x) x.Visible))
+            Assert.Equal(b.Label, f.Label2_1.Text)
+            Assert.False(f.Panel1.Visible)
+        Next
+        f.SSRibbon1_5.PerformClick()
+        Assert.True(f.Panel1.Visible)
+        Assert.False({f.SSCommand1, f.SSCommand3, f.SSCommand4, f.SSCommand6}.Any(Function(b) b.Visible))
+        Assert.Equal(Enumerable.Repeat(Refusal, 10), Messages)
+        f.SSRibbon1_0.PerformClick()
+        Assert.True(f.IsDisposed)
+        Assert.True(m.Visible)
+    End Sub
+
+    ' The mode button, a new folder chosen with the folder button, then the job's button answered Yes;
+    ' returns the folder.
+    Private Function Export(ByVal mode As String, ByVal job As String) As String
+        Start()
+        Dim f = Screen()
+        CType(f.Controls.Find(mode, True)(0), Button).PerformClick()
+        Export = Path.Combine(DataDir, "export")
+        Directory.CreateDirectory(Export)
+        ChooseFolder(f, "SSRibbon2_Click1", Export)
+        Answer(DialogResult.Yes)
+        CType(f.Controls.Find(job, True)(0), Button).PerformClick()
+    End Function
+
+    <Fact>
+    Public Sub Backup_copies_the_five_databases_to_the_chosen_folder()
+        Dim dest = Export("SSRibbon1_2", "SSCommand1")
+        Assert.Equal({Refusal, Refusal, Refusal, Refusal, dest & " へバックアップデータを保存しますか？", "バックアップが完了しました。"}, Messages)
+        For Each d In {"Master", "WData", "BData", "JData", "OData"}
+            Assert.Equal(File.ReadAllBytes(Path.Combine(DataDir, d & ".mdb")), File.ReadAllBytes(Path.Combine(dest, d & ".mdb")))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Master_export_copies_Master_mdb_to_the_chosen_folder()
+        Dim dest = Export("SSRibbon1_4", "SSCommand6")
+        Assert.Equal({dest & "\へマスターデータを保存しますか？", "マスターデータの移動が完了しました。"}, Messages.Skip(4))
+        Assert.Equal({Path.Combine(dest, "Master.mdb")}, Directory.GetFiles(dest))
     End Sub
 End Class

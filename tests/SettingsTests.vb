@@ -2,10 +2,9 @@ Imports System.IO
 Imports System.Reflection
 Imports Xunit
 
-' The settings screen frmS0011 (jobs 36-42). Its buttons call Check_USBKEY first, which throws here
-' (no WMI); the tests begin behind it with what each handler runs after the check. Page switching,
-' clear, tick all/none, folder move and switch and return do their work inline after the check, so
-' here they are seen to reach it.
+' The settings screen frmS0011 (jobs 36-42). Its buttons call Check_USBKEY first, which refuses here
+' (no key); the tests click the buttons past the refusal (TestEnv), or begin behind the check with
+' what a handler runs after it.
 Public Class SettingsTests
     Implements IDisposable
     Private WithEvents tmrDialog As Timer
@@ -38,12 +37,6 @@ Public Class SettingsTests
     Private Sub PickSheet(ByVal n As Integer)
         Dim b = F.Controls.Find("SSRibbon5_" & n, True)(0)
         GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(b, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
-    End Sub
-
-    ' A click on the button runs its joined handler, which the licence check (no WMI here) stops.
-    Private Sub Stopped(ByVal button As String)
-        Dim b = CType(F.Controls.Find(button, True)(0), Button)
-        Assert.Throws(Of NotImplementedException)(Sub() b.PerformClick())
     End Sub
 
     ' What the save button (SSCommand1_Click) runs after the check.
@@ -116,14 +109,16 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
-    Public Sub Page_buttons_reach_the_licence_check_and_the_sheet_selector_switches_master_lists()
+    Public Sub Page_buttons_show_their_page_and_the_sheet_selector_switches_master_lists()
         Start()
         Open()
-        For Each n In {0, 1, 2, 3, 4, 6}
-            Stopped("SSRibbon4_" & n)
+        Dim pages = {F.SSPanel3_0, F.SSPanel3_1, F.SSPanel3_2, F.SSPanel3_3, F.SSPanel3_4, Nothing, F.SSPanel3_6}
+        For Each n In {1, 2, 3, 4, 6, 0}
+            CType(F.Controls.Find("SSRibbon4_" & n, True)(0), Button).PerformClick()
+            Assert.Equal({pages(n)}, pages.Where(Function(p) p IsNot Nothing AndAlso p.Visible))
         Next
-        Assert.False(F.SSPanel3_2.Visible)
-        F.SSPanel3_2.Visible = True     ' what SSRibbon4_2 shows after the check
+        Assert.Equal(Enumerable.Repeat(Refusal, 12), Messages)
+        F.SSRibbon4_2.PerformClick()
         PickSheet(3)
         Assert.True(F.vaSpread1_3.Visible)
         Assert.False(F.vaSpread1_0.Visible)
@@ -132,17 +127,12 @@ Public Class SettingsTests
         PickSheet(0)
         Assert.True(F.vaSpread1_0.Visible)
         Assert.False(F.vaSpread1_3.Visible)
-        ' the list buttons (add, delete, CSV, clear, tick all/none) likewise meet the check first
-        For n = 0 To 5
-            Stopped("SSRibbon6_" & n)
-        Next
     End Sub
 
     <Fact>
     Public Sub Save_writes_initial_values_and_masters_read_back_by_both_screens()
         Start()
         Open()
-        Stopped("SSCommand1_0")
         Titles()
         F.txtRS232C.Text = "3" : F.txtRS232CS.Text = "12"
         F.chkHyouji_0.Checked = False
@@ -286,48 +276,61 @@ Public Class SettingsTests
         rs.Close()
     End Sub
 
-    ' 移動 (SSCommand1_5_Click) closes the databases, copies them and rewrites alvotec.ini only after the
-    ' licence check; here its own error path catches the check's failure and ends the program.
+    ' 移動 (SSCommand1_5): the databases and sample folders are copied to the chosen folder, the old
+    ' folder emptied, alvotec.ini pointed at the new one, and the program ends (App_End).
     <Fact>
-    Public Sub Move_data_folder_takes_the_chosen_folder_and_is_stopped_by_the_licence()
+    Public Sub Move_data_folder_copies_the_data_and_points_the_settings_at_it()
         Start()
         Dim f = Open()
-        Dim dest = Path.Combine(DataDir, "moved")
+        Directory.CreateDirectory(Path.Combine(DataDir, "00012345_00000001"))
+        File.WriteAllText(Path.Combine(DataDir, "00012345_00000001", "W_1.jpg"), "image")
+        Dim dest = Path.Combine(Path.GetTempPath(), "s001test", Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(dest)
+        f.SSRibbon4_4.PerformClick()    ' the page of the data folder
         ChooseFolder("cmdFsentaku_Click", dest)
-        Assert.Equal(dest, f.txtDirname.Text)
-        Dim ini = File.ReadAllText(Path.Combine(Application.StartupPath, "alvotec.ini"))
-        Run("SSCommand1_5_Click", f, EventArgs.Empty)
-        Assert.Equal({"保存先変更中にエラーが発生しました。"}, Messages)
-        Assert.True(f.IsDisposed)
-        Assert.Equal(ini, File.ReadAllText(Path.Combine(Application.StartupPath, "alvotec.ini")))
-        Assert.Empty(Directory.GetFiles(dest))
-        Assert.Equal(ADODB.ObjectStateEnum.adStateOpen, CType(mCn1.State, ADODB.ObjectStateEnum))
+        Answer(DialogResult.Yes)
+        f.SSCommand1_5.PerformClick()
+        Assert.Equal({"保存フォルダを変更する場合、強制終了されます。" & vbCrLf & "よろしいですか？", _
+                      "保存フォルダの変更が完了しました。" & vbCrLf & "保存フォルダを変更したため、アプリケーションを終了します。"}, Messages.Skip(4))
+        Assert.Equal(5, ExitCalls)
+        Assert.Equal("image", File.ReadAllText(Path.Combine(dest, "00012345_00000001", "W_1.jpg")))
+        Assert.Equal(6, Directory.GetFiles(dest, "*", SearchOption.AllDirectories).Length)
+        Assert.Empty(Directory.GetFileSystemEntries(DataDir))
+        getInifile()
+        Assert.Equal(dest, filePath4)
     End Sub
 
+    ' 変更 (SSCommand1_5_2): alvotec.ini is pointed at another folder with its own data, nothing is copied.
     <Fact>
-    Public Sub Switch_data_folder_takes_the_chosen_folder_and_is_stopped_by_the_licence()
+    Public Sub Switch_data_folder_points_the_settings_at_the_chosen_folder()
         Start()
         Dim f = Open()
         Dim other = Path.Combine(DataDir, "other")
         MakeDatabases(other)
+        f.SSRibbon4_4.PerformClick()    ' the page of the data folder
         ChooseFolder("cmdFsentaku2_Click", other)
-        Assert.Equal(other, f.txtDirname2.Text)
-        Dim ini = File.ReadAllText(Path.Combine(Application.StartupPath, "alvotec.ini"))
-        Run("SSCommand1_5_2_Click", f, EventArgs.Empty)
-        Assert.Equal({"保存先変更中にエラーが発生しました。"}, Messages)
-        Assert.True(f.IsDisposed)
-        Assert.Equal(ini, File.ReadAllText(Path.Combine(Application.StartupPath, "alvotec.ini")))
+        Answer(DialogResult.Yes)
+        f.SSCommand1_5_2.PerformClick()
+        Assert.Equal(6, Messages.Count)
+        Assert.Equal(5, ExitCalls)
+        getInifile()
+        Assert.Equal(other, filePath4)
+        Assert.Equal(5, Directory.GetFiles(other).Length)
+        Assert.True(File.Exists(Path.Combine(DataDir, "Master.mdb")))
     End Sub
 
-    ' 戻る (SSRibbon4_5) enables and shows the menu after the check; here the check stops it.
+    ' 戻る (SSRibbon4_5) enables and shows the menu and closes the screen.
     <Fact>
-    Public Sub Return_button_is_stopped_by_the_licence()
+    Public Sub Return_button_shows_the_menu_and_closes_the_screen()
         Start()
-        Open()
-        Stopped("SSRibbon4_5")
-        Assert.True(F.Visible)
-        Assert.False(S001.My.MyProject.Forms.Form_Main.Visible)
+        Dim m = Menu()
+        m.Enabled = False       ' as the menu's 設定 button leaves it
+        Dim f = Open()
+        Assert.False(m.Visible)
+        f.SSRibbon4_5.PerformClick()
+        Assert.True(f.IsDisposed)
+        Assert.True(m.Visible)
+        Assert.True(m.Enabled)
     End Sub
 
     <Fact>

@@ -11,16 +11,20 @@ Public Class StartTests
     End Sub
 
     ' The real start: the new-format files a version-up leaves (_BData, _WData, _Master) are merged into the plain
-    ' ones or take their place, and 初期値 gets 画像裏, before the licence check stops the program (no key here).
+    ' ones or take their place, and 初期値 gets 画像裏, before the licence check refuses (no key here): its
+    ' message, then, with no soft number in alvotec.ini, the message that ends the program.
     <Fact>
-    Public Sub The_real_start_takes_in_the_new_format_files_before_the_licence_stops_it()
+    Public Sub The_real_start_takes_in_the_new_format_files_then_the_licence_refuses_and_ends_it()
         Dim dir = MakeDataDir()
         For Each d In {"BData", "WData", "Master"}
             File.Copy(Path.Combine(dir, d & ".mdb"), Path.Combine(dir, "_" & d & ".mdb"))
         Next
         Edit(Path.Combine(dir, "_BData.mdb"), "SELECT * FROM TDB_検索", "項目1", "新B")
         Edit(Path.Combine(dir, "_WData.mdb"), "SELECT * FROM TDW_検索", "項目1", "新W")
-        Assert.Contains("Check_USBKEY", RunProgram(dir))
+        Dim answered As Integer
+        Assert.DoesNotContain("Exception", RunProgram(dir, answered))
+        Assert.Equal(2, answered)
+        Assert.Contains("[SoftNo]" & vbCrLf & "No=0", File.ReadAllText(Path.Combine(Application.StartupPath, "alvotec.ini")))
         Assert.Empty(Directory.GetFiles(dir, "_*"))
         Assert.Equal({"新B"}, Values(Path.Combine(dir, "BData.mdb"), "SELECT DISTINCT 項目1 FROM TDB_検索"))
         Assert.Equal({"新W"}, Values(Path.Combine(dir, "WData.mdb"), "SELECT DISTINCT 項目1 FROM TDW_検索"))
@@ -30,7 +34,7 @@ Public Class StartTests
             File.Move(Path.Combine(dir, d & ".mdb"), Path.Combine(dir, "_" & d & ".mdb"))
         Next
         Edit(Path.Combine(dir, "_Master.mdb"), "ALTER TABLE 初期値 DROP COLUMN 画像裏", Nothing, Nothing)
-        Assert.Contains("Check_USBKEY", RunProgram(dir))
+        Assert.DoesNotContain("Exception", RunProgram(dir))
         Assert.Empty(Directory.GetFiles(dir, "_*"))
         Assert.Equal({"True"}, Values(Path.Combine(dir, "Master.mdb"), "SELECT 画像裏 FROM 初期値"))
     End Sub
@@ -57,21 +61,37 @@ Public Class StartTests
         Assert.InRange(CDbl(free), New DriveInfo("/").TotalFreeSpace - 100000000.0, New DriveInfo("/").TotalFreeSpace + 100000000.0)
     End Sub
 
+    ' The menu as the start shows it, past the licence check's refusal: 終了 ends the program (App_End)
+    ' only when confirmed; データ管理 opens its screen and hides the menu.
     <Fact>
-    Public Sub Exit_from_the_menu_ends_the_program_only_when_confirmed()
+    Public Sub Menu_exits_only_when_confirmed_and_opens_the_chosen_screen()
         Start()
         Const Quit As String = "米品質管理データベースソフトを終了します。" & vbCrLf & "よろしいですか？"
-        Dim f = S001.My.MyProject.Forms.frmS0000
-        f.Show()
-        ' what SSRibbon_Menu_4 does after its Check_USBKEY
+        Dim m = Menu()
+        Dim button = Function(n As Integer) CType(m.Controls.Find("SSRibbon_Menu_" & n, True)(0), Button)
         Answer(DialogResult.No)
-        If setMessage(2, Quit) = True Then App_End()
-        Assert.False(f.IsDisposed)
+        button(4).PerformClick()
+        Assert.Equal(2, ExitCalls)      ' the check's own
         Answer(DialogResult.Yes)
-        If setMessage(2, Quit) = True Then App_End()
-        Assert.True(f.IsDisposed)
-        Assert.Equal({Quit, Quit}, Messages)
-        Application.DoEvents()      ' takes the quit message App_End posts, as the menu's message loop would
+        button(4).PerformClick()
+        Assert.Equal(5, ExitCalls)      ' and the exit's
+        Assert.Equal({Refusal, Refusal, Quit, Refusal, Refusal, Quit}, Messages)
+        button(3).PerformClick()
+        Assert.True(S001.My.MyProject.Forms.frmS0032.Visible)
+        Assert.False(m.Visible)
+        S001.My.MyProject.Forms.frmS0032.Close()
+        m.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Version_information_is_shown_from_Image2()
+        Start()
+        Dim m As New Form_Main
+        For Each msg In {&H201, &H202}     ' a left button press and release on the picture
+            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m.Image2, {Message.Create(m.Image2.Handle, msg, New IntPtr(If(msg = &H201, 1, 0)), New IntPtr(5 << 16 Or 5))})
+        Next
+        Assert.Equal({"バージョン情報" & vbCrLf & "Ver2.00 2006.08.1"}, Messages)
+        m.Dispose()
     End Sub
 
     Private Function MakeDataDir() As String
@@ -80,13 +100,23 @@ Public Class StartTests
         Return dir
     End Function
 
-    ' Runs S001.exe on the data folder dir until it ends; returns what it printed.
-    Private Function RunProgram(ByVal dir As String) As String
+    ' Runs S001.exe on the data folder dir until it ends, pressing Enter on each message it shows
+    ' (xdotool); returns what it printed, and in answered how many messages it showed.
+    Private Function RunProgram(ByVal dir As String, Optional ByRef answered As Integer = 0) As String
         File.WriteAllText(Path.Combine(Application.StartupPath, "alvotec.ini"), "[SaveFolder]" & vbCrLf & "Save=" & dir & vbCrLf)
         Dim p = Process.Start(New ProcessStartInfo("mono", "S001.exe") With {.WorkingDirectory = Application.StartupPath,
             .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
-        Dim out = p.StandardOutput.ReadToEndAsync, err = p.StandardError.ReadToEndAsync
-        If Not p.WaitForExit(60000) Then p.Kill()
+        Dim out = p.StandardOutput.ReadToEndAsync, err = p.StandardError.ReadToEndAsync, shown As New HashSet(Of String)
+        For i = 1 To 200
+            If p.WaitForExit(300) Then Exit For
+            Dim x = Process.Start(New ProcessStartInfo("xdotool", "search --name ALVOTEC") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            For Each w In x.StandardOutput.ReadToEnd.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                shown.Add(w)
+                Process.Start("timeout", "5 xdotool windowfocus --sync " & w & " key Return").WaitForExit()
+            Next
+        Next
+        If Not p.HasExited Then p.Kill()
+        answered = shown.Count
         Return out.Result & err.Result
     End Function
 

@@ -6,6 +6,13 @@ Imports System.IO
 Friend Module TestEnv
     Public DataDir As String
     Public Messages As New List(Of String)
+    Public Const Refusal As String = "USBキーが外れています" & vbNewLine & "USBキーをパソコンに差し込み、OKボタンをクリックするか" & vbNewLine & "そのままOKボタンをクリックして終了してください。"
+    ' The licence check refuses here (no key): it shows Refusal and calls App_End, whose Application.Exit
+    ' asks every open form to close. This form of the tests, opened before the screens, declines (each
+    ' request counted in ExitCalls), so a screen stays open and its handler goes on past the check
+    ' with its dialogs shown: the tests begin behind the check through the real buttons.
+    Public ExitCalls As Integer
+    Private WithEvents keeper As Form
     Private answerWith As DialogResult = DialogResult.OK
     Private WithEvents tmrAnswer As Timer
 
@@ -29,19 +36,29 @@ Friend Module TestEnv
         Next
     End Sub
 
-    Public Sub Start(Optional ByVal rice As Integer = 0)
+    Private Sub CloseConnections()
         For Each cn In {mCn1, mCn2, mCn3, mCn4, mCn5, mCn6, mCn7, mCn8, mCn9}
             If cn.State <> 0 Then cn.Close()
         Next
+    End Sub
+
+    Public Sub Start(Optional ByVal rice As Integer = 0)
+        CloseConnections()
         DataDir = Path.Combine(Path.GetTempPath(), "s001test", Guid.NewGuid.ToString("N"))
         MakeDatabases(DataDir)
         File.WriteAllText(Path.Combine(Application.StartupPath, "alvotec.ini"), _
-            "[SaveFolder]" & vbCrLf & "Save=" & DataDir & vbCrLf & "[LAN]" & vbCrLf & "Address=127.0.0.1" & vbCrLf)
+            "[SaveFolder]" & vbCrLf & "Save=" & DataDir & vbCrLf & "[LAN]" & vbCrLf & "Address=127.0.0.1" & vbCrLf & _
+            "[SoftNo]" & vbCrLf & "No=12345" & vbCrLf)     ' what Init_USBKEY keeps there once the USB key gave it
         getInifile()
-        SOFTNO = 12345          ' what the USB key gives behind the check
         setConect()
         If Not db_ver_proc() Then Throw New Exception("db_ver_proc refused the shipped databases")
         cmdsw1 = rice
+        If keeper Is Nothing Then
+            keeper = New Form With {.ShowInTaskbar = False}
+            keeper.Show()
+            keeper.Hide()
+        End If
+        ExitCalls = 0
         Messages.Clear()
         For Each t In dialogTimers : t.Dispose() : Next
         dialogTimers.Clear()
@@ -49,7 +66,24 @@ Friend Module TestEnv
         Answer(DialogResult.OK)
     End Sub
 
-    ' Every message box shown from now on is recorded in Messages and closed with this answer.
+    Private Sub keeper_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles keeper.FormClosing
+        If e.CloseReason = CloseReason.ApplicationExitCall Then ExitCalls += 1
+        e.Cancel = True
+    End Sub
+
+    ' The menu as the start shows it: a new Form_Main, whose Form_Main_Load (past the licence check's
+    ' refusal) opens the connections again.
+    Public Function Menu() As Form_Main
+        CloseConnections()
+        S001.My.MyProject.Forms.Form_Main = Nothing
+        S001.My.MyProject.Forms.Form_Main.Show()
+        Messages.Clear()
+        ExitCalls = 0
+        Return S001.My.MyProject.Forms.Form_Main
+    End Function
+
+    ' Every message box shown from now on is recorded in Messages and closed with this answer (one
+    ' with an OK button alone, with OK).
     Public Sub Answer(ByVal result As DialogResult)
         answerWith = result
         If tmrAnswer Is Nothing Then
@@ -62,7 +96,8 @@ Friend Module TestEnv
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
             If f.GetType.Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                f.DialogResult = answerWith
+                Dim buttons = f.GetType.GetField("msgbox_buttons", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                f.DialogResult = If(CType(buttons, MessageBoxButtons) = MessageBoxButtons.OK, DialogResult.OK, answerWith)
             End If
         Next
     End Sub
