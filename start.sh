@@ -19,5 +19,5 @@ sh "$repo/stubs/printer.sh" "$out"
 pids=$(sh "$repo/stubs/Devices/start.sh" "$work" --real --http 8080 | awk '{print $2}')
 trap 'kill $pids 2>/dev/null' EXIT
 cd "$work"
-ComSpec=$repo/stubs/Devices/cmd LD_PRELOAD=$out/libptyioctl.so MONO_CONFIG=$out/mono.config MONO_IOMAP=all \
+ComSpec=$repo/stubs/Devices/cmd FONTCONFIG_FILE=$repo/stubs/fonts.conf LD_PRELOAD=$out/libptyioctl.so MONO_CONFIG=$out/mono.config MONO_IOMAP=all \
     xvfb-run -a mono "$out/S001.exe"
