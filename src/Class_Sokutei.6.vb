@@ -263,8 +263,8 @@ Partial Public Class Class_Sokutei
         bi.bmiHeader.biSize = Len(bi.bmiHeader)
         bi.bmiHeader.biPlanes = 1
 
-        ' Four bytes per pixel, plus one spare element from the ReDim upper bound.
-        ReDim Yspan((nBmpSrcWidth * nBmpSrcHeight * 4))
+        ' Four bytes per pixel; the whole array is copied into the bitmap below.
+        ReDim Yspan((nBmpSrcWidth * nBmpSrcHeight * 4) - 1)
 
         ' The gains come from m_Data by kind. A missing key makes Collection.Item throw. For kind
         ' 4 the value is scaled by 2.4, so GasoAtumi 0.5 gives a gain of 1.2. Any other nSyurui

@@ -350,4 +350,22 @@ Public Class DeviceTests
         Assert.Equal("1,21,33,3|2,21,33,3|3,22,25,5|4,23,10,0", Q("SELECT TDx_Main.サンプルNo, 受付番号, 測定粒数, 胴割粒 FROM TDx_Main, TDx_粒測定値 WHERE TDx_Main.サンプルNo = TDx_粒測定値.サンプルNo ORDER BY TDx_Main.サンプルNo"))
         If web Then Assert.Equal("25,22,5,0,5 25,0,35 25,35" & Jpegs(261), Saved(3))
     End Sub
+
+    ' From a device with the CF card (/H 256) each new measurement's images (/H 1, 4, 8: pictures 1, 3, 4)
+    ' and features come by ?CFFILE: the images are saved, the features land in BDetail.mdb, and the first
+    ' grain is drawn in the colour the device took it in.
+    <Fact>
+    Public Sub Batch_receive_takes_images_and_features_from_the_CF_card()
+        Open(1, "counts=1:30,11:3 length=5.1 width=2.85 white=41.5 spread=0 receipt=21|counts=1:20 receipt=22", "", Kind(1) & " --logged --flags 269")
+        Add()
+        Assert.Equal("一括受信完了しました。", Ikkatu())
+        Assert.Empty(Messages)
+        Dim jpg = " 1:1320x5940 3:1320x5940 4:1320x5940"
+        Assert.Equal("33,21,3,0,5.1 33,5.1,63 33,63" & jpg, Saved(2))
+        Assert.Equal("20,22,0,0,5 20,5,20 20,20" & jpg, Saved(3))
+        Using b As New Bitmap((GetDatailPath(SOFTNO, 2) & "\B_1.jpg").Replace("\", "/"))
+            Dim c = b.GetPixel(12, 38)      ' the first grain's middle: whiteness 41.5 taken as R, G 166 and B 141
+            Assert.True(Math.Abs(c.R - 166) + Math.Abs(c.G - 166) + Math.Abs(c.B - 141) <= 12, c.ToString)
+        End Using
+    End Sub
 End Class

@@ -45,7 +45,7 @@ Friend Class Discriminator
         kind = CInt(If(opt.ContainsKey("kind"), opt("kind"), "1"))
         machine = CInt(If(opt.ContainsKey("machine"), opt("machine"), "1"))
         real = opt.ContainsKey("real")
-        flags = CInt(If(opt.ContainsKey("flags"), opt("flags"), "0")) And Not 256   'no CF card images (dct.dll is not stood in)
+        flags = CInt(If(opt.ContainsKey("flags"), opt("flags"), "0"))
         For i As Integer = 1 To 52
             netWeight(i) = 0.02
         Next
@@ -103,6 +103,8 @@ Friend Class Discriminator
                     If last IsNot Nothing AndAlso Arg(w, "A") >= 1 AndAlso Arg(w, "A") <= last.Grains.Count Then
                         port.Send(GazouSel(last.Grains(Arg(w, "A") - 1), Arg(w, "C")))
                     End If
+                Case "?CFFILE"
+                    port.Send(CfFile(Arg(w, "A"), Arg(w, "B"), Arg(w, "C")))
                 Case "?MEASURELOG"
                     port.Send(MeasureLog(w.Contains("/Z")))
                 Case ">DISCHARGE"
@@ -356,6 +358,31 @@ Friend Class Discriminator
         Dim b() As Byte = out.ToArray()
         Put(b, 0, U32(b.Length))
         Return b
+    End Function
+
+    ''' <summary>
+    ''' ?CFFILE /A receipt /B yyyymmdd /C hhmmss (a device with the CF card, /H 256): for the measurement logged
+    ''' so, a header (image block size, slots, feature block size, grains), an image slot per grain with the
+    ''' pictures of the /H image bits (1, 2, 4, 8 for pictures 1-4), then the grain details; 12 zero bytes if none.
+    ''' </summary>
+    Private Function CfFile(ByVal receipt As Integer, ByVal day As Integer, ByVal time As Integer) As Byte()
+        Dim m As Measurement
+        SyncLock Log
+            m = Log.LastOrDefault(Function(x) x.Receipt = receipt AndAlso CInt(x.Time.ToString("yyyyMMdd")) = day AndAlso CInt(x.Time.ToString("HHmmss")) = time)
+        End SyncLock
+        If m Is Nothing Then Return New Byte(11) {}
+        Dim slots As New List(Of Byte)
+        For Each g As Grain In m.Grains
+            slots.AddRange(Pictures.RgbSet(g, flags And 15, True))
+        Next
+        Dim det() As Byte = Detail(m)
+        Dim out As New List(Of Byte)(U32(slots.Count))
+        out.AddRange(U16(m.Grains.Count))
+        out.AddRange(U32(det.Length))
+        out.AddRange(U16(m.Grains.Count))
+        out.AddRange(slots)
+        out.AddRange(det)
+        Return out.ToArray()
     End Function
 
     ''' <summary>

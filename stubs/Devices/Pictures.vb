@@ -1,6 +1,6 @@
 ' Part of the grain discriminator stand-in: the pictures it takes of each grain, an ellipse of the
 ' grain's length by its width (by its thickness in the side picture 4), as bright as its whiteness;
-' picture 1 in colour (R, G, B planes), the others grey. Sent over serial (*GAZOUSEL, frame 129) and
+' picture 1 in colour (R, G, B planes), the others grey. Sent over serial (*GAZOUSEL, frame 129, ?CFFILE) and
 ' as the web server's images (image.bin and the five .jpg, laid out as Class_LAN cuts them).
 Imports System.Drawing
 Imports System.Drawing.Imaging
@@ -31,9 +31,11 @@ Friend Module Pictures
 
     ''' <summary>
     ''' One grain's pictures in a real-time frame 129 (Class_GazouRGB): for pictures 1-4 (>START /G bits
-    ''' 1, 2, 4, 8) a flag and, when taken, lines, dots and each plane as size and pixels.
+    ''' 1, 2, 4, 8) a flag and, when taken, lines, dots and each plane as size and pixels. With yuv, an image
+    ''' slot of ?CFFILE (Class_GazouYUV): picture 1 as flag 2 (YUV784) in Y, U and V planes, the others as
+    ''' flag 1, uncompressed in the layout of stubs/native/dct.c.
     ''' </summary>
-    Friend Function RgbSet(ByVal g As Grain, ByVal mask As Integer) As Byte()
+    Friend Function RgbSet(ByVal g As Grain, ByVal mask As Integer, Optional ByVal yuv As Boolean = False) As Byte()
         Dim out As New List(Of Byte)
         For img As Integer = 1 To 4
             If (mask And (1 << (img - 1))) = 0 Then
@@ -42,7 +44,8 @@ Friend Module Pictures
             End If
             Dim lines, dots As Integer
             Dim pl As List(Of Byte()) = Planes(g, img, 8, lines, dots)
-            out.Add(1)
+            If yuv And img = 1 Then pl = ToYuv(pl)
+            out.Add(CByte(If(yuv And img = 1, 2, 1)))
             out.AddRange(Discriminator.U16(lines))
             out.Add(CByte(dots))
             For Each p As Byte() In pl
@@ -51,6 +54,19 @@ Friend Module Pictures
             Next
         Next
         Return out.ToArray()
+    End Function
+
+    ''' <summary>R, G and B planes as Y, U and V (the inverse of dct.c's YUVtoRGB).</summary>
+    Private Function ToYuv(ByVal rgb As List(Of Byte())) As List(Of Byte())
+        Dim n As Integer = rgb(0).Length
+        Dim y(n - 1), u(n - 1), v(n - 1) As Byte
+        For i As Integer = 0 To n - 1
+            Dim l As Double = 0.299 * rgb(0)(i) + 0.587 * rgb(1)(i) + 0.114 * rgb(2)(i)
+            y(i) = CByte(Math.Round(l))
+            u(i) = CByte(Math.Max(0, Math.Min(255, Math.Round(128 + (rgb(2)(i) - l) / 1.772))))
+            v(i) = CByte(Math.Max(0, Math.Min(255, Math.Round(128 + (rgb(0)(i) - l) / 1.402))))
+        Next
+        Return New List(Of Byte())({y, u, v})
     End Function
 
     Private Const WebScale As Double = 12
