@@ -182,7 +182,7 @@ Public Class Class_Gazou
 			If m_nGazou_Dummy_Flag = 1 Then
 				m_nGazou_Dummy_Line = get_Int(MidB(strBuffer, nPos + 1, 2))
 				m_nGazou_Dummy_Dot = AscW(MidB(strBuffer, nPos + 3, 1))
-				nResult = nResult + 4
+				nResult = 4
 			Else
 				m_nGazou_Dummy_Line = 0
 				m_nGazou_Dummy_Dot = 0
