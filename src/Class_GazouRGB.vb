@@ -44,10 +44,13 @@ Public Class Class_GazouRGB
 
 		nCount = 1
 
+		' Set before waiting, so that clearing it stops the read loop.
+		bSyoriFlag = True
+
 		'--------------------------------------
 		'GazouFlag1
 		Call Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, (nCount - 1) + 1)
-		m_nGazou1_Flag = AscW(Mid(strBuffer, nCount, 1))
+		m_nGazou1_Flag = Get_Char(strBuffer, nCount)
 		nCount = nCount + 1
 
 		' Flag 1 or 128 means the image is present. Otherwise only the flag byte is used, and the
@@ -62,7 +65,7 @@ Public Class Class_GazouRGB
 			nCount = nCount + 2
 
 			'Gazou1Dot
-			m_nGazou1_Dot = AscW(Mid(strBuffer, nCount, 1))
+			m_nGazou1_Dot = Get_Char(strBuffer, nCount)
 			nCount = nCount + 1
 
 			'Gazou1Size
@@ -111,7 +114,7 @@ Public Class Class_GazouRGB
 		'-------------------------------------------------------------------------------------------------------------
 		'Gazou2Flag
 		Call Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, (nCount - 1) + 1)
-		m_nGazou2_Flag = AscW(Mid(strBuffer, nCount, 1))
+		m_nGazou2_Flag = Get_Char(strBuffer, nCount)
 		nCount = nCount + 1
 
 		If m_nGazou2_Flag = 1 Or m_nGazou2_Flag = 128 Then
@@ -124,7 +127,7 @@ Public Class Class_GazouRGB
 			nCount = nCount + 2
 
 			'Gazou2Dot
-			m_nGazou2_Dot = AscW(Mid(strBuffer, nCount, 1))
+			m_nGazou2_Dot = Get_Char(strBuffer, nCount)
 			nCount = nCount + 1
 
 			'Gazou2Size
@@ -143,7 +146,7 @@ Public Class Class_GazouRGB
 		'-------------------------------------------------------------------------------------------------------------
 		'Gazou3Flag
 		Call Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, (nCount - 1) + 1)
-		m_nGazou3_Flag = AscW(Mid(strBuffer, nCount, 1))
+		m_nGazou3_Flag = Get_Char(strBuffer, nCount)
 		nCount = nCount + 1
 
 		If m_nGazou3_Flag = 1 Or m_nGazou3_Flag = 128 Then
@@ -156,7 +159,7 @@ Public Class Class_GazouRGB
 			nCount = nCount + 2
 
 			'Gazou3Dot
-			m_nGazou3_Dot = AscW(Mid(strBuffer, nCount, 1))
+			m_nGazou3_Dot = Get_Char(strBuffer, nCount)
 			nCount = nCount + 1
 
 			'Gazou3Size
@@ -175,7 +178,7 @@ Public Class Class_GazouRGB
 		'-------------------------------------------------------------------------------------------------------------
 		'Gazou4Flag
 		Call Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, (nCount - 1) + 1)
-		m_nGazou4_Flag = AscW(Mid(strBuffer, nCount, 1))
+		m_nGazou4_Flag = Get_Char(strBuffer, nCount)
 		nCount = nCount + 1
 
 		If m_nGazou4_Flag = 1 Or m_nGazou4_Flag = 128 Then
@@ -189,7 +192,7 @@ Public Class Class_GazouRGB
 			nCount = nCount + 2
 
 			'Gazou4Dot
-			m_nGazou4_Dot = AscW(Mid(strBuffer, nCount, 1))
+			m_nGazou4_Dot = Get_Char(strBuffer, nCount)
 			nCount = nCount + 1
 
 			'Gazou4Size
@@ -207,7 +210,7 @@ Public Class Class_GazouRGB
 
 
 		' Keeps the unread tail. With nCount = 11 and 15 chars buffered, the last 5 remain.
-		strBuffer = Mid(strBuffer, nCount, Len(strBuffer) - (nCount - 1))
+		strBuffer = Mid(strBuffer, nCount)
 
 
 	End Function
@@ -223,9 +226,6 @@ Public Class Class_GazouRGB
 		If Len(strBuffer) >= nLength Then
 			Exit Sub
 		End If
-
-		' Set before waiting, so that clearing it stops the read loop.
-		bSyoriFlag = True
 
 		Do While bSyoriFlag = True
 

@@ -161,6 +161,19 @@ Module modFnc
 	End Function
 	
 	'-------------------------------------------------------------------------------
+	'機能：文字列の指定位置の文字コードを返す（位置が文字列の外なら0）
+	'引数：strData  対象文字列
+	'　　：lngPos   位置
+	'返値：Long     文字コード
+	'-------------------------------------------------------------------------------
+	Public Function Get_Char(ByVal strData As String, ByVal lngPos As Long) As Long
+		If lngPos > Len(strData) Then
+			Return 0
+		End If
+		Return AscW(Mid(strData, lngPos, 1))
+	End Function
+	
+	'-------------------------------------------------------------------------------
 	'機能：AscB関数　文字列の内部表現を数値に変換
 	'引数：strData   対象文字列
 	'返値：Long      文字コード(内部コード)
