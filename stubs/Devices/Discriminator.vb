@@ -30,7 +30,6 @@ Friend Class Discriminator
     Private ReadOnly machine As Integer
     Private ReadOnly real As Boolean
     Private ReadOnly flags As Integer
-    Private ReadOnly web As Boolean
     Private ReadOnly netWeight(52) As Double
     Private measured As Integer
     Friend ReadOnly Log As New List(Of Measurement)
@@ -57,10 +56,7 @@ Friend Class Discriminator
                 Add(s, Grains(s), Now.AddMinutes(Log.Count - samples.Count))
             Next
         End If
-        If opt.ContainsKey("http") Then
-            web = True
-            Call New WebServer(CInt(opt("http")), Me).Start()
-        End If
+        If opt.ContainsKey("http") Then Call New WebServer(CInt(opt("http")), Me).Start()
     End Sub
 
     Public Sub Run()
@@ -387,14 +383,13 @@ Friend Class Discriminator
 
     ''' <summary>
     ''' ?MEASURELOG /U: the log as 1000 slots, a 750-byte record per measurement and 300 zero bytes per
-    ''' empty slot. With /Z: the number of records first, then the records; the count is binary, or two
-    ''' digits of text on a device with its web server (S001 reads it so there, Class_IkkatuB_Web).
+    ''' empty slot. With /Z: the number of records first (2 bytes, high byte first), then the records.
     ''' </summary>
     Private Function MeasureLog(ByVal counted As Boolean) As Byte()
         Dim out As New List(Of Byte)
         SyncLock Log
-            If counted Then out.AddRange(If(web, Encoding.ASCII.GetBytes(Math.Min(Log.Count, 99).ToString("00")), U16(Log.Count)))
-            For Each m As Measurement In Log.Take(If(counted And web, 99, 1000))
+            If counted Then out.AddRange(U16(Log.Count))
+            For Each m As Measurement In Log.Take(1000)
                 out.AddRange(Record(m))
             Next
             If Not counted Then out.AddRange(New Byte(300 * Math.Max(0, 1000 - Log.Count) - 1) {})
