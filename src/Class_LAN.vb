@@ -205,6 +205,7 @@ Public Class Class_LAN
                             ' The upper bound is the byte offset of the last pixel. For 100 × 100
                             ' pixels it is 39996.
                             For i = 0 To (objImageBmp32.Width * objImageBmp32.Height - 1) * 4 Step 4
+                                j += 1
                                 b = Marshal.ReadByte(objImageBmpData.Scan0, i + 0)
                                 c = Marshal.ReadByte(objImageBmpData.Scan0, i + 1)
                                 g = Marshal.ReadByte(objImageBmpData.Scan0, i + 2)
@@ -226,6 +227,7 @@ Public Class Class_LAN
                             '表面擦傷
                             SetGammaLut(V200_Gamma(1), V200_GammaOffset(1))
                             For i = 0 To (objImageBmp32.Width * objImageBmp32.Height - 1) * 4 Step 4
+                                j += 1
                                 b = Marshal.ReadByte(objImageBmpData.Scan0, i + 0)
                                 c = Marshal.ReadByte(objImageBmpData.Scan0, i + 1)
                                 g = Marshal.ReadByte(objImageBmpData.Scan0, i + 2)
@@ -247,6 +249,7 @@ Public Class Class_LAN
                             '内部検査
                             SetGammaLut(V200_Gamma(2), V200_GammaOffset(2))
                             For i = 0 To (objImageBmp32.Width * objImageBmp32.Height - 1) * 4 Step 4
+                                j += 1
                                 b = Marshal.ReadByte(objImageBmpData.Scan0, i + 0)
                                 c = Marshal.ReadByte(objImageBmpData.Scan0, i + 1)
                                 g = Marshal.ReadByte(objImageBmpData.Scan0, i + 2)
@@ -268,6 +271,7 @@ Public Class Class_LAN
                             '残留殻
                             SetGammaLut(V200_Gamma(3), V200_GammaOffset(3))
                             For i = 0 To (objImageBmp32.Width * objImageBmp32.Height - 1) * 4 Step 4
+                                j += 1
                                 ' Case 4 copies the gamma-corrected red byte into all three
                                 ' channels, giving grey. Case 5 does the same with green.
                                 g = Marshal.ReadByte(objImageBmpData.Scan0, i + 2)
@@ -286,6 +290,7 @@ Public Class Class_LAN
                             '背面撮影
                             SetGammaLut(V200_Gamma(4), V200_GammaOffset(4))
                             For i = 0 To (objImageBmp32.Width * objImageBmp32.Height - 1) * 4 Step 4
+                                j += 1
                                 g = Marshal.ReadByte(objImageBmpData.Scan0, i + 1)
                                 g = CByte(mGammaLut(g))
 
@@ -310,7 +315,7 @@ Public Class Class_LAN
                     End If
                 End Try
                 '画像ファイルを読み込んで作成
-                objImageSaveBmp = New Bitmap(1320, CInt((nHeight + 19) / 20 * 118.8), Imaging.PixelFormat.Format32bppRgb)
+                objImageSaveBmp = New Bitmap(1320, CInt(((nHeight + 19) \ 20) * 118.8), Imaging.PixelFormat.Format32bppRgb)
                 objImageSaveGrf = Graphics.FromImage(objImageSaveBmp)
                 '背景黒で塗り潰し
                 objImageSaveGrf.FillRectangle(Brushes.Black, 0, 0, objImageSaveBmp.Width, objImageSaveBmp.Height)
@@ -347,6 +352,7 @@ Public Class Class_LAN
                         End If
                     Next
                 Next
+                objImageSaveGrf.Dispose()
                 ' Overwrites the downloaded JPEG at sPath with the tiled composite.
                 objImageSaveBmp.Save(sPath, Imaging.ImageFormat.Jpeg)
                 objImageBmp.Dispose()
@@ -433,7 +439,7 @@ Public Class Class_LAN
                 ''を算出
 
                 For index = 0 To buf.Length Step 2
-                    If index < 20000 Then
+                    If index < 20000 AndAlso index < buf.Length - 1 Then
                         If (buf(index) = 0) And (buf(index + 1) = 0) Then
                             If index >= 2 Then
                                 k = buf(index - 2) + buf(index - 1) * 256
@@ -444,7 +450,7 @@ Public Class Class_LAN
                             Exit For
                         End If
                     Else
-                        j = buf(19998) + buf(19999) * 256
+                        j = buf(index - 2) + buf(index - 1) * 256
                         strURI = "http://" & LAN_Address & "/alvotec/database/" & j.ToString("00000") & "/"
                         Exit For
                     End If
@@ -488,7 +494,7 @@ Public Class Class_LAN
                 ''ファイルを先頭からサーチし、終端(0)または最後まで登録されているインデックス
                 ''をリストに追加する
                 For index = 0 To buf.Length Step 2
-                    If index < 20000 Then
+                    If index < 20000 AndAlso index < buf.Length - 1 Then
                         If (buf(index) = 0) And (buf(index + 1) = 0) Then
                             '0見つかった場合
                             Return True

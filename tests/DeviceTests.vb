@@ -213,8 +213,8 @@ Public Class DeviceTests
         Kokuryu()
         Assert.Empty(Messages)
         Assert.Equal("*", F.frmS001.Label_NewMachine.Text)
-        Assert.Equal("35,12,3,2,5.1 35,5.1,63 35,63" & Jpegs(321), Saved(1))
-        Assert.Equal("25,13,0,5,4.9 25,4.9,80 25,80" & Jpegs(261), Saved(2))
+        Assert.Equal("35,12,3,2,5.1 35,5.1,63 35,63" & Jpegs(238), Saved(1))
+        Assert.Equal("25,13,0,5,4.9 25,4.9,80 25,80" & Jpegs(238), Saved(2))
     End Sub
 
     ' A counted run for more grains than the sample holds is refused by the device and reported; one
@@ -348,7 +348,7 @@ Public Class DeviceTests
         Assert.Equal("一括受信完了しました。", Ikkatu())
         Assert.Empty(Messages)
         Assert.Equal("1,21,33,3|2,21,33,3|3,22,25,5|4,23,10,0", Q("SELECT TDx_Main.サンプルNo, 受付番号, 測定粒数, 胴割粒 FROM TDx_Main, TDx_粒測定値 WHERE TDx_Main.サンプルNo = TDx_粒測定値.サンプルNo ORDER BY TDx_Main.サンプルNo"))
-        If web Then Assert.Equal("25,22,5,0,5 25,0,35 25,35" & Jpegs(261), Saved(3))
+        If web Then Assert.Equal("25,22,5,0,5 25,0,35 25,35" & Jpegs(238), Saved(3))
     End Sub
 
     ' From a device with the CF card (/H 256) each new measurement's images (/H 1, 4, 8: pictures 1, 3, 4)
