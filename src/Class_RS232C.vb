@@ -59,6 +59,9 @@ Public Class Class_RS232C
         Me.objPort.DiscardInBuffer()
         Return True
 Err_handler:
+        If Not objADORs1 Is Nothing Then
+            If objADORs1.State = ADODB.ObjectStateEnum.adStateOpen Then objADORs1.Close()
+        End If
         Me.objPort.Close()
         Return False
     End Function
