@@ -205,7 +205,7 @@ Partial Public Class Class_Sokutei
                 ' Detail8 into 青未熟粒.
                 rs2.Fields("中未熟粒").Value = Proc_Round(+m_Data("Detail5") + m_Data("Detail6") + m_Data("Detail7") + m_Data("Detail8") + m_Data("Detail26") + m_Data("Detail9"), 0)
                 rs2.Fields("中被害粒").Value = Proc_Round(+m_Data("Detail10") + m_Data("Detail12") + m_Data("Detail13") + m_Data("Detail14") + m_Data("Detail15") _
-                 + m_Data("Detail16") + m_Data("Detail17") + m_Data("Detail18"), 0)
+                 + m_Data("Detail16") + m_Data("Detail17") + m_Data("Detail18") + m_Data("Detail19"), 0)
                 rs2.Fields("中死米").Value = Proc_Round(+m_Data("Detail20") + m_Data("Detail21"), 0)
                 rs2.Fields("中着色粒").Value = Proc_Round(+m_Data("Detail22") + m_Data("Detail23") + m_Data("Detail24"), 0)
 

@@ -193,6 +193,16 @@ Public Class DeviceTests
         Assert.Equal(String.Format("25,13,0,5,4.9 25,4.9,{0} 25,{0} 25,{0}", c2) & jpg, Saved(2))
     End Sub
 
+    ' In transmissive mode (玄米) the damaged-grain group 中被害粒 counts その他被害粒 (class 19) too.
+    <Fact>
+    Public Sub Transmissive_damaged_grain_group_counts_other_damaged_grains()
+        Open(1, "counts=1:30,10:2,19:4 receipt=12", "", Kind(1))
+        Ctl("optSmode_2").Checked = True
+        Add()
+        Kokuryu()
+        Assert.Equal("6,4", Q("SELECT 中被害粒, その他被害粒 FROM TDx_粒測定値 WHERE サンプルNo = 1"))
+    End Sub
+
     ' The five pictures of a measurement over LAN, 20 grains a row.
     Private Shared Function Jpegs(ByVal height As Integer) As String
         Return String.Concat(Enumerable.Range(1, 5).Select(Function(i) " " & i & ":1320x" & height))
