@@ -3,6 +3,8 @@ Option Explicit On
 
 Partial Public Class Class_Sokutei
 
+    Private m_bSerialDetailOK As Boolean
+
     'ソフト№
     'サンプル№
 
@@ -23,8 +25,8 @@ Partial Public Class Class_Sokutei
     ' *************************************************************************************************
     Public Function Get_Detail() As Boolean
 
-        ' Returns False only when sending the command fails. A cancel, a serial timeout or a parse
-        ' error still returns True.
+        ' Returns False when sending the command fails, on a cancel, or when the detail data is
+        ' not read completely.
         Dim bRet As Boolean
         Dim ReadBuf() As Byte
 
@@ -45,6 +47,7 @@ Partial Public Class Class_Sokutei
             Else
                 strBuffer = ""
                 m_bUSBFlag = True
+                Get_Detail = False
                 Do While (m_bUSBFlag = True) And (m_bCancel = False)
 
                     ' m_bUSBFlag and m_bCancel are not changed in this loop, so it ends only on a
@@ -66,6 +69,7 @@ Partial Public Class Class_Sokutei
                         ' characters before parsing starts.
                         If Len(strBuffer) >= nDetailDataSize Then
                             Analyze_Detail()
+                            Get_Detail = True
                             Exit Do
                         End If
                     End If
@@ -116,6 +120,9 @@ Partial Public Class Class_Sokutei
                 Loop While WhileControl <= 99
 
                 AnalyzeDetail_Serial()
+                If Not m_bSerialDetailOK Then
+                    Get_Detail = False
+                End If
             End If
 
         End If
@@ -222,6 +229,7 @@ Partial Public Class Class_Sokutei
 
         Dim i As Integer
 
+        m_bSerialDetailOK = False
         Try
 
             ' BitConverter.ToString writes each byte as two hex digits joined by "-". After
@@ -267,10 +275,15 @@ Partial Public Class Class_Sokutei
                 BufSt = BufSt + 440
 
             Next
+            m_bSerialDetailOK = True
 
         Catch ex As Exception
-            ' "Count" is already stored, so after a failure m_Detail can hold fewer items than
-            ' Count says. i is 0 if the failure came before the first item.
+            ' After a failure "Count" is stored again as the number of complete items. i is 0 if
+            ' the failure came before the first item.
+            If i > 0 Then
+                m_Detail.Remove("Count")
+                m_Detail.Add(i - 1, "Count")
+            End If
             MessageBox.Show("RecER:" & i)
         End Try
 
@@ -391,80 +404,89 @@ Partial Public Class Class_Sokutei
 
         'Connectionオブジェクトにデータベースを関連付ける
         cnn = New ADODB.Connection
-        cnn.Open(sDataSource)
-        cat.ActiveConnection = cnn
+        Try
+            cnn.Open(sDataSource)
+            cat.ActiveConnection = cnn
 
-        'Tableを追加する
-        Dim tbl As ADOX.Table = New ADOX.Table
-        tbl.Name = cmd
-        cat.Tables.Append(tbl)
+            'Tableを追加する
+            Dim tbl As ADOX.Table = New ADOX.Table
+            tbl.Name = cmd
+            cat.Tables.Append(tbl)
 
-        'Columnオブジェクトを作成し、プロパティを設定する
-        col = New ADOX.Column
-        col.Name = "ID"
-        col.Type = ADOX.DataTypeEnum.adInteger
+            'Columnオブジェクトを作成し、プロパティを設定する
+            col = New ADOX.Column
+            col.Name = "ID"
+            col.Type = ADOX.DataTypeEnum.adInteger
 
-        ' The provider-specific Autoincrement property can only be reached after ParentCatalog is
-        ' set.
-        col.ParentCatalog = cat
-        'AutoIncrementプロパティをTrueに設定する（自動採番にする）
-        col.Properties("Autoincrement").Value = True
+            ' The provider-specific Autoincrement property can only be reached after ParentCatalog is
+            ' set.
+            col.ParentCatalog = cat
+            'AutoIncrementプロパティをTrueに設定する（自動採番にする）
+            col.Properties("Autoincrement").Value = True
 
-        'テーブルにIDという名前の自動採番列を追加する
-        cat.Tables(cmd).Columns.Append(col)
+            'テーブルにIDという名前の自動採番列を追加する
+            cat.Tables(cmd).Columns.Append(col)
 
-        With cat.Tables(cmd).Columns
-            .Append("AreaU", ADOX.DataTypeEnum.adDouble)
-            .Append("AreaS", ADOX.DataTypeEnum.adDouble)
-            .Append("Length", ADOX.DataTypeEnum.adDouble)
-            .Append("Width", ADOX.DataTypeEnum.adDouble)
-            .Append("Thick", ADOX.DataTypeEnum.adDouble)
-            .Append("Hakudo", ADOX.DataTypeEnum.adDouble)
-            .Append("Hanbetsu", ADOX.DataTypeEnum.adInteger)
-            .Append("Yobi1", ADOX.DataTypeEnum.adDouble)
-            .Append("Yobi2", ADOX.DataTypeEnum.adDouble)
-        End With
+            With cat.Tables(cmd).Columns
+                .Append("AreaU", ADOX.DataTypeEnum.adDouble)
+                .Append("AreaS", ADOX.DataTypeEnum.adDouble)
+                .Append("Length", ADOX.DataTypeEnum.adDouble)
+                .Append("Width", ADOX.DataTypeEnum.adDouble)
+                .Append("Thick", ADOX.DataTypeEnum.adDouble)
+                .Append("Hakudo", ADOX.DataTypeEnum.adDouble)
+                .Append("Hanbetsu", ADOX.DataTypeEnum.adInteger)
+                .Append("Yobi1", ADOX.DataTypeEnum.adDouble)
+                .Append("Yobi2", ADOX.DataTypeEnum.adDouble)
+            End With
 
-        'IDという名前でプライマリキーを作成するには、
-        'まず、同じ名前のKeyオブジェクトを作成し、プロパティを設定する
-        prmKey = New ADOX.Key
-        prmKey.Name = "PrimaryKey"
-        prmKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
-        prmKey.RelatedTable = cmd
+            'IDという名前でプライマリキーを作成するには、
+            'まず、同じ名前のKeyオブジェクトを作成し、プロパティを設定する
+            prmKey = New ADOX.Key
+            prmKey.Name = "PrimaryKey"
+            prmKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            prmKey.RelatedTable = cmd
 
-        'ColumnオブジェクトのNameプロパティに、キーにする列の名前を設定する
-        prmKey.Columns.Append("ID")
-        '設定が終わったら、TableオブジェクトにKeyオブジェクトを追加する
-        cat.Tables(cmd).Keys.Append(prmKey)
+            'ColumnオブジェクトのNameプロパティに、キーにする列の名前を設定する
+            prmKey.Columns.Append("ID")
+            '設定が終わったら、TableオブジェクトにKeyオブジェクトを追加する
+            cat.Tables(cmd).Keys.Append(prmKey)
 
-        cnn = CType(cat.ActiveConnection, ADODB.Connection)
+            cnn = CType(cat.ActiveConnection, ADODB.Connection)
 
-        rs = New ADODB.Recordset
-        rs.Open(cmd, cnn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
+            rs = New ADODB.Recordset
+            rs.Open(cmd, cnn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
 
-        ' Only the seven named values per item are written. The "j_i" entries are not saved, and
-        ' Yobi1 and Yobi2 are always 0.
-        DetailTubu = m_Detail("Count")
-        For i = 1 To DetailTubu
+            ' Only the seven named values per item are written. The "j_i" entries are not saved, and
+            ' Yobi1 and Yobi2 are always 0.
+            DetailTubu = m_Detail("Count")
+            For i = 1 To DetailTubu
 
 
-            rs.AddNew()
-            rs("AreaU").Value = m_Detail("AreaU" & i)
-            rs("AreaS").Value = m_Detail("AreaS" & i)
-            ' ADO field lookup ignores case, so "length" and "hanbetsu" find the Length and
-            ' Hanbetsu columns.
-            rs("length").Value = m_Detail("Length" & i)
-            rs("Width").Value = m_Detail("Width" & i)
-            rs("Thick").Value = m_Detail("Thick" & i)
-            rs("Hakudo").Value = m_Detail("Hakudo" & i)
-            rs("hanbetsu").Value = m_Detail("Hanbetsu" & i)
+                rs.AddNew()
+                rs("AreaU").Value = m_Detail("AreaU" & i)
+                rs("AreaS").Value = m_Detail("AreaS" & i)
+                ' ADO field lookup ignores case, so "length" and "hanbetsu" find the Length and
+                ' Hanbetsu columns.
+                rs("length").Value = m_Detail("Length" & i)
+                rs("Width").Value = m_Detail("Width" & i)
+                rs("Thick").Value = m_Detail("Thick" & i)
+                rs("Hakudo").Value = m_Detail("Hakudo" & i)
+                rs("hanbetsu").Value = m_Detail("Hanbetsu" & i)
 
-            rs("Yobi1").Value = 0
-            rs("Yobi2").Value = 0
-            rs.Update()
-        Next
-        rs.Close()
-        cnn.Close()
+                rs("Yobi1").Value = 0
+                rs("Yobi2").Value = 0
+                rs.Update()
+            Next
+            rs.Close()
+            cnn.Close()
+        Finally
+            If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then
+                rs.Close()
+            End If
+            If cnn.State <> ADODB.ObjectStateEnum.adStateClosed Then
+                cnn.Close()
+            End If
+        End Try
 
     End Sub
 
