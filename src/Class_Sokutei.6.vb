@@ -338,6 +338,7 @@ Partial Public Class Class_Sokutei
 
         ' gra1 must already refer to a Graphics; this method never assigns it.
         gra1.DrawImage(im, offsetX, offsetY, nBmpSrcWidth, nBmpSrcHeight)
+        DImage.Dispose()
     End Sub
 
     ''' <summary>
@@ -363,6 +364,7 @@ Partial Public Class Class_Sokutei
         objForm.PictureDest.Image = New Bitmap(width, height, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
         gra = Graphics.FromImage(objForm.PictureDest.Image)
         gra.DrawImage(objForm.PicResult.Image, 0, 0, width, height)
+        gra.Dispose()
 
         ' An existing file at this path is overwritten.
         objForm.PictureDest.image.Save(Header, System.Drawing.Imaging.ImageFormat.Jpeg)
