@@ -33,34 +33,39 @@ Partial Public Class Class_Sokutei
         SQL_Server = "provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & sMDBPath & ";"
         cnDb = New ADODB.Connection
         cnDb.Open(SQL_Server)
-        ' Catalogオブジェクトの生成
-        Catlog1 = New ADOX.Catalog
-        Catlog1.ActiveConnection = cnDb
-        Dim Table1 As New ADOX.Table
-        Table1.Name = sItemName
-        ' テーブルの追加
-        Catlog1.Tables.Append(Table1)
-        With Catlog1.Tables(sItemName).Columns
-            .Append("GazouNo", ADOX.DataTypeEnum.adInteger)
-            .Append("Syubetu", ADOX.DataTypeEnum.adInteger)
-        End With
-        '  キーの定義
-        Key1 = New ADOX.Key
-        Key1.Name = "PrimaryKey"
-        Key1.Type = ADOX.KeyTypeEnum.adKeyPrimary
-        Key1.RelatedTable = sItemName
-        Key1.Columns.Append("GazouNo", ADOX.DataTypeEnum.adVarWChar)
-        recSet = New ADODB.Recordset
-        recSet.Open(sItemName, cnDb, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
-        ' Row n stores nSyubetu(n - 1), so GazouNo runs from 1 to UBound. With UBound 3, elements
-        ' 0 to 2 are written.
-        For n = 1 To UBound(nSyubetu)
-            recSet.AddNew()
-            recSet.Fields("GazouNo").Value = n
-            recSet.Fields("Syubetu").Value = nSyubetu(n - 1)
-            recSet.Update()
-        Next
-        recSet.Close()
+        Try
+            ' Catalogオブジェクトの生成
+            Catlog1 = New ADOX.Catalog
+            Catlog1.ActiveConnection = cnDb
+            Dim Table1 As New ADOX.Table
+            Table1.Name = sItemName
+            ' テーブルの追加
+            Catlog1.Tables.Append(Table1)
+            With Catlog1.Tables(sItemName).Columns
+                .Append("GazouNo", ADOX.DataTypeEnum.adInteger)
+                .Append("Syubetu", ADOX.DataTypeEnum.adInteger)
+            End With
+            '  キーの定義
+            Key1 = New ADOX.Key
+            Key1.Name = "PrimaryKey"
+            Key1.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            Key1.RelatedTable = sItemName
+            Key1.Columns.Append("GazouNo", ADOX.DataTypeEnum.adVarWChar)
+            Catlog1.Tables(sItemName).Keys.Append(Key1)
+            recSet = New ADODB.Recordset
+            recSet.Open(sItemName, cnDb, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdTable)
+            ' Row n stores nSyubetu(n - 1), so GazouNo runs from 1 to UBound. With UBound 3, elements
+            ' 0 to 2 are written.
+            For n = 1 To UBound(nSyubetu)
+                recSet.AddNew()
+                recSet.Fields("GazouNo").Value = n
+                recSet.Fields("Syubetu").Value = nSyubetu(n - 1)
+                recSet.Update()
+            Next
+            recSet.Close()
+        Finally
+            cnDb.Close()
+        End Try
         ' 画像DB作成処理完了
 
         ' データベースアクセス　＞　計測処理DB 主処理マスタ
@@ -270,6 +275,7 @@ Partial Public Class Class_Sokutei
         If WK_Mkei > 0 Then
             Call Get_DetailB(WK_Mkei, WK_Ysyuu)
         End If
+        Get_CFFile = Not m_bCancel
     End Function
     Public Function Get_WebFile(ByVal sURI As String) As Boolean
         Dim i As Integer
