@@ -430,6 +430,9 @@ Partial Public Class Class_Sokutei
 
 ' Every early exit jumps here with bytRt still False.
 CREATE_EXIT:
+        If WK_Rs.State <> ObjectStateEnum.adStateClosed Then WK_Rs.Close()
+        If RS_Rs.State <> ObjectStateEnum.adStateClosed Then RS_Rs.Close()
+        If w_Cn.State <> ObjectStateEnum.adStateClosed Then w_Cn.Close()
         Return bytRt
 
     End Function
