@@ -52,7 +52,9 @@ Partial Public Class Class_Sokutei
     Public Function Discharge_Stop() As Boolean
         Dim bRet As Boolean = True
         bRet = Communication_Start()
-        bRet = m_objCommunication.Communication_Write(">DISCHARGE /0 " & Chr(26))
+        If bRet Then
+            bRet = m_objCommunication.Communication_Write(">DISCHARGE /0 " & Chr(26))
+        End If
         If Not m_objCommunication Is Nothing Then
             m_objCommunication.Communication_End()
         End If
@@ -102,6 +104,7 @@ Partial Public Class Class_Sokutei
                 If Math.Abs(Now.Millisecond - nTime) > 50 Then
                     nTime = Now.Millisecond
                     strRead = m_objCommunication.Communication_Read()
+                    strBuffer = strBuffer & strRead
                     If InStr(1, strRead, Chr(26)) > 1 Then
                         If Not Analyze_Param() Then
                             bResult = False
@@ -109,7 +112,6 @@ Partial Public Class Class_Sokutei
                         End If
                         modS001.m_bUSBFlag = False
                     End If
-                    strBuffer = strBuffer & strRead
                 End If
                 modFnc.DoEvents()
             Loop
@@ -126,7 +128,7 @@ Partial Public Class Class_Sokutei
         For nRetry = 1 To 10
             bRet = m_objCommunication.Communication_Write("?KENRYOSEN " & Chr(26))
             If Not bRet Then
-                Exit Function
+                Return -99
             End If
             strBuffer = ""
             modS001.m_bUSBFlag = True

@@ -83,9 +83,7 @@ Friend Class Discriminator
                     ' S001 takes the first character, the grain kind, once 7 have come.
                     port.Send(Block(CStr(kind).PadRight(8)))
                 Case "?PARAM"
-                    ' S001 parses what came before the block holding Chr(26), so that comes alone.
-                    port.Send(Block(Param()))
-                    port.Send(Block(" " & Chr(26)))
+                    port.Send(Block(Param() & " " & Chr(26)))
                 Case ">START"
                     Start(Arg(w, "#"), Arg(w, "D"), Arg(w, "G"))
                 Case "?RESULT"
