@@ -61,7 +61,9 @@ Partial Public Class Form_Gazou
 
             objDDA = CType(Me.Controls("Label1_" & i), Label)
             obj = CType(Me.Controls("PictureA_" & i), PictureBox)
+            f = obj.Image
             obj.Image = Nothing
+            If f IsNot Nothing Then f.Dispose()
             f = New Bitmap(obj.Width, obj.Height)
             obj.Image = f
             gr = Graphics.FromImage(obj.Image)
@@ -96,6 +98,7 @@ Partial Public Class Form_Gazou
             Else
                 objDDA.Text = ""
             End If
+            gr.Dispose()
 
         Next i
 
@@ -256,6 +259,10 @@ Partial Public Class Form_Gazou
             End If
         Next i
 
+        If cnt = 0 Then
+            Exit Sub
+        End If
+
         If cnt < 20 Then
             BmpWidth = cnt * 66
         Else
@@ -303,6 +310,8 @@ Partial Public Class Form_Gazou
 
 
         img.Save(SaveFileDialog1.FileName, Imaging.ImageFormat.Jpeg)
+        objGra.Dispose()
+        img.Dispose()
 
 
     End Sub
@@ -461,6 +470,7 @@ Partial Public Class Form_Gazou
 
         With e.Graphics
 
+            PenStyle.Dispose()
             PenStyle = New Pen(Color.Black)
             PenStyle.Width = 1 * 0.1         '囲いの太さ
 
@@ -470,10 +480,12 @@ Partial Public Class Form_Gazou
             ' The frame is 67 mm wide and 30 x 5 + 26 = 176 mm high, starting at 13, 20. The pen
             ' is 0.1 mm wide.
             .DrawRectangle(PenStyle, 13, 20, 67, 30 * 5 + 26)
+            fontSet.Dispose()
             fontSet = New Font("ＭＳ ゴシック", 20, FontStyle.Bold, GraphicsUnit.Point)    'フォント作成
             .DrawString(b1, fontSet, Brushes.Black, 13, 10, Align)     'フォント表示
 
             'サンプルNo
+            fontSet.Dispose()
             fontSet = New Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)    'フォント作成
             .DrawString("サンプルNo", fontSet, Brushes.Black, 14, (30 - 8), Align)     'フォント表示
 
@@ -636,6 +648,7 @@ Partial Public Class Form_Gazou
                 .DrawString(JiyuKomoku4, fontSet, Brushes.Black, New RectangleF(25, (160 - 8), 50, 26 - 16), Align)     'フォント表示
             End If
 
+            fontSet.Dispose()
             fontSet = New Font("ＭＳ ゴシック", 11, FontStyle.Bold, GraphicsUnit.Point)    'フォント作成
 
             If blnhmemo Then
@@ -651,6 +664,7 @@ Partial Public Class Form_Gazou
 
         End With
 EndBlock:
+        fontSet.Dispose()
 
     End Sub
 
