@@ -17,12 +17,14 @@ Partial Public Class Form_Gazou
         With e.Graphics
             Align.Alignment = StringAlignment.Near
             Align.LineAlignment = StringAlignment.Near
+            If fontSet IsNot Nothing Then fontSet.Dispose()
             fontSet = New System.Drawing.Font("ＭＳ ゴシック", 18, FontStyle.Bold, GraphicsUnit.Point)
 
             ' 枠線の描画
             'Sample枠
             .DrawRectangle(PenStyle, 13, 20, 67, 176)
 
+            fontSet.Dispose()
             fontSet = New System.Drawing.Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
 
             'サンプルno
@@ -164,6 +166,7 @@ Partial Public Class Form_Gazou
             End If
 
             ' The memo uses a smaller font so that more text fits in the box.
+            fontSet.Dispose()
             fontSet = New System.Drawing.Font("ＭＳ ゴシック", 11, FontStyle.Bold, GraphicsUnit.Point)
             If blnhmemo Then
                 .DrawString("メ　モ :", fontSet, Brushes.Black, 17, 170, Align)
