@@ -92,6 +92,9 @@ Partial Public Class Form_Gazou
 		End Select
 		
 		
+		If Rs2.State = ADODB.ObjectStateEnum.adStateOpen Then Rs2.Close()
+		If Rs3.State = ADODB.ObjectStateEnum.adStateOpen Then Rs3.Close()
+		If Rs6.State = ADODB.ObjectStateEnum.adStateOpen Then Rs6.Close()
 		temp = ""
 		' Cross join of the four distribution tables, each filtered to the same sample. It yields
 		' exactly one row only when every table has exactly one row for that sample.
@@ -300,10 +303,10 @@ Partial Public Class Form_Gazou
 				'品位の設定
 				For x = 0 To MaxIdx1
 					
-					' A null code becomes an empty string before the compare. The first matching
+					' A null code matches no master row. The first matching
 					' master row wins, and if its MenuData entry is not in use the name stays
 					' blank.
-					If (IIf(IsDBNull(Rs3.Fields("品位コード").Value), "", Rs3.Fields("品位コード").Value)) = MeisyouCode1(x) Then
+					If Not IsDBNull(Rs3.Fields("品位コード").Value) AndAlso Rs3.Fields("品位コード").Value = MeisyouCode1(x) Then
 						If MenuData1(x).blnsiyou = True Then
 							HiniCode1 = MeisyouName1(x)
 						Else
@@ -315,7 +318,7 @@ Partial Public Class Form_Gazou
 				
 				'品種の設定
 				For x = 0 To MaxIdx2
-					If (IIf(IsDBNull(Rs3.Fields("品種コード").Value), "", Rs3.Fields("品種コード").Value)) = MeisyouCode2(x) Then
+					If Not IsDBNull(Rs3.Fields("品種コード").Value) AndAlso Rs3.Fields("品種コード").Value = MeisyouCode2(x) Then
 						If MenuData2(x).blnsiyou = True Then
 							HinsyuCode1 = MeisyouName2(x)
 						Else
@@ -327,7 +330,7 @@ Partial Public Class Form_Gazou
 				
 				'自由項目名１の設定
 				For x = 0 To MaxIdx3
-					If (IIf(IsDBNull(Rs3.Fields("自由項目１コード").Value), "", Rs3.Fields("自由項目１コード").Value)) = MeisyouCode3(x) Then
+					If Not IsDBNull(Rs3.Fields("自由項目１コード").Value) AndAlso Rs3.Fields("自由項目１コード").Value = MeisyouCode3(x) Then
 						If MenuData3(x).blnsiyou = True Then
 							JiyuKomoku1 = MeisyouName3(x)
 						Else
@@ -339,7 +342,7 @@ Partial Public Class Form_Gazou
 
 				'自由項目名２の設定
 				For x = 0 To MaxIdx4
-					If (IIf(IsDBNull(Rs3.Fields("自由項目２コード").Value), "", Rs3.Fields("自由項目２コード").Value)) = MeisyouCode4(x) Then
+					If Not IsDBNull(Rs3.Fields("自由項目２コード").Value) AndAlso Rs3.Fields("自由項目２コード").Value = MeisyouCode4(x) Then
 						If MenuData4(x).blnsiyou = True Then
 							JiyuKomoku2 = MeisyouName4(x)
 						Else
@@ -351,7 +354,7 @@ Partial Public Class Form_Gazou
 				
 				'自由項目名３の設定
 				For x = 0 To MaxIdx5
-					If (IIf(IsDBNull(Rs3.Fields("自由項目３コード").Value), "", Rs3.Fields("自由項目３コード").Value)) = MeisyouCode5(x) Then
+					If Not IsDBNull(Rs3.Fields("自由項目３コード").Value) AndAlso Rs3.Fields("自由項目３コード").Value = MeisyouCode5(x) Then
 						If MenuData5(x).blnsiyou = True Then
 							JiyuKomoku3 = MeisyouName5(x)
 						Else
