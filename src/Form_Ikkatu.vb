@@ -37,6 +37,9 @@ Public Class Form_Ikkatu
             GetData_Web()
         End If
 
+        'タイマーイベント無効
+        Timer2.Enabled = False
+
         Me.Cursor = Cursors.Default
 
     End Sub
@@ -220,6 +223,10 @@ Public Class Form_Ikkatu
                                 .Detail_Save()
 
                                 If objSenior.fncGetGraphData() = False Then
+                                    Label1.Text = ""
+                                    SSPanel2.Enabled = True '測定ボタンOKに戻す
+                                    '通信終了
+                                    .Communication_End()
                                     Exit Sub
                                 End If
                             End If
@@ -250,6 +257,7 @@ Public Class Form_Ikkatu
                                     With PicResult
                                         .Width = 1320
                                         .Height = 3300
+                                        If .Image IsNot Nothing Then .Image.Dispose()
                                         .Image = New System.Drawing.Bitmap(.ClientSize.Width, .ClientSize.Height, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
                                     End With
 
@@ -263,6 +271,7 @@ Public Class Form_Ikkatu
                                     With PicResult
                                         .Width = 1320
                                         .Height = 3300
+                                        If .Image IsNot Nothing Then .Image.Dispose()
                                         .Image = New System.Drawing.Bitmap(.ClientSize.Width, .ClientSize.Height, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
                                     End With
 
@@ -276,6 +285,7 @@ Public Class Form_Ikkatu
                                     With PicResult
                                         .Width = 1320
                                         .Height = 3300
+                                        If .Image IsNot Nothing Then .Image.Dispose()
                                         .Image = New System.Drawing.Bitmap(.ClientSize.Width, .ClientSize.Height, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
                                     End With
 
@@ -289,6 +299,7 @@ Public Class Form_Ikkatu
                                     With PicResult
                                         .Width = 1320
                                         .Height = 3300
+                                        If .Image IsNot Nothing Then .Image.Dispose()
                                         .Image = New System.Drawing.Bitmap(.ClientSize.Width, .ClientSize.Height, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
                                     End With
 
@@ -298,7 +309,7 @@ Public Class Form_Ikkatu
                                     ' After the last kind, the large canvas is shrunk to 1x1 so
                                     ' its bitmap is not kept between samples.
                                     With PicResult
-                                        .Dispose()
+                                        .Image.Dispose()
                                         .Width = 1
                                         .Height = 1
                                         .Image = New System.Drawing.Bitmap(.ClientSize.Width, .ClientSize.Height, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
@@ -340,6 +351,7 @@ Public Class Form_Ikkatu
         Dim objSenior As New Class_Sokutei
         Dim k As Integer, j As Integer
         Dim nSokutei As Integer
+        Dim bError As Boolean = False
         Dim colSokutei As New Collection
         Dim Rs As ADODB.Recordset
 
@@ -564,15 +576,20 @@ Public Class Form_Ikkatu
             End With
 
         Catch ex As Exception
-            ' Any other error ends the loop and is only written to the console. The completion
-            ' text below is shown anyway.
+            ' Any other error ends the loop and is written to the console. An error text is
+            ' shown below in place of the completion text.
             Console.WriteLine(ex.StackTrace)
+            bError = True
         End Try
 
 
         Form_Sokutei.Close()
 
-        Label1.Text = "一括受信完了しました。"
+        If bError Then
+            Label1.Text = "一括受信中にエラーが発生しました。"
+        Else
+            Label1.Text = "一括受信完了しました。"
+        End If
         SSPanel2.Enabled = True '測定ボタンOKに戻す
 
     End Sub
