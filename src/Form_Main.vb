@@ -11,8 +11,8 @@ Public Class Form_Main
     Public FormOpenFlg As Boolean
     Public Declare Function GetDiskFreeSpaceEx Lib "kernel32" Alias _
   "GetDiskFreeSpaceExA" (ByVal lpRootPathName As String, _
-  ByRef lpFreeBytesAvailableToCaller As Integer, _
-  ByRef lpTotalNumberOfBytes As Integer, _
+  ByRef lpFreeBytesAvailableToCaller As ULong, _
+  ByRef lpTotalNumberOfBytes As ULong, _
   ByRef lpTotalNumberOfFreeBytes As ULong) As Integer
 
 
@@ -38,8 +38,8 @@ Public Class Form_Main
 
     Private Sub Form_Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim lngTotalNumberOfFreeBytes As ULong
-        Dim lngTotalNumberOfBytes As Integer
-        Dim lngFreeBytesAvailableToCaller As Integer
+        Dim lngTotalNumberOfBytes As ULong
+        Dim lngFreeBytesAvailableToCaller As ULong
 
         ' The upper bound is the process count minus one, so above 0 means another process with
         ' this name is already running besides this one.
@@ -222,6 +222,8 @@ Public Class Form_Main
         Dim rsNowW As New ADODB.Recordset
         Dim posCnt As Integer, i As Integer
         Dim S As String
+        Dim transB As Boolean = False
+        Dim transW As Boolean = False
 
         Dim filePath As String = fnc_getInifile()
         '新フォーマットのファイルが作成されていたらデータ移行！
@@ -232,104 +234,118 @@ Public Class Form_Main
             If System.IO.File.Exists(filePath & "BData.mdb") And System.IO.File.Exists(filePath & "WData.mdb") And System.IO.File.Exists(filePath & "Master.mdb") Then
                 conBNow = New ADODB.Connection
                 conBNow.ConnectionString = "provider=Microsoft.ACE.OLEDB.12.0;data source=" & filePath & "_BData.mdb"
-                conBNow.Open()
+                Try
+                    conBNow.Open()
 
-                conBOld = New ADODB.Connection
-                conBOld.ConnectionString = "provider=Microsoft.ACE.OLEDB.12.0;data source=" & filePath & "BData.mdb"
-                conBOld.Open()
+                    conBOld = New ADODB.Connection
+                    conBOld.ConnectionString = "provider=Microsoft.ACE.OLEDB.12.0;data source=" & filePath & "BData.mdb"
+                    conBOld.Open()
 
-                conWNow = New ADODB.Connection
-                conWNow.ConnectionString = "provider=Microsoft.ACE.OLEDB.12.0;data source=" & filePath & "_WData.mdb"
-                conWNow.Open()
+                    conWNow = New ADODB.Connection
+                    conWNow.ConnectionString = "provider=Microsoft.ACE.OLEDB.12.0;data source=" & filePath & "_WData.mdb"
+                    conWNow.Open()
 
-                conWOld = New ADODB.Connection
-                conWOld.ConnectionString = "provider=Microsoft.ACE.OLEDB.12.0;data source=" & filePath & "WData.mdb"
-                conWOld.Open()
+                    conWOld = New ADODB.Connection
+                    conWOld.ConnectionString = "provider=Microsoft.ACE.OLEDB.12.0;data source=" & filePath & "WData.mdb"
+                    conWOld.Open()
 
-                ' Each plain file's delete and reinserts commit together, so a search table is not
-                ' left empty partway through.
-                conBOld.BeginTrans()
-                conWOld.BeginTrans()
+                    ' Each plain file's delete and reinserts commit together, so a search table is not
+                    ' left empty partway through.
+                    conBOld.BeginTrans()
+                    transB = True
+                    conWOld.BeginTrans()
+                    transW = True
 
-                '検索
-                S = ""
-                S = S & "DELETE "
-                S = S & " FROM TDB_検索 "
-                conBOld.Execute(S, , CommandTypeEnum.adCmdText)
+                    '検索
+                    S = ""
+                    S = S & "DELETE "
+                    S = S & " FROM TDB_検索 "
+                    conBOld.Execute(S, , CommandTypeEnum.adCmdText)
 
-                S = ""
-                S = "SELECT * FROM TDB_検索 "
-                ' A static cursor is used so that RecordCount holds the real row count for the
-                ' loop.
-                rsData.Open(S, conBNow, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockUnspecified)
-                If rsData.RecordCount > 0 Then
-                    For posCnt = 1 To rsData.RecordCount
-                        S = ""
-                        ' Each row becomes one INSERT with ID plus 50 triplets of 項目, 幅 and 位置,
-                        ' which is 151 values.
-                        S = "INSERT INTO TDB_検索 (ID "
-                        For i = 1 To 50
-                            S = S & ", 項目" & i
-                            S = S & ", 幅" & i
-                            S = S & ", 位置" & i
-                        Next i
-                        S = S & " ) "
-                        ' A null ID or null 幅 or 位置 is written as 0, while a null 項目 stays NULL
-                        ' and its quotes are doubled.
-                        S = S & "VALUES ( " & IIf(IsDBNull(rsData.Fields("ID").Value), 0, rsData.Fields("ID").Value)
-                        For i = 1 To 50
-                            S = S & ", " & If(IsDBNull(rsData.Fields("項目" & i).Value), "NULL", "'" & Replace(CStr(rsData.Fields("項目" & i).Value), "'", "''") & "'")
-                            S = S & ", " & IIf(IsDBNull(rsData.Fields("幅" & i).Value), 0, rsData.Fields("幅" & i).Value)
-                            S = S & ", " & IIf(IsDBNull(rsData.Fields("位置" & i).Value), 0, rsData.Fields("位置" & i).Value)
-                        Next i
-                        S = S & ")"
+                    S = ""
+                    S = "SELECT * FROM TDB_検索 "
+                    ' A static cursor is used so that RecordCount holds the real row count for the
+                    ' loop.
+                    rsData.Open(S, conBNow, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockUnspecified)
+                    If rsData.RecordCount > 0 Then
+                        For posCnt = 1 To rsData.RecordCount
+                            S = ""
+                            ' Each row becomes one INSERT with ID plus 50 triplets of 項目, 幅 and 位置,
+                            ' which is 151 values.
+                            S = "INSERT INTO TDB_検索 (ID "
+                            For i = 1 To 50
+                                S = S & ", 項目" & i
+                                S = S & ", 幅" & i
+                                S = S & ", 位置" & i
+                            Next i
+                            S = S & " ) "
+                            ' A null ID or null 幅 or 位置 is written as 0, while a null 項目 stays NULL
+                            ' and its quotes are doubled.
+                            S = S & "VALUES ( " & IIf(IsDBNull(rsData.Fields("ID").Value), 0, rsData.Fields("ID").Value)
+                            For i = 1 To 50
+                                S = S & ", " & If(IsDBNull(rsData.Fields("項目" & i).Value), "NULL", "'" & Replace(CStr(rsData.Fields("項目" & i).Value), "'", "''") & "'")
+                                S = S & ", " & IIf(IsDBNull(rsData.Fields("幅" & i).Value), 0, rsData.Fields("幅" & i).Value)
+                                S = S & ", " & IIf(IsDBNull(rsData.Fields("位置" & i).Value), 0, rsData.Fields("位置" & i).Value)
+                            Next i
+                            S = S & ")"
 
-                        'SQL文を実行
-                        conBOld.Execute(S, , CommandTypeEnum.adCmdText)
-                        rsData.MoveNext()
-                    Next
-                End If
+                            'SQL文を実行
+                            conBOld.Execute(S, , CommandTypeEnum.adCmdText)
+                            rsData.MoveNext()
+                        Next
+                    End If
 
 
-                S = ""
-                S = S & "DELETE "
-                S = S & " FROM TDW_検索 "
-                conWOld.Execute(S, , CommandTypeEnum.adCmdText)
+                    S = ""
+                    S = S & "DELETE "
+                    S = S & " FROM TDW_検索 "
+                    conWOld.Execute(S, , CommandTypeEnum.adCmdText)
 
-                S = ""
-                S = "SELECT * FROM TDW_検索 "
-                rsOldW.Open(S, conWNow, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockUnspecified)
-                If rsOldW.RecordCount > 0 Then
-                    For posCnt = 1 To rsOldW.RecordCount
-                        S = ""
-                        S = "INSERT INTO TDW_検索 (ID "
-                        For i = 1 To 50
-                            S = S & ", 項目" & i
-                            S = S & ", 幅" & i
-                            S = S & ", 位置" & i
-                        Next i
-                        S = S & " ) "
-                        S = S & "VALUES ( " & IIf(IsDBNull(rsOldW.Fields("ID").Value), 0, rsOldW.Fields("ID").Value)
-                        For i = 1 To 50
-                            S = S & ", " & If(IsDBNull(rsOldW.Fields("項目" & i).Value), "NULL", "'" & Replace(CStr(rsOldW.Fields("項目" & i).Value), "'", "''") & "'")
-                            S = S & ", " & IIf(IsDBNull(rsOldW.Fields("幅" & i).Value), 0, rsOldW.Fields("幅" & i).Value)
-                            S = S & ", " & IIf(IsDBNull(rsOldW.Fields("位置" & i).Value), 0, rsOldW.Fields("位置" & i).Value)
-                        Next i
-                        S = S & ")"
+                    S = ""
+                    S = "SELECT * FROM TDW_検索 "
+                    rsOldW.Open(S, conWNow, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockUnspecified)
+                    If rsOldW.RecordCount > 0 Then
+                        For posCnt = 1 To rsOldW.RecordCount
+                            S = ""
+                            S = "INSERT INTO TDW_検索 (ID "
+                            For i = 1 To 50
+                                S = S & ", 項目" & i
+                                S = S & ", 幅" & i
+                                S = S & ", 位置" & i
+                            Next i
+                            S = S & " ) "
+                            S = S & "VALUES ( " & IIf(IsDBNull(rsOldW.Fields("ID").Value), 0, rsOldW.Fields("ID").Value)
+                            For i = 1 To 50
+                                S = S & ", " & If(IsDBNull(rsOldW.Fields("項目" & i).Value), "NULL", "'" & Replace(CStr(rsOldW.Fields("項目" & i).Value), "'", "''") & "'")
+                                S = S & ", " & IIf(IsDBNull(rsOldW.Fields("幅" & i).Value), 0, rsOldW.Fields("幅" & i).Value)
+                                S = S & ", " & IIf(IsDBNull(rsOldW.Fields("位置" & i).Value), 0, rsOldW.Fields("位置" & i).Value)
+                            Next i
+                            S = S & ")"
 
-                        'SQL文を実行
-                        conWOld.Execute(S, , CommandTypeEnum.adCmdText)
-                        rsOldW.MoveNext()
-                    Next
-                End If
+                            'SQL文を実行
+                            conWOld.Execute(S, , CommandTypeEnum.adCmdText)
+                            rsOldW.MoveNext()
+                        Next
+                    End If
 
-                conBOld.CommitTrans()
-                conWOld.CommitTrans()
+                    conBOld.CommitTrans()
+                    transB = False
+                    conWOld.CommitTrans()
+                    transW = False
 
-                conBNow.Close()
-                conBOld.Close()
-                conWNow.Close()
-                conWOld.Close()
+                    conBNow.Close()
+                    conBOld.Close()
+                    conWNow.Close()
+                    conWOld.Close()
+                Catch ex As Exception
+                    If transB Then conBOld.RollbackTrans()
+                    If transW Then conWOld.RollbackTrans()
+                    If conBNow.State <> ObjectStateEnum.adStateClosed Then conBNow.Close()
+                    If conBOld.State <> ObjectStateEnum.adStateClosed Then conBOld.Close()
+                    If conWNow.State <> ObjectStateEnum.adStateClosed Then conWNow.Close()
+                    If conWOld.State <> ObjectStateEnum.adStateClosed Then conWOld.Close()
+                    Throw
+                End Try
 
                 ' The merge is already committed here; if a delete fails, the underscore files
                 ' remain and the merge runs again on the next start.
@@ -378,9 +394,9 @@ Public Class Form_Main
             Catch ex As Exception
                 conBNow.Execute("ALTER TABLE 初期値 ADD 画像裏 YesNo")
                 conBNow.Execute("UPDATE 初期値 SET 画像裏=Yes WHERE ID=1")
+            Finally
+                conBNow.Close()
             End Try
-
-            conBNow.Close()
         End If
 
     End Function

@@ -56,7 +56,7 @@ Public Class StartTests
     <Fact>
     Public Sub Behind_the_licence_the_free_space_of_the_data_drive_is_read()
         Start()
-        Dim avail, total As Integer, free As ULong
+        Dim avail, total, free As ULong
         Assert.NotEqual(0, Form_Main.GetDiskFreeSpaceEx(filePath5.Substring(0, 3), avail, total, free))
         Assert.InRange(CDbl(free), New DriveInfo("/").TotalFreeSpace - 100000000.0, New DriveInfo("/").TotalFreeSpace + 100000000.0)
     End Sub

@@ -20,9 +20,8 @@ void *GlobalFree(void *h)
 
 /* Free space of the file system holding lpRootPathName. S001 passes the first three characters of its
    data folder (a drive root such as C:\ on Windows); a path that does not exist here is cut back to its
-   nearest existing parent, and a drive-letter path falls back to the working folder. The first two
-   results are declared as 32-bit Integer by the caller, so they are capped at INT_MAX. */
-int GetDiskFreeSpaceExA(const char *path, int *availToCaller, int *total, unsigned long long *totalFree)
+   nearest existing parent, and a drive-letter path falls back to the working folder. */
+int GetDiskFreeSpaceExA(const char *path, unsigned long long *availToCaller, unsigned long long *total, unsigned long long *totalFree)
 {
     char p[PATH_MAX];
     char *s;
@@ -44,8 +43,8 @@ int GetDiskFreeSpaceExA(const char *path, int *availToCaller, int *total, unsign
         else
             return 0;
     }
-    *availToCaller = (unsigned long long)v.f_bavail * v.f_frsize > INT_MAX ? INT_MAX : (int)(v.f_bavail * v.f_frsize);
-    *total = (unsigned long long)v.f_blocks * v.f_frsize > INT_MAX ? INT_MAX : (int)(v.f_blocks * v.f_frsize);
+    *availToCaller = (unsigned long long)v.f_bavail * v.f_frsize;
+    *total = (unsigned long long)v.f_blocks * v.f_frsize;
     *totalFree = (unsigned long long)v.f_bfree * v.f_frsize;
     return 1;
 }
