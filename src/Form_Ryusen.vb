@@ -543,6 +543,7 @@ Public Class Form_Ryusen
 
                 Loop
                 DBRs.Close()
+                mCn2.Close()
             End If
 
         Next n1
@@ -770,7 +771,7 @@ Public Class Form_Ryusen
                 FgTani = True
             End If
         ElseIf lWork2 = 0.1 Then
-            If dData(0, 0) - Int(CStr(dData(0, 0)) / 0.1!) * 0.1 = 0 Then
+            If dData(0, 0) - Int(CStr(dData(0, 0)) / 0.1) * 0.1 = 0 Then
                 FgTani = True
             End If
         ElseIf lWork2 = 0.5 Then
@@ -871,6 +872,7 @@ Public Class Form_Ryusen
 
         sFormat = New System.Drawing.StringFormat()
         img = New System.Drawing.Bitmap(vd.Width, vd.Height)
+        If vd.Image IsNot Nothing Then vd.Image.Dispose()
         vd.Image = img
         g = System.Drawing.Graphics.FromImage(vd.Image)
 
@@ -880,6 +882,7 @@ Public Class Form_Ryusen
             ' Origin at the bottom-left of the plot area.
             .TranslateTransform(55, 435)
             g1 = New System.Drawing.Font("ＭＳ ゴシック", 11, FontStyle.Regular, GraphicsUnit.Point)
+            g1.Dispose()
 
             If bPrint = True Then
                 g1 = New System.Drawing.Font("ＭＳ ゴシック", 16, FontStyle.Regular, GraphicsUnit.Point)
@@ -941,6 +944,7 @@ Public Class Form_Ryusen
 
                     k1 = 0
                     '***1番目***
+                    If myBrush_Fill IsNot Nothing Then myBrush_Fill.Dispose()
                     myBrush_Fill = New System.Drawing.SolidBrush(Color.White)
 
                     If dData(1, j) <> 0 Then
@@ -975,6 +979,7 @@ Public Class Form_Ryusen
 
                         If bPrint Then
                             '白黒
+                            If myPen1 IsNot Nothing Then myPen1.Dispose()
                             myPen1 = New System.Drawing.Drawing2D.HatchBrush(Drawing2D.HatchStyle.Horizontal, Color.FromArgb(128, 128, 128), Color.White)
                             .FillRectangle(myPen1, k * L1, _
                                            k1 * mX, _
@@ -1010,6 +1015,7 @@ Public Class Form_Ryusen
 
                         If bPrint Then
                             '白黒
+                            If myPen1 IsNot Nothing Then myPen1.Dispose()
                             myPen1 = New System.Drawing.Drawing2D.HatchBrush(Drawing2D.HatchStyle.Vertical, Color.FromArgb(128, 128, 128), Color.White)
                             .FillRectangle(myPen1, k * L1, _
                                            k1 * mX, _
@@ -1047,6 +1053,7 @@ Public Class Form_Ryusen
                         If bPrint Then
                             '白黒
                             '斜線
+                            If myPen1 IsNot Nothing Then myPen1.Dispose()
                             myPen1 = New System.Drawing.Drawing2D.HatchBrush(Drawing2D.HatchStyle.BackwardDiagonal, Color.FromArgb(128, 128, 128), Color.White)
                             .FillRectangle(myPen1, k * L1, _
                                            k1 * mX, _
@@ -1153,6 +1160,13 @@ Public Class Form_Ryusen
             .DrawLine(myPen, 0, 0, 0, 1000 * mX)
 
         End With
+
+        g.Dispose()
+        g1.Dispose()
+        myPen.Dispose()
+        sFormat.Dispose()
+        If myBrush_Fill IsNot Nothing Then myBrush_Fill.Dispose()
+        If myPen1 IsNot Nothing Then myPen1.Dispose()
 
     End Sub
 
