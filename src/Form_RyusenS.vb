@@ -130,9 +130,9 @@ Public Class Form_RyusenS
 
         Check_Proc = True
 
-        ' Text comparison gives numeric order only because every entry has the form "0.00" with
-        ' one leading digit, e.g. "1.90" < "2.00". Equal values pass.
-        If Combo_Max.Text < Combo_Min.Text Then
+        ' The values are compared as numbers, so the main screen's value may have any number of
+        ' integer digits. Equal values pass.
+        If Val(Combo_Max.Text) < Val(Combo_Min.Text) Then
             setMessage(2, "最小値が最大値より大きいです。")
             Check_Proc = False
         End If
