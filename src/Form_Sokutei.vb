@@ -276,6 +276,7 @@ Public Class Form_Sokutei
                                 ' kind, because Gazou_Create receives this form.
                                 PicResult.Width = 1320
                                 PicResult.Height = 3300
+                                If PicResult.Image IsNot Nothing Then PicResult.Image.Dispose()
                                 PicResult.Image = New Bitmap(1320, 3300, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
                                 Call objSokutei.Gazou_Create(Me, 1, nTMax)
                                 Call objSokutei.Gazou_Save_Jpeg(Me, 1)
@@ -294,6 +295,7 @@ Public Class Form_Sokutei
                             If Class_LAN.mActive = 0 Then
                                 PicResult.Width = 1320
                                 PicResult.Height = 3300
+                                If PicResult.Image IsNot Nothing Then PicResult.Image.Dispose()
                                 PicResult.Image = New Bitmap(1320, 3300, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
                                 Call objSokutei.Gazou_Create(Me, 2, nTMax)
                                 Call objSokutei.Gazou_Save_Jpeg(Me, 2)
@@ -312,6 +314,7 @@ Public Class Form_Sokutei
                             If Class_LAN.mActive = 0 Then
                                 PicResult.Width = 1320
                                 PicResult.Height = 3300
+                                If PicResult.Image IsNot Nothing Then PicResult.Image.Dispose()
                                 PicResult.Image = New Bitmap(1320, 3300, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
                                 Call objSokutei.Gazou_Create(Me, 3, nTMax)
                                 Call objSokutei.Gazou_Save_Jpeg(Me, 3)
@@ -330,6 +333,7 @@ Public Class Form_Sokutei
                             If Class_LAN.mActive = 0 Then
                                 PicResult.Width = 1320
                                 PicResult.Height = 3300
+                                If PicResult.Image IsNot Nothing Then PicResult.Image.Dispose()
                                 PicResult.Image = New Bitmap(1320, 3300, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
                                 Call objSokutei.Gazou_Create(Me, 4, nTMax)
                                 Call objSokutei.Gazou_Save_Jpeg(Me, 4)
