@@ -70,6 +70,7 @@ Public Class Form_SokuteiS
 
         If m_bCancelS = False Then
             Label1.Text = "測定中!!"
+            Me.Update()
             ' A failed start exits with no message; a failed receive below shows one.
             ret = m_objSyokumi.Sokutei_Start()
             If ret = False Then Exit Sub
@@ -145,6 +146,7 @@ Public Class Form_SokuteiS
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
 
         ' Eight frames, count 0 to 7; at the 60 ms interval one loop takes 480 ms.
+        Dim oldImage As System.Drawing.Image = PictureBox1.Image
         Select Case count
             Case 0
                 PictureBox1.Image = My.Resources.shokumi1
@@ -165,6 +167,9 @@ Public Class Form_SokuteiS
 
 
         End Select
+        If oldImage IsNot Nothing AndAlso oldImage IsNot PictureBox1.Image Then
+            oldImage.Dispose()
+        End If
 
         count += CShort(1)
         If count > 7 Then
