@@ -241,10 +241,10 @@ db_err:
         Dim i, size As Integer
 
         Filenbr = FreeFile()
-        size = FileLen("log.dat")
         FileOpen(Filenbr, "log.dat", OpenMode.Binary)
+        size = LOF(Filenbr)
         For i = 0 To nReadBytes - 1
-            FilePut(Filenbr, strMessage(i))
+            FilePut(Filenbr, strMessage(i), size + i + 1)
         Next i
         FileClose(Filenbr)
 
