@@ -77,8 +77,8 @@ Module Module_USB_Const
         ByVal SrcX As Integer, _
         ByVal SrcY As Integer, _
         ByVal Scan As Integer, _
-        ByRef NumScans As Integer, _
-        ByVal Bits As Byte, _
+        ByVal NumScans As Integer, _
+        ByRef Bits As Byte, _
         ByRef BitsInfo As BITMAPINFO, _
         ByVal wUsage As Integer) As Integer
 
@@ -198,6 +198,6 @@ Module Module_USB_Const
 
 
     Declare Function GetSystemDefaultLangID Lib "kernel32" () As Integer
-    Declare Function GetOEMCP Lib "kernel32" () As Long
-    Declare Function FlushFileBuffers Lib "kernel32" (ByVal hFile As Long) As Long
+    Declare Function GetOEMCP Lib "kernel32" () As Integer
+    Declare Function FlushFileBuffers Lib "kernel32" (ByVal hFile As Integer) As Integer
 End Module

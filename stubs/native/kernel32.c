@@ -51,7 +51,7 @@ int GetDiskFreeSpaceExA(const char *path, unsigned long long *availToCaller, uns
 
 /* The OEM code page of the system language: the locale's language (LC_ALL, LC_CTYPE, LANG) stands for
    Windows' system locale. */
-long long GetOEMCP(void)
+int GetOEMCP(void)
 {
     const char *l = getenv("LC_ALL");
 
