@@ -2,8 +2,7 @@ Partial Public Class frmS001
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Returns 1 only when the Catch block runs; every other exit, including the early one after
-    ''' getSamplenoW, returns the default 0.
+    ''' Returns 1 when the Catch block runs or getSamplenoW fails, and 0 otherwise.
     ''' </summary>
     Public Function insDataW() As Integer
 
@@ -20,6 +19,8 @@ Partial Public Class frmS001
 
                 ' A non-zero result stops the function before any insert is built.
                 If getSamplenoW() <> 0 Then
+                    .RollbackTrans()
+                    insDataW = 1
                     Exit Function
                 End If
 
@@ -168,6 +169,8 @@ Partial Public Class frmS001
 
                 ' A non-zero result stops the function before any insert is built.
                 If getSamplenoB() <> 0 Then
+                    .RollbackTrans()
+                    insDataB = 1
                     Exit Function
                 End If
 
