@@ -18,8 +18,12 @@ Partial Public Class frmS001
 
                     ' getSamplenoJ is called after BeginTrans, so the sample number it sets is
                     ' read inside the same transaction as the inserts below. A nonzero result
-                    ' leaves the function with the default return value 0.
-                    If getSamplenoJ() <> 0 Then Exit Function
+                    ' rolls the transaction back and returns 1.
+                    If getSamplenoJ() <> 0 Then
+                        .RollbackTrans()
+                        insDataJ = 1
+                        Exit Function
+                    End If
 
                     ' The column list built here and the VALUES list built below must use the same
                     ' flags in the same order. Each optional value ends with its own comma, so
@@ -190,7 +194,11 @@ Partial Public Class frmS001
                 'トランザクション開始
                 .BeginTrans()
 
-                If getSamplenoO() <> 0 Then Exit Function
+                If getSamplenoO() <> 0 Then
+                    .RollbackTrans()
+                    insDataO = 1
+                    Exit Function
+                End If
 
                 StrSql = "INSERT INTO TDO_Main ( ソフトNo, サンプルNo " 'サンプルNo
 
