@@ -215,7 +215,7 @@ Partial Public Class frmS001
             mCn4.Execute(StrSQL, , ADODB.CommandTypeEnum.adCmdText)
 
         Catch oExcept As Exception
-
+            Return -1
         End Try
 
 
@@ -412,7 +412,7 @@ Partial Public Class frmS001
 
 
         Catch oExcept As Exception
-
+            Return -1
         End Try
 
     End Function
@@ -606,7 +606,7 @@ Partial Public Class frmS001
 
 
         Catch oExcept As Exception
-
+            Return -1
         End Try
 
     End Function
