@@ -708,6 +708,18 @@ Partial Public Class frmS001
 
             ' All input checks run before updSyoki and the updDataX writes, so a rejected input
             ' leaves the stored records untouched.
+            ' A non-empty txtS測定No means a result already exists. The question is asked before
+            ' updSyoki and updDataX, so declining leaves the stored records untouched.
+            If txtS測定No <> "" Then
+                strMsg = "測定結果が存在します。" & vbCrLf & "上書きしますか？"
+                If setMessage(2, strMsg) = False Then
+                    Me.Cursor = Cursors.Default
+                    blnSsokutei = False
+                    Call fncLockUnlock(True, 1)
+                    Exit Sub
+                End If
+            End If
+
             Call updSyoki()
 
             Select Case cmdsw1
@@ -736,18 +748,6 @@ Partial Public Class frmS001
             ' state.
             syok.m_nSampleNo = CInt(txtSampleno.Text)
 
-            ' A non-empty txtS測定No means a result already exists. By this point updDataX has
-            ' already run, so declining here only skips starting the measurement.
-            If txtS測定No <> "" Then
-                strMsg = "測定結果が存在します。" & vbCrLf & "上書きしますか？"
-                If setMessage(2, strMsg) = False Then
-                    Me.Cursor = Cursors.Default
-                    blnSsokutei = False
-                    Call fncLockUnlock(True, 1)
-                    Exit Sub
-                End If
-            End If
-
             ' Form_SokuteiS is shown modeless, so this returns at once. On success the form stays
             ' locked and blnSsokutei stays True; only the early exits and the Catch restore them
             ' here.
@@ -762,6 +762,7 @@ Partial Public Class frmS001
             Me.Cursor = Cursors.Default
             blnSsokutei = False
             Call fncLockUnlock(True, 1)
+            setErrMessage(1, ex.Message)
             Exit Sub
 
         End Try
