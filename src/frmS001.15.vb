@@ -188,6 +188,11 @@ Partial Public Class frmS001
             g.DrawString(txtWSbunrui(33), FontTitle, Brushes.Black, mRect1, sf2)
         End If
 
+        sf.Dispose()
+        sf2.Dispose()
+        sf3.Dispose()
+        FontTitle.Dispose()
+
     End Sub
 
 
