@@ -298,6 +298,10 @@ Partial Public Class frmS001
         Else
             g.DrawString(txtBSbunrui(63), drawFont, System.Drawing.Brushes.Black, rect3, stringFormat2)
         End If
+        drawFont.Dispose()
+        stringFormat1.Dispose()
+        stringFormat2.Dispose()
+        stringFormat3.Dispose()
 	End Sub
 #End Region
 
