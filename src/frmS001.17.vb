@@ -285,6 +285,11 @@ Partial Class frmS001
             g.DrawString(txtJSbunrui(64), f1, Brushes.Black, rect1, myFormat1)
         End If
 
+        f1.Dispose()
+        myFormat.Dispose()
+        myFormat1.Dispose()
+        myFormat2.Dispose()
+
     End Sub
 
     ''' <summary>
