@@ -138,6 +138,12 @@ Partial Public Class frmS001
                 '千粒重の値
                 .DrawString(txtWTbunrui(18), fntValue, Brushes.Black, New Rectangle(72, 316, 83, 32), RightfrontSf)
             End If
+            fntTitle.Dispose()
+            fntList.Dispose()
+            fntValue.Dispose()
+            format.Dispose()
+            RightfrontSf.Dispose()
+            LeftfrontSf.Dispose()
         End With
     End Sub
 
@@ -275,6 +281,12 @@ Partial Public Class frmS001
                 '千粒重の値
                 .DrawString(txtBTbunrui(18), fntValue, Brushes.Black, New Rectangle(72, 316, 83, 32), RightfrontSf)
             End If
+            fntTitle.Dispose()
+            fntList.Dispose()
+            fntValue.Dispose()
+            format.Dispose()
+            RightfrontSf.Dispose()
+            LeftfrontSf.Dispose()
         End With
     End Sub
 
