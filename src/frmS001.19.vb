@@ -192,6 +192,8 @@ Partial Public Class frmS001
         If Val(txtJTbunrui(27)) <> 0 Then
             g.DrawString(txtJTbunrui(27), F18, Brushes.Black, New Rectangle(80, 310, 80, 28), SF4)
         End If
+        F12.Dispose() : F16.Dispose() : F12_2.Dispose() : F18.Dispose() : F12_3.Dispose()
+        SF1.Dispose() : SF4.Dispose() : SF.Dispose() : BLACK_DASH_2.Dispose()
 
     End Sub
 
@@ -334,6 +336,8 @@ Partial Public Class frmS001
         If Val(txtWDbunrui(12)) <> 0 Then
             g.DrawString(txtWDbunrui(12), F28, Brushes.Black, New Rectangle(72, 274, 82, 37), SF3)
         End If
+        F12.Dispose() : F16.Dispose() : F28.Dispose()
+        SF.Dispose() : SF2.Dispose() : SF3.Dispose()
 
     End Sub
 
