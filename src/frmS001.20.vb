@@ -105,6 +105,12 @@ Partial Public Class frmS001
                 .DrawString(txtBDbunrui(9), Font30, Brushes.Black, New Rectangle(72, 274, 82, 37), sf2)
             End If
         End With
+        Font20.Dispose()
+        Font22.Dispose()
+        Font30.Dispose()
+        sf.Dispose()
+        sf2.Dispose()
+        sf3.Dispose()
  
     End Sub
 
@@ -283,6 +289,14 @@ Partial Public Class frmS001
             End If
 
         End With
+        myPen.Dispose()
+        Font20.Dispose()
+        Font30.Dispose()
+        Font40.Dispose()
+        Font60.Dispose()
+        sf.Dispose()
+        sf2.Dispose()
+        sf3.Dispose()
     End Sub
 
     ''' <summary>
