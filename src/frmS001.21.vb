@@ -160,6 +160,13 @@ Partial Public Class frmS001
                 End If
             End If
 
+            font1.Dispose()
+            font2.Dispose()
+            font3.Dispose()
+            SF.Dispose()
+            SR.Dispose()
+            SN.Dispose()
+
         End With
     End Sub
 
@@ -237,6 +244,8 @@ Partial Public Class frmS001
 
         ' The name is centred over the whole picture box, so it follows the control's size.
         e.Graphics.DrawString(modS001.MasName_Sokutei, font1, Brushes.Black, New Rectangle(0, 0, Image_SonohokaS.Width, Image_SonohokaS.Height), SF)
+        font1.Dispose()
+        SF.Dispose()
 
     End Sub
 
