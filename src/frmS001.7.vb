@@ -40,17 +40,17 @@ Partial Public Class frmS001
             End If
             txtFSyousuu1_0.Text = Format(modFnc.fncNullDataD(.Fields("自由項目小数点１").Value, "0.0"), "0.00")
             txtFSyousuu2_0.Text = Format(modFnc.fncNullDataD(.Fields("自由項目小数点２").Value, "0.0"), "0.00")
-            ' These three codes are read without a null default, unlike 自由項目４コード, which falls back
+            ' These three codes fall back to 0 when null, unlike 自由項目４コード, which falls back
             ' to a single space.
-            modS001.lngJiyuucode21 = .Fields("自由項目１コード").Value
-            modS001.lngJiyuucode22 = .Fields("自由項目２コード").Value
-            modS001.lngJiyuucode23 = .Fields("自由項目３コード").Value
+            modS001.lngJiyuucode21 = modFnc.fncNullDataL(.Fields("自由項目１コード").Value, "0")
+            modS001.lngJiyuucode22 = modFnc.fncNullDataL(.Fields("自由項目２コード").Value, "0")
+            modS001.lngJiyuucode23 = modFnc.fncNullDataL(.Fields("自由項目３コード").Value, "0")
             modS001.strJiyuucode24 = modFnc.fncNullString(.Fields("自由項目４コード").Value, " ")
             '自由
 
-            txtKoumoku1_0.Text = .Fields("自由項目１コード").Value
-            txtKoumoku2_0.Text = .Fields("自由項目２コード").Value
-            txtKoumoku3_0.Text = .Fields("自由項目３コード").Value
+            txtKoumoku1_0.Text = modFnc.fncNullString(.Fields("自由項目１コード").Value, "")
+            txtKoumoku2_0.Text = modFnc.fncNullString(.Fields("自由項目２コード").Value, "")
+            txtKoumoku3_0.Text = modFnc.fncNullString(.Fields("自由項目３コード").Value, "")
             txtKoumoku4_0.Text = modFnc.fncNullString(.Fields("自由項目４コード").Value, " ")
             txtMemo.Text = modFnc.fncNullString(.Fields("メモ").Value, "")
 
