@@ -333,7 +333,7 @@ Partial Public Class frmS0011
         Next
 
         '元のフォルダ内のサブフォルダ削除
-        For Each foundDir In My.Computer.FileSystem.GetDirectories(filePath4, FileIO.SearchOption.SearchAllSubDirectories, "*.*")
+        For Each foundDir In My.Computer.FileSystem.GetDirectories(filePath4, FileIO.SearchOption.SearchTopLevelOnly, "*.*")
             ' Only subfolders are removed, so filePath4 itself remains as an empty folder.
             My.Computer.FileSystem.DeleteDirectory(foundDir, FileIO.DeleteDirectoryOption.DeleteAllContents)
         Next

@@ -282,7 +282,7 @@ Public Class SettingsTests
     Public Sub Move_data_folder_copies_the_data_and_points_the_settings_at_it()
         Start()
         Dim f = Open()
-        Directory.CreateDirectory(Path.Combine(DataDir, "00012345_00000001"))
+        Directory.CreateDirectory(Path.Combine(DataDir, "00012345_00000001", "old"))    ' a folder in a folder too
         File.WriteAllText(Path.Combine(DataDir, "00012345_00000001", "W_1.jpg"), "image")
         Dim dest = Path.Combine(Path.GetTempPath(), "s001test", Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(dest)
