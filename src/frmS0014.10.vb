@@ -323,38 +323,40 @@ Partial Public Class frmS0014
             Exit Sub
         End If
 
-        With vaSpread1_Sheet1
-            sSql = "UPDATE " & sTName & "_検索 SET " & vbNewLine
+        Try
+            With vaSpread1_Sheet1
+                sSql = "UPDATE " & sTName & "_検索 SET " & vbNewLine
 
-            '------------------RQCD01A-----------------2012/11/05---------------------Start---------
+                '------------------RQCD01A-----------------2012/11/05---------------------Start---------
 
-            For i = 1 To mRs1.RecordCount
-                sTmp = ""
-                For j = 1 To 50
+                For i = 1 To mRs1.RecordCount
+                    sTmp = ""
+                    For j = 1 To 50
 
-                    If fncNullString(mRs1.Fields("項目" & j).Value, "") = "" Then Exit For
-                    ' Fields 項目1 to 項目50 name columns by the same keys stored in sCol; the first
-                    ' empty field ends the list. A key missing from sCol makes Item throw.
-                    sTmp = sTmp & "幅" & j & " = " & .Columns(sCol.Item(mRs1.Fields("項目" & j).Value)).Width & "," & vbNewLine
+                        If fncNullString(mRs1.Fields("項目" & j).Value, "") = "" Then Exit For
+                        ' Fields 項目1 to 項目50 name columns by the same keys stored in sCol; the first
+                        ' empty field ends the list. A key missing from sCol makes Item throw.
+                        sTmp = sTmp & "幅" & j & " = " & .Columns(sCol.Item(mRs1.Fields("項目" & j).Value)).Width & "," & vbNewLine
+                    Next
+                    If sTmp.Length <> 0 Then
+                        ' Drops the final "," plus newline (3 characters) so the SET list is valid,
+                        ' e.g. "幅1 = 80," & vbNewLine & "幅2 = 60," & vbNewLine becomes "幅1 = 80," &
+                        ' vbNewLine & "幅2 = 60" & vbNewLine.
+                        sTmp = Mid(sTmp, 1, sTmp.Length - Len("," & vbNewLine)) & vbNewLine
+                        sTmp += "WHERE ID = " & mRs1.Fields("ID").Value
+                        mAdo1.Execute(sSql & sTmp, , 1)
+                    End If
+                    mRs1.MoveNext()
+
                 Next
-                If sTmp.Length <> 0 Then
-                    ' Drops the final "," plus newline (3 characters) so the SET list is valid,
-                    ' e.g. "幅1 = 80," & vbNewLine & "幅2 = 60," & vbNewLine becomes "幅1 = 80," &
-                    ' vbNewLine & "幅2 = 60" & vbNewLine.
-                    sTmp = Mid(sTmp, 1, sTmp.Length - Len("," & vbNewLine)) & vbNewLine
-                    sTmp += "WHERE ID = " & mRs1.Fields("ID").Value
-                    mAdo1.Execute(sSql & sTmp, , 1)
-                End If
-                mRs1.MoveNext()
-
-            Next
 
 
-            '-------------------------------End---------------------
-        End With
+                '-------------------------------End---------------------
+            End With
 
-
-        mRs1.Close()
+        Finally
+            mRs1.Close()
+        End Try
 
     End Sub
     Private Sub clSpread()
