@@ -324,6 +324,7 @@ Partial Public Class frmS0014
                         Case 1
                             Exit For
                         Case 2
+                            rcd.Close()
                             fnc_SpreadChg = 0
                             Exit Function
                     End Select
@@ -341,6 +342,9 @@ Partial Public Class frmS0014
 
 fnc_SpreadChg_err:
         MsgBox(Err.Description)
+        If Not rcd Is Nothing AndAlso (rcd.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
+            rcd.Close()
+        End If
         fnc_SpreadChg = 0
     End Function
 
@@ -552,5 +556,7 @@ dspSpreadChange_Err:
 
         ' The text is centred both ways inside the whole picture box.
         e.Graphics.DrawString(MasName_Sokutei, f, Brushes.Black, New Rectangle(0, 0, Image_SonohokaS.Width, Image_SonohokaS.Height), fmt)
+        f.Dispose()
+        fmt.Dispose()
     End Sub
 End Class
