@@ -526,6 +526,7 @@ Proc_fin4:
         Dim lng As Long
         ' Only the first row of the new selection becomes the current sample.
         lng = e.Range.Row
+        If lng < 0 Then Exit Sub
         sp = Nothing
         Select Case cmdsw1
             Case 0
