@@ -17,8 +17,10 @@ Partial Public Class frmS0014
     Public Sub dspSel_O()
 
         ' Any nonzero result (1 on an exception, 3 when no row matches) leaves before mRs207 is
-        ' read or closed.
-        If getSel_O() <> 0 Then Exit Sub
+        ' read; on 3 the opened recordset is closed first.
+        Dim intRet As Integer = getSel_O()
+        If intRet = 3 Then mRs207.Close()
+        If intRet <> 0 Then Exit Sub
 
         Call dspMeisai("TDO", mRs207)
 
