@@ -338,6 +338,7 @@ Ward3_Err:
                             Rs.MoveNext()
                         Loop
                         Rs.Close()
+                        Cn.Close()
                         ' Closing the file here lets the same file number be reused for the next
                         ' sample.
                         FileClose(nFreeNumber)
