@@ -113,8 +113,10 @@ Partial Public Class frmS0015
                                     StrTo = pnlObj.Controls("imText1_T" + CStr(intKey)).Text
                                     ' The boxes show names, so each bound is turned back into a
                                     ' code by matching strMeisyou in this type's list. If names
-                                    ' repeat, the last match wins. A name with no match leaves the
-                                    ' code from an earlier lookup, or 0, in place.
+                                    ' repeat, the last match wins. A name with no match leaves
+                                    ' that bound open.
+                                    lngStartDate = Integer.MinValue
+                                    lngEndDate = Integer.MaxValue
                                     Select Case Mid(StKey2, 1, 1)
                                         Case "d"                                        'dormant区分
                                             For lngCnt = 0 To UBound(MenuData1)
