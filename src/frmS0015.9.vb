@@ -291,7 +291,7 @@ Partial Public Class frmS0015
                 If CheckBox1040.Checked = True Then
                     k = k + 1
                     Select Case i
-                        Case 1060 To 1071
+                        Case 1040 To 1060
                             IntErrChk = chkSuuti(.Controls("imText1_F" & i), .Controls("imText1_T" & i), 5, 2000)
                         Case Else
                     End Select
