@@ -104,6 +104,8 @@ Partial Public Class frmS0015
                                 cFromData = CStr(oPanel.Controls("imText1_F" & Icnt).Text)
                                 cToData = CStr(oPanel.Controls("imText1_T" & Icnt).Text)
 
+                                lngCode1 = 0
+                                lngCode2 = 0
                                 Select Case Mid(wStr, 1, 1)
                                     Case "d"
                                         For idx = 0 To UBound(MenuData1)
