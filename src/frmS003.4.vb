@@ -539,7 +539,11 @@ Partial Public Class frmS003
                         Select3 = " WHERE " & Sibori2(I) & " BETWEEN #" & Rs4.Fields("前" & Sibori1(I)).Value & "#" & vbCrLf
                         Select3 = Select3 & " AND #" & Rs4.Fields("後" & Sibori1(I)).Value & "#" & vbCrLf
                     Else
-                        Select3 = " WHERE " & Sibori2(I) & " = " & Rs4.Fields("前" & Sibori1(I)).Value & vbCrLf
+                        If Rs4.Fields("前" & Sibori1(I)).Value = 1 Then
+                            Select3 = " WHERE " & Sibori2(I) & " = FALSE" & vbCrLf
+                        Else
+                            Select3 = " WHERE " & Sibori2(I) & " = TRUE" & vbCrLf
+                        End If
                     End If
                 Else
                     If Not (Sibori1(I) = "胴割測定有無" Or Sibori1(I) = "特徴量有無" _
@@ -675,8 +679,7 @@ Partial Public Class frmS003
                     SELECTstr1 = SELECTstr1 & " AND " & TableNM & "Main.測定粒数 > 0" & vbCrLf
 
                     '2008.4.24 Select分岐の統一
-                    If cmdsw1 <> 0 And (SSActiveTabs1_1.SelectedIndex = 0 Or _
-                                          SSActiveTabs1_1.SelectedIndex = 1) And SSOption2_7.Checked = True Then
+                    If cmdsw1 <> 0 And SSActiveTabs1_1.SelectedIndex = 0 And SSOption2_7.Checked = True Then
                         ' Brown and japonica weight and grain-ratio searches with the 胴割粒
                         ' option keep only samples measured for cracking. -1 is the stored
                         ' True value.
