@@ -238,6 +238,7 @@ Partial Public Class frmS003
         g.DrawLine(PenStyle, CInt(10), CInt(174), CInt(282), CInt(174))
         g.DrawLine(PenStyle, CInt(10), CInt(181), CInt(282), CInt(181))
 
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 6, FontStyle.Bold, GraphicsUnit.Millimeter)
         ' Align is shared by every DrawString below, so each call prints with whatever alignment
         ' was set last.
@@ -247,10 +248,12 @@ Partial Public Class frmS003
         g.DrawString(M_Foot, fontSet, Brushes.Black, 276.5, 189, Align)
 
         '抽出条件
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 5, FontStyle.Bold, GraphicsUnit.Millimeter)
         Align.Alignment = StringAlignment.Near
         g.DrawString("表示グラフ選択", fontSet, Brushes.Black, 234, 35, Align)
 
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 5, FontStyle.Bold, GraphicsUnit.Millimeter)
         ' cmdsw1 picks which tab set describes the graph; any value other than 0 or 1 leaves the
         ' selection lines blank.
@@ -279,12 +282,14 @@ Partial Public Class frmS003
             End If
         End If
 
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 5, FontStyle.Bold, GraphicsUnit.Millimeter)
         Align.Alignment = StringAlignment.Far
         g.DrawString(Label3_1.Text, fontSet, Brushes.Black, 230, 154.5, Align)
         Align.Alignment = StringAlignment.Near
         g.DrawString(Label3_0.Text, fontSet, Brushes.Black, 12, 33.5, Align)
 
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 5, FontStyle.Bold, GraphicsUnit.Millimeter)
         g.DrawString("グラフデータ", fontSet, Brushes.Black, 234, 69, Align)
         g.DrawString("選択サンプル数", fontSet, Brushes.Black, 237, 78, Align)
@@ -316,6 +321,7 @@ Partial Public Class frmS003
         ' row lower.
         g.DrawString("絞込み条件", fontSet, Brushes.Black, 12, 161, Align)
 
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 5, FontStyle.Bold, GraphicsUnit.Millimeter)
         g.DrawString("（最大7件まで表示）", fontSet, Brushes.Black, 45, 161, Align)
 
@@ -352,9 +358,9 @@ Partial Public Class frmS003
                     ' heading: Zz 3 gives 161 and Zz 6 gives 182 mm.
                     Ztype = 161 + (7 * (Zz - 3))       '最初の文字
                     Align.Alignment = StringAlignment.Center
-                    ' In the right column only the three flag conditions skip the tilde.
+                    ' In the right column the same five conditions skip the tilde.
                     If Sibori1(Zz) <> "胴割測定有無" And Sibori1(Zz) <> "特徴量有無" _
-                    And Sibori1(Zz) <> "総合判定" Then
+                    And Sibori1(Zz) <> "総合判定" And Sibori1(Zz) <> "品種純度" And Sibori1(Zz) <> "検査機関" Then
                         g.DrawString("～", fontSet, Brushes.Black, 233.5, Ztype, Align)
                     End If
                     g.DrawLine(PenStyle, CInt(187), CInt(160 + (7 * (Zz - 3))), CInt(187), CInt(167 + (7 * (Zz - 3))))
@@ -573,6 +579,7 @@ Partial Public Class frmS003
             End If
         Next
         '接続　修正
+        fontSet.Dispose()
         g = Nothing
 
     End Sub
