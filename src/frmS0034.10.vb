@@ -303,7 +303,7 @@ Partial Public Class frmS0034
                         ' Here the stored value is first held in a String, so the match against
                         ' the code is made as text. The other free items compare the field values
                         ' directly.
-                        Marume = rs4.Fields("前" & Sibori1(I)).Value
+                        Marume = fncNullString(rs4.Fields("前" & Sibori1(I)).Value, "")
                         For rec As Integer = 1 To rs5.RecordCount
                             If Marume = rs5.Fields("TM_自由項目４.コード").Value Then
                                 .DrawString(fncNullString(rs5.Fields("TM_自由項目４.名称").Value, ""), FontTitle, Brushes.Black, New RectangleF(37, TextPositionY, 25, 7.5), format)
@@ -410,7 +410,7 @@ Partial Public Class frmS0034
 
                         ElseIf Sibori1(I) = "自由項目４コード" Then
                             rs5.MoveFirst()
-                            Marume = rs4.Fields("後" & Sibori1(I)).Value
+                            Marume = fncNullString(rs4.Fields("後" & Sibori1(I)).Value, "")
                             For rec As Integer = 1 To rs5.RecordCount
                                 If Marume = rs5.Fields("TM_自由項目４.コード").Value Then
                                     .DrawString(fncNullString(rs5.Fields("TM_自由項目４.名称").Value, ""), FontTitle, Brushes.Black, New RectangleF(72, TextPositionY, 25, 7.5), format)
@@ -586,7 +586,14 @@ Partial Public Class frmS0034
             ' 280, between the 186.5 line and the frame bottom.
             .DrawString(strFoot2, FooterFont, Brushes.Black, 276, 189, format)
 
+            myPen.Dispose()
+            FontTitle.Dispose()
+            HeaderFont.Dispose()
+            FooterFont.Dispose()
         End With
+
+        titleFont.Dispose()
+        format.Dispose()
 
         ' Rs5 has stayed open since the free-item query because the row lookups use it. Both
         ' recordsets are closed only after drawing is finished.
