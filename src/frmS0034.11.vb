@@ -279,6 +279,8 @@ Partial Public Class frmS0034
 		PreviewForm = New frmS0021() 'プレビューフォーム作成
 		
 		If fnc_PrinterChk() = False Then
+			Call PreviewForm.Dispose()
+			PreviewForm = Nothing
 			Exit Sub
 		End If
 		
@@ -350,6 +352,7 @@ Partial Public Class frmS0034
 			If DialogRtn = System.Windows.Forms.DialogResult.OK Then
 				Call PreviewForm.ptg1.Document.Print()
 			End If
+			Call PreviewForm.Dispose()
 			
 			PreviewForm.ptg1.Document = Nothing
 			
