@@ -590,6 +590,7 @@ EXIT1:
             format.LineAlignment = StringAlignment.Near
 
             ' 各ヘッダー
+            font.Dispose()
             font = New System.Drawing.Font("ＭＳ ゴシック", 20, FontStyle.Bold, GraphicsUnit.Point)
             If Option3_0.Checked = True Then
                 syubetu = Option3_0.Text
@@ -603,6 +604,7 @@ EXIT1:
             End If
 
             .DrawString(b3, font, Brushes.Black, 10, 16, format)
+            font.Dispose()
             font = New System.Drawing.Font("ＭＳ ゴシック", 10, FontStyle.Bold, GraphicsUnit.Point)
             .DrawString("測定結果一覧表", font, Brushes.Black, 5, 25.8, format)
 
@@ -632,6 +634,10 @@ EXIT1:
 
             End Select
 
+            font.Dispose()
+            pen.Dispose()
+            format.Dispose()
+
             Select Case e.PageSettings.PrinterSettings.PrintRange             ' 範囲
 
                 ' The rows of the page just drawn are subtracted, and the event is called again
@@ -658,7 +664,7 @@ EXIT1:
                     If (e.PageSettings.PrinterSettings.FromPage <= intPageCount And intPageCount <= e.PageSettings.PrinterSettings.ToPage) Then
                         Count1 = Count1 - intGyousuu
                         Count2 = Count1
-                        e.HasMorePages = True          '印刷するページはまだあるのでもう一度呼び出し
+                        If Count1 > 0 Then e.HasMorePages = True          '印刷するページはまだあるのでもう一度呼び出し
                     ElseIf intPageCount > e.PageSettings.PrinterSettings.ToPage Then      '設定された最終ページまで到達した時の処理
                         ' Past ToPage, HasMorePages stays False and the job ends.
                         Exit Sub                       'イベントの終了
