@@ -61,6 +61,7 @@ Partial Public Class frmS0034
             '罫線（備考）
             .DrawLine(aPen, 220, 30, 220, 200) '罫線(備考先頭)
 
+            aFont.Dispose()
             aFont = New Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
             strFormat.Alignment = StringAlignment.Far
             strFormat.LineAlignment = StringAlignment.Near
@@ -68,6 +69,7 @@ Partial Public Class frmS0034
             ' bottom at 200. The page counter below sits at y=20, above the frame top at 25.
             .DrawString(Me.b4, aFont, Brushes.Black, 267, 202, strFormat)
 
+            aFont.Dispose()
             aFont = New Font("ＭＳ ゴシック", 10, FontStyle.Bold, GraphicsUnit.Point)
             .DrawString(intPageCount & "/" & PrPage & "ページ", aFont, Brushes.Black, 267, 20, strFormat)
 
@@ -85,6 +87,7 @@ Partial Public Class frmS0034
             strFormat.Alignment = StringAlignment.Center
             strFormat.LineAlignment = StringAlignment.Center
 
+            aFont.Dispose()
             aFont = New Font("ＭＳ ゴシック", 8, FontStyle.Bold, GraphicsUnit.Point)
 
             .DrawString("サンプルNo", aFont, Brushes.Black, New Rectangle(5, 30, 14, 20), strFormat)                '表題（サンプルNo）
@@ -113,6 +116,8 @@ Partial Public Class frmS0034
             .DrawString("タンパク質", aFont, Brushes.Black, New Rectangle(184, 35, 12, 15), strFormat)           '表題（タンパク質）
             .DrawString("水分", aFont, Brushes.Black, New Rectangle(196, 35, 12, 15), strFormat)                 '表題（水分）
             .DrawString("脂肪" & vbCrLf & "酸度", aFont, Brushes.Black, New Rectangle(208, 35, 12, 15), strFormat)    '表題（脂肪酸度）
+            aFont.Dispose()
+            aPen.Dispose()
 
             ' 選択されたラジオボタンに合わせてデータ出力
             If Option3_0.Checked Then
@@ -161,6 +166,7 @@ Partial Public Class frmS0034
 
                 aPen = New Pen(Color.Black)
                 aPen.Width = 0.1
+                aPen.Dispose()
                 '測定行
                 ptSx = 50 + (10 * i)
                 ptSy = 10
@@ -207,8 +213,10 @@ Partial Public Class frmS0034
                 ' A null value prints as "0.0", not as a blank. Values round to one decimal, so
                 ' 12.34 prints as "12.3".
                 .DrawString(Format(fncNullDataD((Rs3.Fields("大整粒重比").Value), "0.0"), "###0.0"), aFont, Brushes.Black, New Rectangle(97, ptSx, 11, ptSy), strFormat)      '率  
+                aFont.Dispose()
                 aFont = New Font("ＭＳ ゴシック", 6, FontStyle.Bold, GraphicsUnit.Point)
                 .DrawString(Format(fncNullDataD((Rs3.Fields("大胴割粒重比").Value), "0.0"), "###0.0"), aFont, Brushes.Black, New Rectangle(109, ptSx, 11, ptSy), strFormat)    '率
+                aFont.Dispose()
                 aFont = New Font("ＭＳ ゴシック", 7, FontStyle.Bold, GraphicsUnit.Point)
                 .DrawString(Format(fncNullDataD((Rs3.Fields("大その他重比").Value), "0.0"), "###0.0"), aFont, Brushes.Black, New Rectangle(121, ptSx, 11, ptSy), strFormat)      '率
                 '食味測定した受付番号
@@ -250,6 +258,7 @@ Partial Public Class frmS0034
             End If
 
         Next
+        aFont.Dispose()
 
     End Sub
 #End Region
