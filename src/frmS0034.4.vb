@@ -29,6 +29,7 @@ Partial Public Class frmS0034
             With e.Graphics
                 pn = New System.Drawing.Pen(System.Drawing.Color.Black)
                 pn.Width = 0.1
+                pn.Dispose()
 
                 '行数(50 + (i * 10))
                 j = 50 + (i * 10)
@@ -89,11 +90,13 @@ Partial Public Class frmS0034
                 .DrawString(Format(fncNullDataD(Rs3.Fields("大整粒粒比").Value, "0.0"), "###0.0"), PFont, Brushes.Black, New Rectangle(97, j, 11, k), sf)
 
                 '大2～5未満比
+                PFont.Dispose()
                 PFont = New Font("ＭＳ ゴシック", 6, FontStyle.Bold, GraphicsUnit.Point)
                 ' This column alone uses a 6pt font.
                 .DrawString(Format(fncNullDataD(Rs3.Fields("大胴割粒粒比").Value, "0.0"), "###0.0"), PFont, Brushes.Black, New Rectangle(109, j, 11, k), sf)
 
                 '大2未満比
+                PFont.Dispose()
                 PFont = New Font("ＭＳ ゴシック", 7, FontStyle.Bold, GraphicsUnit.Point)
                 ' PFont is shared by all the remaining columns, so it must be set back to 7pt
                 ' here.
@@ -218,11 +221,13 @@ Partial Public Class frmS0034
                 .DrawString(Format(fncNullDataL(Rs3.Fields("大整粒").Value, "0"), "###0"), PFont, Brushes.Black, New Rectangle(97, j, 11, k), sf)
 
                 '大2～5未満
+                PFont.Dispose()
                 PFont = New Font("ＭＳ ゴシック", 6, FontStyle.Bold, GraphicsUnit.Point)
                 ' Only this column uses the 6pt font.
                 .DrawString(Format(fncNullDataL(Rs3.Fields("大胴割粒").Value, "0"), "###0"), PFont, Brushes.Black, New Rectangle(109, j, 11, k), sf)
 
                 '大2未満
+                PFont.Dispose()
                 PFont = New Font("ＭＳ ゴシック", 7, FontStyle.Bold, GraphicsUnit.Point)
                 ' Sets the font back to 7pt, which every later column relies on.
                 .DrawString(Format(fncNullDataL(Rs3.Fields("大その他").Value, "0"), "###0"), PFont, Brushes.Black, New Rectangle(121, j, 11, k), sf)
