@@ -48,8 +48,8 @@ Partial Public Class frmS0034
         gr.DrawLine(myPen, 97, 35, 97, 200)
         gr.DrawLine(myPen, 113, 35, 113, 200)
         gr.DrawLine(myPen, 129, 35, 129, 200)
-        gr.DrawLine(myPen, 145, 35, 145, 200)
-        gr.DrawLine(myPen, 155, 30, 155, 200)
+        gr.DrawLine(myPen, 145, 30, 145, 200)
+        gr.DrawLine(myPen, 155, 35, 155, 200)
         gr.DrawLine(myPen, 172, 35, 172, 200)
         gr.DrawLine(myPen, 184, 35, 184, 200)
         gr.DrawLine(myPen, 196, 35, 196, 200)
@@ -184,7 +184,7 @@ Partial Public Class frmS0034
             For j = 0 To HinsyuCnt - 1
                 ' Hinsyu and HinsyuCo are parallel arrays with HinsyuCnt entries. The first
                 ' matching code wins, and an unknown code leaves the variety cell blank.
-                If HinsyuCo(j) = Rs3.Fields("品種コード").Value Then
+                If Not IsDBNull(Rs3.Fields("品種コード").Value) AndAlso HinsyuCo(j) = Rs3.Fields("品種コード").Value Then
                     gr.DrawString(Hinsyu(j), myFont, Brushes.Black, New Rectangle(51, intY, 19, intH), sf)
                     Exit For
                 End If
@@ -244,6 +244,7 @@ Partial Public Class frmS0034
             ' This only drops the local reference; the loop fetches e.Graphics again on the next
             ' row.
             gr = Nothing
+            myPen.Dispose()
 
             ' レコード数分
             SqlLoop = SqlLoop + 1
