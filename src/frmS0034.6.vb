@@ -48,6 +48,7 @@ Partial Public Class frmS0034
             pn = New Pen(Color.Black)
 
             pn.Width = 0.1                       '0.1ミリ単位
+            pn.Dispose()
 
             ' Each line is 10 units lower than the last, so row 0 is at Y 50 and row 3 is at Y 80.
             intY = 50 + 10 * lngRow     '行指定
@@ -169,6 +170,7 @@ Partial Public Class frmS0034
             End If
 
         Next
+        FontT7B.Dispose()
 
 
     End Sub
@@ -207,6 +209,7 @@ Partial Public Class frmS0034
             pn = New Pen(Color.Black)
 
             pn.Width = 0.1                       '0.1ミリ単位
+            pn.Dispose()
 
             intY = 50 + 10 * lngRow     '行指定
             intX = 10                            '列指定
@@ -311,6 +314,7 @@ Partial Public Class frmS0034
             End If
 
         Next
+        FontT7B.Dispose()
 
     End Sub
 
