@@ -50,6 +50,7 @@ Partial Public Class frmS0034
             .DrawLine(myPen, 220, 30, 220, 200)
 
             'タイトル
+            fontHead.Dispose()
             fontHead = New Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
             ' Far alignment makes the title end at x 267, the right edge of the frame, just below
             ' its bottom at 200. The page number uses the same alignment above the frame top at
@@ -59,6 +60,7 @@ Partial Public Class frmS0034
             .DrawString(b4, fontHead, Brushes.Black, 267, 202, sf)
 
             'ページ数
+            fontHead.Dispose()
             fontHead = New Font("ＭＳ ゴシック", 10, FontStyle.Bold, GraphicsUnit.Point)
             .DrawString(intPageCount & "/" & PrPage & "ページ", fontHead, Brushes.Black, 267, 20, sf)
 
@@ -74,6 +76,7 @@ Partial Public Class frmS0034
             sf.Alignment = StringAlignment.Center
             sf.LineAlignment = StringAlignment.Center
 
+            fontHead.Dispose()
             fontHead = New Font("ＭＳ ゴシック", 8, FontStyle.Bold, GraphicsUnit.Point)
             .DrawString("サンプルNo", fontHead, Brushes.Black, New Rectangle(5, 30, 14, 20), sf)
             ' Mid splits the label after two characters so it prints on two lines in the narrow
@@ -108,6 +111,8 @@ Partial Public Class frmS0034
             End If
 
         End With
+        fontHead.Dispose()
+        myPen.Dispose()
 
     End Sub
 
@@ -187,9 +192,11 @@ Partial Public Class frmS0034
                 ' The 胴割粒 value uses 6 point to fit its cell. The next step goes back to 7 point,
                 ' which every later column in the row also uses, so both changes must stay
                 ' together.
+                fontHead.Dispose()
                 fontHead = New Font("ＭＳ ゴシック", 6, FontStyle.Bold, GraphicsUnit.Point)
                 .DrawString(Format(fncNullDataD(Rs3.Fields("大胴割粒重比").Value, "0.0"), "###0.0"), fontHead, Brushes.Black, New Rectangle(109, intStY, 11, intHei), sf)
 
+                fontHead.Dispose()
                 fontHead = New Font("ＭＳ ゴシック", 7, FontStyle.Bold, GraphicsUnit.Point)
                 .DrawString(Format(fncNullDataD(Rs3.Fields("大その他重比").Value, "0.0"), "###0.0"), fontHead, Brushes.Black, New Rectangle(121, intStY, 11, intHei), sf)
 
@@ -228,6 +235,7 @@ Partial Public Class frmS0034
 
                 .DrawString(Format(fncNullString(Rs3.Fields("メモ").Value, ""), ""), fontHead, Brushes.Black, New Rectangle(220, intStY, 45, intHei), sf)
 
+                myPen.Dispose()
             End With
 
             ' SqlLoop counts rows printed across pages. The recordset only moves on while it is at
@@ -238,6 +246,7 @@ Partial Public Class frmS0034
             End If
 
         Next Count
+        fontHead.Dispose()
 
     End Sub
 
