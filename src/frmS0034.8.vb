@@ -33,6 +33,7 @@ Partial Public Class frmS0034
 
                 pen = New Pen(Color.Black)
                 pen.Width = 0.1 '線を書く
+                pen.Dispose()
 
                 ' w_XX is the row's top (Y) and w_YY its height. For example, row w_Cnt = 3 starts
                 ' at 50 + 30 = 80. Rectangle arguments are x, y, width, height in the page's
@@ -99,10 +100,12 @@ Partial Public Class frmS0034
                 .DrawString(Format(fncNullDataD(Rs3.Fields("大整粒比").Value, "0.0"), "###0.0"), FONT9, Brushes.Black, New Rectangle(97, w_XX, 11, w_YY), sf)
 
                 '大胴割粒比
+                FONT9.Dispose()
                 FONT9 = New Font("ＭＳ ゴシック", 6, FontStyle.Bold, GraphicsUnit.Point)
                 .DrawString(Format(fncNullDataD(Rs3.Fields("大胴割粒比").Value, "0.0"), "###0.0"), FONT9, Brushes.Black, New Rectangle(109, w_XX, 11, w_YY), sf)
                 ' Only the split-grain column uses 6pt, so 7pt must be restored before the next
                 ' column is drawn.
+                FONT9.Dispose()
                 FONT9 = New Font("ＭＳ ゴシック", 7, FontStyle.Bold, GraphicsUnit.Point)
 
                 '大その他比
@@ -181,6 +184,7 @@ Partial Public Class frmS0034
 
                 pen = New Pen(Color.Black)
                 pen.Width = 0.1 '線を書く
+                pen.Dispose()
 
                 w_XX = 50 + (10 * w_Cnt) '開始位置
                 w_YY = 10       '大きさ
@@ -233,8 +237,10 @@ Partial Public Class frmS0034
                 .DrawString(Format(fncNullDataL(Rs3.Fields("大整粒").Value, "0"), "###0"), FONT9, Brushes.Black, New Rectangle(97, w_XX, 11, w_YY), sf)
 
                 '大胴割粒
+                FONT9.Dispose()
                 FONT9 = New Font("ＭＳ ゴシック", 6, FontStyle.Bold, GraphicsUnit.Point)
                 .DrawString(Format(fncNullDataL(Rs3.Fields("大胴割粒").Value, "0"), "###0"), FONT9, Brushes.Black, New Rectangle(109, w_XX, 11, w_YY), sf)
+                FONT9.Dispose()
                 FONT9 = New Font("ＭＳ ゴシック", 7, FontStyle.Bold, GraphicsUnit.Point)
 
                 '大その他
