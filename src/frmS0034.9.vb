@@ -256,6 +256,7 @@ Partial Public Class frmS0034
             g.DrawRectangle(f1, 259, 114.8F, 15, 3.5F)
             g.DrawRectangle(f1, 227, 155.8F, 15, 3.5F)
             g.DrawRectangle(f1, 259, 155.8F, 15, 3.5F)
+            f1.Dispose()
 
 
             fontSet = New Font("MS ゴシック", 10, FontStyle.Regular, GraphicsUnit.Point)
@@ -283,6 +284,7 @@ Partial Public Class frmS0034
             g.DrawString(ss & " 厚み分布", fontSet, Brushes.Black, 85, 155, Align)
             g.DrawString(ss & " 白度分布", fontSet, Brushes.Black, 182, 155, Align)
 
+            fontSet.Dispose()
             fontSet = New Font("MS ゴシック", 8, FontStyle.Regular, GraphicsUnit.Point)
 
             g.DrawString("平均値", fontSet, Brushes.Black, 120, 115, Align)
@@ -307,6 +309,7 @@ Partial Public Class frmS0034
             ' Whiteness mean is printed with one decimal, all other values with two.
             g.DrawString(Format(fncNullDataD(Rs2.Fields("白度平均値").Value, "0.0"), "#0.0"), fontSet, Brushes.Black, 240.5, 156, Align)
             g.DrawString(Format(fncNullDataD(Rs2.Fields("白度標準偏差").Value, "0.0"), "#0.00"), fontSet, Brushes.Black, 273, 156, Align)
+            fontSet.Dispose()
 
         End If
 
@@ -333,6 +336,7 @@ Partial Public Class frmS0034
         Align.Alignment = StringAlignment.Near
         Align.LineAlignment = StringAlignment.Near
 
+        If fontSet IsNot Nothing Then fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 20, FontStyle.Bold, GraphicsUnit.Point)
 
         Dim strNumber As String
@@ -352,6 +356,7 @@ Partial Public Class frmS0034
         g = e.Graphics
 
         ' This is the shared pen that InsatuGraph reuses for its outer frame.
+        If PenStyle IsNot Nothing Then PenStyle.Dispose()
         PenStyle = New Pen(Color.Black) ' 黒色のボールペンを作成
         PenStyle.Width = 0.1 ' pen の幅を設定
 
@@ -359,6 +364,7 @@ Partial Public Class frmS0034
         Align.LineAlignment = StringAlignment.Near
 
         'フォント設定
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 20, FontStyle.Bold, GraphicsUnit.Point)
 
         '模様区切り
@@ -367,6 +373,7 @@ Partial Public Class frmS0034
         '外枠
         g.DrawRectangle(PenStyle, 13, 20, 67, 176)
 
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
 
         'サンプルNo
@@ -513,6 +520,7 @@ Partial Public Class frmS0034
 
         '模型枠（メモ用）
 
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 11, FontStyle.Bold, GraphicsUnit.Point)
 
         'メモ
