@@ -30,10 +30,18 @@ Partial Public Class frmS0035
         ' Runs for both buttons, before any input is read.
         Call Check_USBKEY()
         Cursor = Cursors.WaitCursor
-        ' The boxes must hold numbers; CType and CInt throw on empty text before any check runs.
-        sWork = CType(Combo1.Text, Decimal)
-        ae_kai = CInt(Me.Text1_3.Text)
-        As_eki = CInt(Me.Text1_4.Text)
+        ' The boxes must hold numbers; on OK, text that does not convert is rejected before any check runs.
+        Try
+            sWork = CType(Combo1.Text, Decimal)
+            ae_kai = CInt(Me.Text1_3.Text)
+            As_eki = CInt(Me.Text1_4.Text)
+        Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+            If obj.Name = SSRibbon1_0.Name Then
+                Call setMessage(1, "正しくない値が入力されています。")
+                Cursor = Cursors.Default
+                Exit Sub
+            End If
+        End Try
         Select Case obj.Name
             Case SSRibbon1_0.Name
                 If (sWork = 0.1 Or sWork = 0.5 Or sWork = 1 Or sWork = 5 Or sWork = 10) Then
