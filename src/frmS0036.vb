@@ -551,8 +551,9 @@ Public Class frmS0036
                 Try
                     ' One slot is added per row, including the header row when SSCheck1 is
                     ' checked. shortKaisi = 1 then makes the insert loops skip index 0.
+                    Dim strFields() As String = objReader.ReadFields()
                     ReDim Preserve CSVData(i)
-                    CSVData(i).strCsvData = objReader.ReadFields()
+                    CSVData(i).strCsvData = strFields
                     If SSCheck1.Checked = True And i = 0 Then
                     Else
                         If frmS0011.SSRibbon5_4.Tag = 1 Then
@@ -724,6 +725,7 @@ fncExitfncGetCSV:
                 strSQL = strSQL & " WHERE コード = " & CSVData(j).strCsvData(0)
                 rs.Open(strSQL, mCn1, ADODB.CursorTypeEnum.adOpenStatic)
                 If rs.RecordCount > 0 Then
+                    Call rs.Close()
                     ' j indexes CSVData including any header row, so j + 1 is the row number in
                     ' the file.
                     Call setMessage(1, j + 1 & "行目のコードが重複しています。")
@@ -767,6 +769,7 @@ fncExitfncGetCSV:
                 strSQL = strSQL & " WHERE コード = " & CSVData(j).strCsvData(0)
                 rs.Open(strSQL, mCn1, ADODB.CursorTypeEnum.adOpenStatic)
                 If rs.RecordCount > 0 Then
+                    Call rs.Close()
                     Call setMessage(1, j + 1 & "行目のコードが重複しています。")
                     mCn1.RollbackTrans()
                     Exit Sub
@@ -807,6 +810,7 @@ fncExitfncGetCSV:
                 strSQL = strSQL & " WHERE コード = " & CSVData(j).strCsvData(0)
                 rs.Open(strSQL, mCn1, ADODB.CursorTypeEnum.adOpenStatic)
                 If rs.RecordCount > 0 Then
+                    Call rs.Close()
                     Call setMessage(1, j + 1 & "行目のコードが重複しています。")
                     mCn1.RollbackTrans()
                     Exit Sub
@@ -847,6 +851,7 @@ fncExitfncGetCSV:
                 strSQL = strSQL & " WHERE コード = " & CSVData(j).strCsvData(0)
                 rs.Open(strSQL, mCn1, ADODB.CursorTypeEnum.adOpenStatic)
                 If rs.RecordCount > 0 Then
+                    Call rs.Close()
                     Call setMessage(1, j + 1 & "行目のコードが重複しています。")
                     mCn1.RollbackTrans()
                     Exit Sub
@@ -887,6 +892,7 @@ fncExitfncGetCSV:
                 strSQL = strSQL & " WHERE コード = " & CSVData(j).strCsvData(0)
                 rs.Open(strSQL, mCn1, ADODB.CursorTypeEnum.adOpenStatic)
                 If rs.RecordCount > 0 Then
+                    Call rs.Close()
                     Call setMessage(1, j + 1 & "行目のコードが重複しています。")
                     mCn1.RollbackTrans()
                     Exit Sub
@@ -929,6 +935,7 @@ fncExitfncGetCSV:
                 strSQL = strSQL & " WHERE コード = '" & CSVData(j).strCsvData(0) & "'"
                 rs.Open(strSQL, mCn1, ADODB.CursorTypeEnum.adOpenStatic)
                 If rs.RecordCount > 0 Then
+                    Call rs.Close()
                     Call setMessage(1, j + 1 & "行目のコードが重複しています。")
                     mCn1.RollbackTrans()
                     Exit Sub
