@@ -173,7 +173,7 @@ Public Class frmS004
                 strSQL = strSQL & ",'" & Replace(rs.Fields("ロットNo").Value & "", "'", "''") & "'"
                 ' The ratio and the protein value are put into the SQL as bare numbers, with no
                 ' quotes.
-                strSQL = strSQL & "," & rs.Fields("大完全粒重比").Value
+                strSQL = strSQL & "," & IIf(IsDBNull(rs.Fields("大完全粒重比").Value), "NULL", rs.Fields("大完全粒重比").Value)
                 strSQL = strSQL & "," & strAvg
 
                 strSQL = strSQL & ")"
@@ -187,6 +187,7 @@ Public Class frmS004
             Next
 
         Catch ex As Exception
+            If rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
             setMessage(1, "ロットNoワークテーブル作成中にエラーが発生しました。")
             fncGetLotData = False
             Exit Function
@@ -216,6 +217,7 @@ Public Class frmS004
             rs.Open(strSQL, mCn2, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockUnspecified)
             If rs.RecordCount = 0 Then
                 ' ロットNoの集計データが0件です。
+                rs.Close()
                 setMessage(1, "ロットNoの集計データが0件です。")
                 fncGetLotShukei = False
                 Exit Function
@@ -273,7 +275,10 @@ Public Class frmS004
         ' A new preview form is made every time, because the previous one is disposed and set to
         ' Nothing after use.
         PreviewForm = New frmS0021
-        If fnc_PrinterChk() = False Then Exit Sub
+        If fnc_PrinterChk() = False Then
+            PreviewForm.Dispose()
+            Exit Sub
+        End If
         Dim pdevmode As IntPtr = IntPtr.Zero
         Dim pdevname As IntPtr = IntPtr.Zero
         Try
@@ -341,6 +346,7 @@ Public Class frmS004
                 '印刷ダイアログにてOKを選んだ場合、印刷実行
                 PreviewForm.ptg1.Document.Print()
             End If
+            PreviewForm.Dispose()
 
             PreviewForm.ptg1.Document = Nothing
             PreviewForm = Nothing
@@ -408,6 +414,7 @@ Public Class frmS004
                     If intPageCount < PreviewForm.BindingNavigatorPositionItem.Text Then
                         intPageCount = intPageCount + 1
                         Count1 = Count1 - intItiranMaxCount
+                        intRowCount = intRowCount + intItiranMaxCount
                     Else
                         Exit For
                     End If
@@ -421,6 +428,7 @@ Public Class frmS004
                     Else
                         intPageCount = intPageCount + 1
                         Count1 = Count1 - intItiranMaxCount
+                        intRowCount = intRowCount + intItiranMaxCount
                     End If
                 Next
         End Select
@@ -471,6 +479,7 @@ Public Class frmS004
         g.DrawString(strHeader, fontSet, Brushes.Black, 13, 18, Align)
 
         'フッター
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 12, FontStyle.Bold, GraphicsUnit.Point)
         Align.Alignment = StringAlignment.Far
         Align.LineAlignment = StringAlignment.Near
@@ -484,6 +493,7 @@ Public Class frmS004
         ' 総ページ数の印字箇所指定
         g.DrawString(intPageCount & "/" & intMaxPage & "ページ", fontSet, Brushes.Black, 195, 18, Align)
 
+        fontSet.Dispose()
         fontSet = New Font("ＭＳ ゴシック", 14, FontStyle.Bold, GraphicsUnit.Point)
         Align.Alignment = StringAlignment.Center
         Align.LineAlignment = StringAlignment.Center
@@ -510,6 +520,7 @@ Public Class frmS004
         Next
 
         'リソース開放
+        fontSet.Dispose()
         g = Nothing
 
         '選択・指定フラグで印刷・プレビュー後処理

@@ -48,6 +48,18 @@ Public Class LotTests
         Assert.True(f.IsDisposed)
     End Sub
 
+    ' A chosen sample with no grain ratio yet (not measured on the discriminator) is summarised too.
+    <Fact>
+    Public Sub A_sample_without_a_grain_ratio_is_summarised_too()
+        ChooseSamples()
+        Put(mCn2, "TDW_重比測定値", False, "大完全粒重比", DBNull.Value)     ' sample 1
+        Dim f = S001.My.MyProject.Forms.frmS004
+        f.Show()
+        Assert.Empty(Messages)
+        Assert.Equal(3, CInt(mCn2.Execute("SELECT COUNT(*) FROM TDW_ロット集計").Fields(0).Value))
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub With_no_samples_chosen_the_lot_summary_says_there_is_no_data()
         ChooseSamples()
