@@ -156,7 +156,7 @@ Module modFnc
 	Public Function RightB(ByVal strData As String, ByVal lngLength As Long) As String
 		
 		'Right文字列を返す
-		RightB = Mid(strData, strData.Length - lngLength + 1)
+		RightB = Mid(strData, Math.Max(strData.Length - lngLength + 1, 1))
 		
 	End Function
 	
