@@ -72,7 +72,10 @@ Public Class frmS0042
         Dim hDevnames As IntPtr
 
         PreviewForm = New frmS0021
-        If fnc_PrinterChk() = False Then Exit Sub
+        If fnc_PrinterChk() = False Then
+            PreviewForm.Dispose()
+            Exit Sub
+        End If
 
         hDevmode = System.IntPtr.Zero
         hDevnames = System.IntPtr.Zero
@@ -151,6 +154,7 @@ Public Class frmS0042
             If PreviewForm.ptg1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 PreviewForm.ptg1.Document.Print()
             End If
+            PreviewForm.Dispose()
 
             PreviewForm.ptg1.Document = Nothing
             PreviewForm = Nothing
