@@ -5,8 +5,11 @@ Partial Public Class frmS0014
     Inherits System.Windows.Forms.Form
 
     Public Sub dspSel_J()
-        ' Any nonzero result skips display and the close below.
-        If getSel_J() <> 0 Then Exit Sub
+        ' Any nonzero result skips display and the close below; on 3 (no row matches) the opened
+        ' recordset is closed first.
+        Dim intRet As Integer = getSel_J()
+        If intRet = 3 Then mRs107.Close()
+        If intRet <> 0 Then Exit Sub
         dspMeisai("TDJ", mRs107)
         dspMaster()
         dspMeisaiJ()
