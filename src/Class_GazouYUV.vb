@@ -47,10 +47,13 @@ Public Class Class_GazouYUV
 
 		nCount = 1
 
+		' Set before waiting, so that clearing it stops the read loop.
+		bSyoriFlag = True
+
 		'--------------------------------------
 		'GazouFlag1
 		Call Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, (nCount - 1) + 1)
-		m_nGazou1_Flag = AscW(MidB(strBuffer, nCount, 1))
+		m_nGazou1_Flag = Get_Char(strBuffer, nCount)
 		nCount = nCount + 1
 
 		' Any flag above 0 means the image is present. With 0, only the flag byte is used, and the
@@ -65,7 +68,7 @@ Public Class Class_GazouYUV
 			nCount = nCount + 2
 
 			'Gazou1Dot
-			m_nGazou1_Dot = AscW(MidB(strBuffer, nCount, 1))
+			m_nGazou1_Dot = Get_Char(strBuffer, nCount)
 			nCount = nCount + 1
 
 			'Gazou1Size
@@ -114,7 +117,7 @@ Public Class Class_GazouYUV
 		'-------------------------------------------------------------------------------------------------------------
 		'Gazou2Flag
 		Call Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, (nCount - 1) + 1)
-		m_nGazou2_Flag = AscW(MidB(strBuffer, nCount, 1))
+		m_nGazou2_Flag = Get_Char(strBuffer, nCount)
 		nCount = nCount + 1
 
 		If m_nGazou2_Flag > 0 Then
@@ -127,7 +130,7 @@ Public Class Class_GazouYUV
 			nCount = nCount + 2
 
 			'Gazou2Dot
-			m_nGazou2_Dot = AscW(MidB(strBuffer, nCount, 1))
+			m_nGazou2_Dot = Get_Char(strBuffer, nCount)
 			nCount = nCount + 1
 
 			'Gazou2Size
@@ -146,7 +149,7 @@ Public Class Class_GazouYUV
 		'-------------------------------------------------------------------------------------------------------------
 		'Gazou3Flag
 		Call Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, (nCount - 1) + 1)
-		m_nGazou3_Flag = AscW(MidB(strBuffer, nCount, 1))
+		m_nGazou3_Flag = Get_Char(strBuffer, nCount)
 		nCount = nCount + 1
 
 		If m_nGazou3_Flag > 0 Then
@@ -159,7 +162,7 @@ Public Class Class_GazouYUV
 			nCount = nCount + 2
 
 			'Gazou3Dot
-			m_nGazou3_Dot = AscW(MidB(strBuffer, nCount, 1))
+			m_nGazou3_Dot = Get_Char(strBuffer, nCount)
 			nCount = nCount + 1
 
 			'Gazou3Size
@@ -178,7 +181,7 @@ Public Class Class_GazouYUV
 		'-------------------------------------------------------------------------------------------------------------
 		'Gazou4Flag
 		Call Get_Gazou_Sub(objCommunication, bSyoriFlag, strBuffer, (nCount - 1) + 1)
-		m_nGazou4_Flag = AscW(MidB(strBuffer, nCount, 1))
+		m_nGazou4_Flag = Get_Char(strBuffer, nCount)
 		nCount = nCount + 1
 
 		If m_nGazou4_Flag > 0 Then
@@ -192,7 +195,7 @@ Public Class Class_GazouYUV
 			nCount = nCount + 2
 
 			'Gazou4Dot
-			m_nGazou4_Dot = AscW(MidB(strBuffer, nCount, 1))
+			m_nGazou4_Dot = Get_Char(strBuffer, nCount)
 			nCount = nCount + 1
 
 			'Gazou4Size
@@ -210,7 +213,7 @@ Public Class Class_GazouYUV
 
 
 		' Keeps the unread tail. With nCount = 11 and 15 chars buffered, the last 5 remain.
-		strBuffer = MidB(strBuffer, nCount, Len(strBuffer) - (nCount - 1))
+		strBuffer = Mid(strBuffer, nCount)
 
 
 	End Function
@@ -226,9 +229,6 @@ Public Class Class_GazouYUV
 		If Len(strBuffer) >= nLength Then
 			Exit Sub
 		End If
-
-		' Set before waiting, so that clearing it stops the read loop.
-		bSyoriFlag = True
 
 		Do While bSyoriFlag = True
 
