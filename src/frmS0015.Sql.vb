@@ -12,8 +12,8 @@ Partial Public Class frmS0015
         Dim StKey As String
         Dim intKey As Integer
         Dim lngCnt As Long
-        Dim lngStartDate As Long
-        Dim lngEndDate As Long
+        Dim lngStartCode As Long
+        Dim lngEndCode As Long
 
         '*******************************************************************************
         '　概　　　要：WHERE文作成・HASHテーブルに保持した情報を基に作成
@@ -115,41 +115,41 @@ Partial Public Class frmS0015
                                     ' code by matching strMeisyou in this type's list. If names
                                     ' repeat, the last match wins. A name with no match leaves
                                     ' that bound open.
-                                    lngStartDate = Integer.MinValue
-                                    lngEndDate = Integer.MaxValue
+                                    lngStartCode = Integer.MinValue
+                                    lngEndCode = Integer.MaxValue
                                     Select Case Mid(StKey2, 1, 1)
                                         Case "d"                                        'dormant区分
                                             For lngCnt = 0 To UBound(MenuData1)
-                                                If StrFrom = MenuData1(lngCnt).strMeisyou Then lngStartDate = MenuData1(lngCnt).lngCode
-                                                If StrTo = MenuData1(lngCnt).strMeisyou Then lngEndDate = MenuData1(lngCnt).lngCode
+                                                If StrFrom = MenuData1(lngCnt).strMeisyou Then lngStartCode = MenuData1(lngCnt).lngCode
+                                                If StrTo = MenuData1(lngCnt).strMeisyou Then lngEndCode = MenuData1(lngCnt).lngCode
                                             Next lngCnt
                                         Case "e"                                        'dormane時期
                                             For lngCnt = 0 To UBound(MenuData2)
-                                                If StrFrom = MenuData2(lngCnt).strMeisyou Then lngStartDate = MenuData2(lngCnt).lngCode
-                                                If StrTo = MenuData2(lngCnt).strMeisyou Then lngEndDate = MenuData2(lngCnt).lngCode
+                                                If StrFrom = MenuData2(lngCnt).strMeisyou Then lngStartCode = MenuData2(lngCnt).lngCode
+                                                If StrTo = MenuData2(lngCnt).strMeisyou Then lngEndCode = MenuData2(lngCnt).lngCode
                                             Next lngCnt
                                         Case "f"                                        'dorm生育日数
                                             For lngCnt = 0 To UBound(MenuData3)
-                                                If StrFrom = MenuData3(lngCnt).strMeisyou Then lngStartDate = MenuData3(lngCnt).lngCode
-                                                If StrTo = MenuData3(lngCnt).strMeisyou Then lngEndDate = MenuData3(lngCnt).lngCode
+                                                If StrFrom = MenuData3(lngCnt).strMeisyou Then lngStartCode = MenuData3(lngCnt).lngCode
+                                                If StrTo = MenuData3(lngCnt).strMeisyou Then lngEndCode = MenuData3(lngCnt).lngCode
                                             Next lngCnt
                                         Case "g"                                        'dormant程度
                                             For lngCnt = 0 To UBound(MenuData4)
-                                                If StrFrom = MenuData4(lngCnt).strMeisyou Then lngStartDate = MenuData4(lngCnt).lngCode
-                                                If StrTo = MenuData4(lngCnt).strMeisyou Then lngEndDate = MenuData4(lngCnt).lngCode
+                                                If StrFrom = MenuData4(lngCnt).strMeisyou Then lngStartCode = MenuData4(lngCnt).lngCode
+                                                If StrTo = MenuData4(lngCnt).strMeisyou Then lngEndCode = MenuData4(lngCnt).lngCode
                                             Next lngCnt
                                         Case "h"                                        'dormant休眠打破
                                             For lngCnt = 0 To UBound(MenuData5)
-                                                If StrFrom = MenuData5(lngCnt).strMeisyou Then lngStartDate = MenuData5(lngCnt).lngCode
-                                                If StrTo = MenuData5(lngCnt).strMeisyou Then lngEndDate = MenuData5(lngCnt).lngCode
+                                                If StrFrom = MenuData5(lngCnt).strMeisyou Then lngStartCode = MenuData5(lngCnt).lngCode
+                                                If StrTo = MenuData5(lngCnt).strMeisyou Then lngEndCode = MenuData5(lngCnt).lngCode
                                             Next lngCnt
                                         Case "i"                                        'dormant栽培条件
                                             For lngCnt = 0 To UBound(MenuData6)
-                                                If StrFrom = MenuData6(lngCnt).strMeisyou Then lngStartDate = MenuData6(lngCnt).lngCode
-                                                If StrTo = MenuData6(lngCnt).strMeisyou Then lngEndDate = MenuData6(lngCnt).lngCode
+                                                If StrFrom = MenuData6(lngCnt).strMeisyou Then lngStartCode = MenuData6(lngCnt).lngCode
+                                                If StrTo = MenuData6(lngCnt).strMeisyou Then lngEndCode = MenuData6(lngCnt).lngCode
                                             Next lngCnt
                                     End Select
-                                    sSQL2 = sSQL2 & " AND (" & sName & "_" & Mid(StKey2, 2) & " BETWEEN " & lngStartDate & " AND " & lngEndDate & ")"
+                                    sSQL2 = sSQL2 & " AND (" & sName & "_" & Mid(StKey2, 2) & " BETWEEN " & lngStartCode & " AND " & lngEndCode & ")"
 
                                 End If
                             Case "j"    'OPTION
