@@ -153,6 +153,7 @@ Partial Public Class frmS0034
                 myPen = New System.Drawing.Pen(System.Drawing.Color.Black)
                 '細罫線の幅を設定
                 myPen.Width = 0.1
+                myPen.Dispose()
 
                 'データ
                 ypos = 50 + (10 * y)

@@ -171,6 +171,7 @@ Partial Public Class frmS0034
             With e.Graphics
                 pn = New System.Drawing.Pen(System.Drawing.Color.Black)
                 pn.Width = 0.1
+                pn.Dispose()
 
                 '行数(50 + (i * 10))
                 j = 50 + (i * 10)
