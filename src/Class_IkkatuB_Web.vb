@@ -60,7 +60,7 @@ Public Class Class_IkkatuB_Web
             If Len(strBuffer) >= 2 Then
                 ' The record count is parsed from the first two positions of the stream. A count
                 ' of 0 ends the call with an empty collection.
-                lngTotalDataNum = CLng(AscW(MidB(strBuffer, 1, 1))) * 256 + AscW(MidB(strBuffer, 2, 1))
+                lngTotalDataNum = get_Int(MidB(strBuffer, 1, 2))
                 strBuffer = MidB(strBuffer, 3, Len(strBuffer) - 2)
                 If lngTotalDataNum = 0 Then
                     bSyoriFlag = False 'データなし
