@@ -881,8 +881,6 @@ Public Class Form_Ryusen
             .Clear(Color.White)
             ' Origin at the bottom-left of the plot area.
             .TranslateTransform(55, 435)
-            g1 = New System.Drawing.Font("ＭＳ ゴシック", 11, FontStyle.Regular, GraphicsUnit.Point)
-            g1.Dispose()
 
             If bPrint = True Then
                 g1 = New System.Drawing.Font("ＭＳ ゴシック", 16, FontStyle.Regular, GraphicsUnit.Point)
