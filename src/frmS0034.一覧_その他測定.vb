@@ -143,17 +143,11 @@ Partial Public Class frmS0034
         Dim x As Long
         Dim ypos As Integer
         Dim Xpos As Integer
-        Dim myPen As System.Drawing.Pen
 
         ' This changes the shared Count2 field, not just this loop's bound.
         If Count2 > intGyousuu Then Count2 = intGyousuu
         For y = 0 To Count2 - 1
             With e.Graphics
-                '罫線を作成
-                myPen = New System.Drawing.Pen(System.Drawing.Color.Black)
-                '細罫線の幅を設定
-                myPen.Width = 0.1
-                myPen.Dispose()
 
                 'データ
                 ypos = 50 + (10 * y)

@@ -143,7 +143,6 @@ Partial Public Class frmS0034
     Private Sub 一覧_玄米大分類_重量比(ByRef e As PrintPageEventArgs)
 
         Dim aFont As Font
-        Dim aPen As Pen
         Dim i As Long
         Dim ptSx As Integer
         Dim ptSy As Integer
@@ -164,9 +163,6 @@ Partial Public Class frmS0034
 
             With e.Graphics
 
-                aPen = New Pen(Color.Black)
-                aPen.Width = 0.1
-                aPen.Dispose()
                 '測定行
                 ptSx = 50 + (10 * i)
                 ptSy = 10

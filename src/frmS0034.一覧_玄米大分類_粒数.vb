@@ -16,7 +16,6 @@ Partial Public Class frmS0034
         Dim i As Long
         Dim j, k As Integer
         Dim j2 As Long
-        Dim pn As System.Drawing.Pen
         Dim sf As New StringFormat()
 
         ' Caps the row count at what one page holds. The field Count2 itself is changed, so later
@@ -27,9 +26,6 @@ Partial Public Class frmS0034
 
         For i = 0 To Count2 - 1
             With e.Graphics
-                pn = New System.Drawing.Pen(System.Drawing.Color.Black)
-                pn.Width = 0.1
-                pn.Dispose()
 
                 '行数(50 + (i * 10))
                 j = 50 + (i * 10)
@@ -160,7 +156,6 @@ Partial Public Class frmS0034
         Dim i As Long
         Dim j, k As Integer
         Dim j2 As Long
-        Dim pn As System.Drawing.Pen
         Dim sf As New StringFormat()
 
         If Count2 > intGyousuu Then
@@ -169,9 +164,6 @@ Partial Public Class frmS0034
 
         For i = 0 To Count2 - 1
             With e.Graphics
-                pn = New System.Drawing.Pen(System.Drawing.Color.Black)
-                pn.Width = 0.1
-                pn.Dispose()
 
                 '行数(50 + (i * 10))
                 j = 50 + (i * 10)

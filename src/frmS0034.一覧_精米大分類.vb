@@ -132,8 +132,6 @@ Partial Public Class frmS0034
         ''-------------------------------------------------------
         ''グラフィックスオブジェクトの変数を宣言。
         Dim gr As System.Drawing.Graphics
-        '罫線定義
-        Dim myPen As System.Drawing.Pen
         'フォントスタイル定義
         Dim myFont As New System.Drawing.Font("ＭＳ ゴシック", 7, FontStyle.Bold, GraphicsUnit.Point)
 
@@ -153,9 +151,6 @@ Partial Public Class frmS0034
         For Syain = 0 To Count2 - 1
             'グラフィックスオブジェクトの取得
             gr = e.Graphics
-            ''罫線
-            myPen = New Pen(Color.Black)
-            myPen.Width = 0.1
             '行位置
             intY = 50 + (10 * Syain)
             intH = 10
@@ -244,7 +239,6 @@ Partial Public Class frmS0034
             ' This only drops the local reference; the loop fetches e.Graphics again on the next
             ' row.
             gr = Nothing
-            myPen.Dispose()
 
             ' レコード数分
             SqlLoop = SqlLoop + 1

@@ -28,7 +28,6 @@ Partial Public Class frmS0034
         Dim intRow As Long
         Dim intX As Integer, intY As Integer
         Dim lngCol As Long, lngRow As Long
-        Dim pn As Pen
         Dim FPrintFormat As New System.Drawing.StringFormat
         Dim intNullFlg As Integer
         Dim Gra As System.Drawing.Graphics
@@ -44,11 +43,6 @@ Partial Public Class frmS0034
 
         For lngRow = 0 To Me.Count2 - 1
             Gra = e.Graphics
-
-            pn = New Pen(Color.Black)
-
-            pn.Width = 0.1                       '0.1ミリ単位
-            pn.Dispose()
 
             ' Each line is 10 units lower than the last, so row 0 is at Y 50 and row 3 is at Y 80.
             intY = 50 + 10 * lngRow     '行指定
@@ -191,7 +185,6 @@ Partial Public Class frmS0034
         Dim intRow As Long
         Dim intX As Integer, intY As Integer
         Dim lngCol As Long, lngRow As Long
-        Dim pn As Pen
         Dim FPrintFormat As New System.Drawing.StringFormat
         Dim intNullFlg As Integer
         Dim Gra As System.Drawing.Graphics
@@ -205,11 +198,6 @@ Partial Public Class frmS0034
 
         For lngRow = 0 To Me.Count2 - 1
             Gra = e.Graphics
-
-            pn = New Pen(Color.Black)
-
-            pn.Width = 0.1                       '0.1ミリ単位
-            pn.Dispose()
 
             intY = 50 + 10 * lngRow     '行指定
             intX = 10                            '列指定

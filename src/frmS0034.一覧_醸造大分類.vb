@@ -129,7 +129,6 @@ Partial Public Class frmS0034
         Dim intHei As Integer
         Dim buf As String
         Dim k As Long
-        Dim myPen As Pen
         Dim sf As New System.Drawing.StringFormat()
 
         ' Clamping writes back into the Count2 field, so the reduced value stays for later calls.
@@ -138,8 +137,6 @@ Partial Public Class frmS0034
         For Count = 0 To Count2 - 1
             With e.Graphics
 
-                myPen = New Pen(Drawing.Color.Black)
-                myPen.Width = 0.1
                 ' Rows are 10 high from y 50, matching the grid lines. For example, Count 3 gives
                 ' y 80, and the last frame row, Count 14, gives y 190.
                 intStY = 50 + 10 * Count
@@ -235,7 +232,6 @@ Partial Public Class frmS0034
 
                 .DrawString(Format(fncNullString(Rs3.Fields("メモ").Value, ""), ""), fontHead, Brushes.Black, New Rectangle(220, intStY, 45, intHei), sf)
 
-                myPen.Dispose()
             End With
 
             ' SqlLoop counts rows printed across pages. The recordset only moves on while it is at

@@ -17,7 +17,6 @@ Partial Public Class frmS0034
         Dim w_XX As Integer
         Dim w_YY As Integer
         Dim w_Cnt2 As Long
-        Dim pen As Pen
 
         Dim sf As New StringFormat
 
@@ -31,9 +30,6 @@ Partial Public Class frmS0034
 
             With e.Graphics
 
-                pen = New Pen(Color.Black)
-                pen.Width = 0.1 '線を書く
-                pen.Dispose()
 
                 ' w_XX is the row's top (Y) and w_YY its height. For example, row w_Cnt = 3 starts
                 ' at 50 + 30 = 80. Rectangle arguments are x, y, width, height in the page's
@@ -170,7 +166,6 @@ Partial Public Class frmS0034
         Dim w_XX As Integer
         Dim w_YY As Integer
         Dim w_Cnt2 As Long
-        Dim pen As Pen
 
         Dim sf As New StringFormat
 
@@ -182,9 +177,6 @@ Partial Public Class frmS0034
 
             With e.Graphics
 
-                pen = New Pen(Color.Black)
-                pen.Width = 0.1 '線を書く
-                pen.Dispose()
 
                 w_XX = 50 + (10 * w_Cnt) '開始位置
                 w_YY = 10       '大きさ
