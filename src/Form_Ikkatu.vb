@@ -608,6 +608,7 @@ Public Class Form_Ikkatu
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
 
         '測定中の画像
+        Dim oldImage As System.Drawing.Image = PictureBox1.Image
         Select Case count
             Case 0
                 PictureBox1.Image = My.Resources.kokuryu1
@@ -618,6 +619,9 @@ Public Class Form_Ikkatu
             Case 3
                 PictureBox1.Image = My.Resources.kokuryu4
         End Select
+        If oldImage IsNot Nothing AndAlso oldImage IsNot PictureBox1.Image Then
+            oldImage.Dispose()
+        End If
 
         count += 1 '加算
         ' Keeps count in 0..3 to match the four frames.

@@ -474,6 +474,7 @@ Public Class Form_Sokutei
     ''' Four frames at the designer's 60 ms interval. count wraps from 3 back to 0.
     ''' </summary>
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
+        Dim oldImage As System.Drawing.Image = PictureBox1.Image
         Select Case count
             Case 0
                 PictureBox1.Image = My.Resources.kokuryu1
@@ -484,6 +485,9 @@ Public Class Form_Sokutei
             Case 3
                 PictureBox1.Image = My.Resources.kokuryu4
         End Select
+        If oldImage IsNot Nothing AndAlso oldImage IsNot PictureBox1.Image Then
+            oldImage.Dispose()
+        End If
         count = count + 1
         If count > 3 Then
             count = 0
