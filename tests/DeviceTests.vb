@@ -346,12 +346,13 @@ Public Class DeviceTests
     End Function
 
     ' The measurements kept in the discriminator are saved as new samples, except one already measured
-    ' into a sample; over serial, or with the address answering, from its web server.
+    ' into a sample; over serial, or with the address answering (a device keeping 10000, /H 512), from its
+    ' web server.
     <Theory>
     <InlineData(0, False), InlineData(1, False), InlineData(2, False), InlineData(0, True)>
     Public Sub Batch_receive_saves_new_measurements_and_skips_saved_ones(ByVal rice As Integer, ByVal web As Boolean)
         Dim crack = {3, 11, 13}(rice)
-        Open(rice, "counts=1:30,{0}:3 receipt=21|counts=1:20,{0}:5 receipt=22|counts=1:10 receipt=23".Replace("{0}", CStr(crack)), "", Kind(rice) & " --logged" & If(web, " --http " & Port, ""))
+        Open(rice, "counts=1:30,{0}:3 receipt=21|counts=1:20,{0}:5 receipt=22|counts=1:10 receipt=23".Replace("{0}", CStr(crack)), "", Kind(rice) & " --logged" & If(web, " --http " & Port & " --flags 512", ""))
         If web Then Lan()
         Add()
         Kokuryu()
