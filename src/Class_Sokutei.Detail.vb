@@ -3,8 +3,6 @@ Option Explicit On
 
 Partial Public Class Class_Sokutei
 
-    Private m_bSerialDetailOK As Boolean
-
     'ソフト№
     'サンプル№
 
@@ -119,8 +117,7 @@ Partial Public Class Class_Sokutei
 
                 Loop While WhileControl <= 99
 
-                AnalyzeDetail_Serial()
-                If Not m_bSerialDetailOK Then
+                If Not AnalyzeDetail_Serial() Then
                     Get_Detail = False
                 End If
             End If
@@ -225,11 +222,10 @@ Partial Public Class Class_Sokutei
 
     End Sub
 
-    Public Sub AnalyzeDetail_Serial()
+    Public Function AnalyzeDetail_Serial() As Boolean
 
         Dim i As Integer
 
-        m_bSerialDetailOK = False
         Try
 
             ' BitConverter.ToString writes each byte as two hex digits joined by "-". After
@@ -275,7 +271,7 @@ Partial Public Class Class_Sokutei
                 BufSt = BufSt + 440
 
             Next
-            m_bSerialDetailOK = True
+            AnalyzeDetail_Serial = True
 
         Catch ex As Exception
             ' After a failure "Count" is stored again as the number of complete items. i is 0 if
@@ -288,7 +284,7 @@ Partial Public Class Class_Sokutei
         End Try
 
 
-    End Sub
+    End Function
 
     Private Sub Analyze_DetailB(ByVal nDetailTubu As Long)
 
