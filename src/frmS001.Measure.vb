@@ -324,11 +324,11 @@ Partial Public Class frmS001
             End If
 
         Catch exc As Exception
-            ' Any exception, including one from the LAN or USB key check, is shown in a message
-            ' box. The flag is cleared and the screen unlocked, unless a taste measurement is
-            ' still running.
+            ' Any exception, including one from the LAN or USB key check, is shown by setErrMessage,
+            ' as the taste measurement's start does. The flag is cleared and the screen unlocked,
+            ' unless a taste measurement is still running.
             Me.Cursor = Cursors.Default
-            MessageBox.Show(exc.Message)
+            setErrMessage(1, exc.Message)
             blnKsokutei = False
             Call fncLockUnlock(True, 1)
         End Try
