@@ -228,7 +228,7 @@ Partial Public Class Form_Gazou
             ' them.
             .FillRectangle(Brushes.Black, 85, 20, 200, 177)
             For i = 1 To bunrui
-                Call fncGetImg(i - 1, xp, yp, xsize, ysize, nn)
+                Call fncGetImg(i - 1, xp, xsize, ysize, yp, nn)
                 ' 40 tiles per row on a 5 by 7 step. For example, i=41 gives column 0, row 1,
                 ' so the tile is at (85, 27). The last column ends at 85+39*5+4.5=284.5,
                 ' inside the 200-wide fill. fncGetImg supplies the image index xp and the
