@@ -835,9 +835,18 @@ Partial Public Class frmS0011
         strSQLCmd = strSQLCmd + "品種純度２, " & ControlChars.CrLf
         strSQLCmd = strSQLCmd + "品種純度３, " & ControlChars.CrLf
         strSQLCmd = strSQLCmd + "品種純度４ " & ControlChars.CrLf
-        strSQLCmd = strSQLCmd + ") VALUES (" & ControlChars.CrLf
+        strSQLCmd = strSQLCmd + ") VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)" & ControlChars.CrLf
 
-        mCn1.Execute(strSQLCmd, , ADODB.CommandTypeEnum.adCmdText)
+        ' The screen has no judgment inputs, so the values read by getMaster are written back.
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = mCn1
+        cmd.CommandText = strSQLCmd
+        With MenuData8
+            For Each value As Object In New Object() {.sngKanzen1, .sngKanzen2, .sngKanzen3, .sngKanzen4, .sngTanpaku1, .sngTanpaku2, .sngTanpaku3, .sngTanpaku4, .intHinsyu1, .intHinsyu2, .intHinsyu3, .intHinsyu4}
+                cmd.Parameters.Append(cmd.CreateParameter("", ADODB.DataTypeEnum.adDouble, ADODB.ParameterDirectionEnum.adParamInput, 8, value))
+            Next
+        End With
+        cmd.Execute()
 
 
         Return True

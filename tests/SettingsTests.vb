@@ -132,6 +132,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub Save_writes_initial_values_and_masters_read_back_by_both_screens()
         Start()
+        Sql("INSERT INTO TM_判定 (品種純度１) VALUES (?)", "80")
         Open()
         Titles()
         F.txtRS232C.Text = "3" : F.txtRS232CS.Text = "12"
@@ -155,6 +156,7 @@ Public Class SettingsTests
         Assert.Equal("1:項目２+,23:新3-", Rows("TM_自由項目２"))
         Assert.Equal("1:項目３+,24:新4-", Rows("TM_自由項目３"))
         Assert.Equal("1:項目４+,25:新5-", Rows("TM_自由項目４"))
+        Assert.Equal(80, CInt(mCn1.Execute("SELECT 品種純度１ FROM TM_判定").Fields(0).Value)) ' the judgment settings kept
         F.Close()
         ' what the measurement screen reads on opening
         Assert.Equal(0, getSyokiti())
