@@ -691,6 +691,11 @@ Partial Public Class frmS003
                 Case 3
                     SELECTstr1 = "SELECT " & Select5 _
                     & ", " & Select6 & ", " & Select1 & "." & Select2 & vbCrLf
+                    ' その他 has only Main and 食味判定, tied on both keys and limited to the current key.
+                    SELECTstr1 = SELECTstr1 & " FROM " & TableNM & "Main, " & Select1 & " " & Select3 & IIf(x1 = 0, " WHERE ", " AND ") _
+                    & TableNM & "Main.ソフトNo = " & Select1 & ".ソフトNo AND " & TableNM & "Main.サンプルNo = " & Select1 & ".サンプルNo" & vbCrLf
+                    SELECTstr1 = SELECTstr1 & " AND " & TableNM & "Main.ソフトNo = " & DataKey(hyou + readcnt4).SOFTNO _
+                    & " AND " & TableNM & "Main.サンプルNo = " & DataKey(hyou + readcnt4).SAMPLENO
 
             End Select
 
@@ -702,6 +707,8 @@ Partial Public Class frmS003
                     Rs2.Open(SELECTstr1, mCn4, ADODB.CursorTypeEnum.adOpenStatic)
                 Case 2  'ジャポニカ
                     Rs2.Open(SELECTstr1, mCn6, ADODB.CursorTypeEnum.adOpenStatic)
+                Case 3  'オオムギ
+                    Rs2.Open(SELECTstr1, mCn8, ADODB.CursorTypeEnum.adOpenStatic)
             End Select
 
             '件数取得処理 End
