@@ -265,7 +265,7 @@ Partial Public Class frmS0034
                     ' "後"+key. rs4 must be open on that row here, and it is closed at the end of
                     ' this method.
                     If Sibori1(I) = "自由項目１コード" Then
-                        rs5.MoveFirst()
+                        If rs5.RecordCount > 0 Then rs5.MoveFirst()
                         ' MoveFirst is needed because the previous lookup left the cursor at a
                         ' match or past the end. The scan walks the whole combined set and stops
                         ' at the first row whose code matches, so with duplicate codes the first
@@ -279,7 +279,7 @@ Partial Public Class frmS0034
                         Next
 
                     ElseIf Sibori1(I) = "自由項目２コード" Then
-                        rs5.MoveFirst()
+                        If rs5.RecordCount > 0 Then rs5.MoveFirst()
                         For rec As Integer = 1 To rs5.RecordCount
                             If rs4.Fields("前" & Sibori1(I)).Value = rs5.Fields("TM_自由項目２.コード").Value Then
                                 .DrawString(fncNullString(rs5.Fields("TM_自由項目２.名称").Value, ""), FontTitle, Brushes.Black, New RectangleF(37, TextPositionY, 25, 7.5), format)
@@ -289,7 +289,7 @@ Partial Public Class frmS0034
                         Next
 
                     ElseIf Sibori1(I) = "自由項目３コード" Then
-                        rs5.MoveFirst()
+                        If rs5.RecordCount > 0 Then rs5.MoveFirst()
                         For rec As Integer = 1 To rs5.RecordCount
                             If rs4.Fields("前" & Sibori1(I)).Value = rs5.Fields("TM_自由項目３.コード").Value Then
                                 .DrawString(fncNullString(rs5.Fields("TM_自由項目３.名称").Value, ""), FontTitle, Brushes.Black, New RectangleF(37, TextPositionY, 25, 7.5), format)
@@ -299,7 +299,7 @@ Partial Public Class frmS0034
                         Next
 
                     ElseIf Sibori1(I) = "自由項目４コード" Then                   '自由項目4
-                        rs5.MoveFirst()
+                        If rs5.RecordCount > 0 Then rs5.MoveFirst()
                         ' Here the stored value is first held in a String, so the match against
                         ' the code is made as text. The other free items compare the field values
                         ' directly.
@@ -379,7 +379,7 @@ Partial Public Class frmS0034
 
                         '次の設定のため自由項目の場合追加処理をする
                         If Sibori1(I) = "自由項目１コード" Then
-                            rs5.MoveFirst()
+                            If rs5.RecordCount > 0 Then rs5.MoveFirst()
                             For rec As Integer = 1 To rs5.RecordCount
                                 If rs4.Fields("後" & Sibori1(I)).Value = rs5.Fields("TM_自由項目１.コード").Value Then
                                     .DrawString(fncNullString(rs5.Fields("TM_自由項目１.名称").Value, ""), FontTitle, Brushes.Black, New RectangleF(72, TextPositionY, 25, 7.5), format)
@@ -389,7 +389,7 @@ Partial Public Class frmS0034
                             Next
 
                         ElseIf Sibori1(I) = "自由項目２コード" Then
-                            rs5.MoveFirst()
+                            If rs5.RecordCount > 0 Then rs5.MoveFirst()
                             For rec As Integer = 1 To rs5.RecordCount
                                 If rs4.Fields("後" & Sibori1(I)).Value = rs5.Fields("TM_自由項目２.コード").Value Then
                                     .DrawString(fncNullString(rs5.Fields("TM_自由項目２.名称").Value, ""), FontTitle, Brushes.Black, New RectangleF(72, TextPositionY, 25, 7.5), format)
@@ -399,7 +399,7 @@ Partial Public Class frmS0034
                             Next
 
                         ElseIf Sibori1(I) = "自由項目３コード" Then
-                            rs5.MoveFirst()
+                            If rs5.RecordCount > 0 Then rs5.MoveFirst()
                             For rec As Integer = 1 To rs5.RecordCount
                                 If rs4.Fields("後" & Sibori1(I)).Value = rs5.Fields("TM_自由項目３.コード").Value Then
                                     .DrawString(fncNullString(rs5.Fields("TM_自由項目３.名称").Value, ""), FontTitle, Brushes.Black, New RectangleF(72, TextPositionY, 25, 7.5), format)
@@ -409,7 +409,7 @@ Partial Public Class frmS0034
                             Next
 
                         ElseIf Sibori1(I) = "自由項目４コード" Then
-                            rs5.MoveFirst()
+                            If rs5.RecordCount > 0 Then rs5.MoveFirst()
                             Marume = fncNullString(rs4.Fields("後" & Sibori1(I)).Value, "")
                             For rec As Integer = 1 To rs5.RecordCount
                                 If Marume = rs5.Fields("TM_自由項目４.コード").Value Then

@@ -108,17 +108,16 @@ Partial Public Class frmS0034
                 .DrawString(Mid(Str_Syokumi, 1, 2) & vbCrLf & Mid(Str_Syokumi, 3), printFont, System.Drawing.Brushes.Black, New Rectangle(y, 35, 12, 15), MyStringFormat)
                 y = y + 12
             End If
+            If (MasFlags_O And 8) <> 0 Then
+                .DrawString(Mid(Str_Amylose, 1, 2) & vbCrLf & Mid(Str_Amylose, 3), printFont, System.Drawing.Brushes.Black, New Rectangle(y, 35, 12, 15), MyStringFormat)
+                y = y + 12
+            End If
             If (MasFlags_O And 2) <> 0 Then
                 .DrawString(Mid(Str_Tanpaku, 1, 2) & vbCrLf & Mid(Str_Tanpaku, 3), printFont, System.Drawing.Brushes.Black, New Rectangle(y, 35, 12, 15), MyStringFormat)
                 y = y + 12
             End If
             If (MasFlags_O And 4) <> 0 Then
                 .DrawString(Mid(Str_Suibun, 1, 2) & vbCrLf & Mid(Str_Suibun, 3), printFont, System.Drawing.Brushes.Black, New Rectangle(y, 35, 12, 15), MyStringFormat)
-                y = y + 12
-            End If
-
-            If (MasFlags_O And 8) <> 0 Then
-                .DrawString(Mid(Str_Amylose, 1, 2) & vbCrLf & Mid(Str_Amylose, 3), printFont, System.Drawing.Brushes.Black, New Rectangle(y, 35, 12, 15), MyStringFormat)
                 y = y + 12
             End If
 
@@ -195,23 +194,23 @@ Partial Public Class frmS0034
                 MyStringFormat.Alignment = System.Drawing.StringAlignment.Far
                 MyStringFormat.LineAlignment = System.Drawing.StringAlignment.Center
                 Tousinn = 160 - Tousinn
-                ' Bits are tested in the order 1, 2, 4, 8, 16, and each set bit takes the next
+                ' Bits are tested in the order 1, 8, 2, 4, 16, and each set bit takes the next
                 ' 12-wide column. The nth set bit therefore lands in the nth column.
                 If (MasFlags_O And 1) <> 0 Then
                     .DrawString(Format(fncNullDataL(Rs3.Fields("食味値").Value, "0"), "##0"), printFont, System.Drawing.Brushes.Black, New Rectangle(Tousinn, ypos, 11, Xpos), MyStringFormat)
                     Tousinn = Tousinn + 12
                 End If
-                If (MasFlags_O And 2) <> 0 Then
+                If (MasFlags_O And 8) <> 0 Then
                     .DrawString(Format(fncNullDataD(Rs3.Fields("アミロース").Value, "0.0"), "##0.0"), printFont, System.Drawing.Brushes.Black, New Rectangle(Tousinn, ypos, 11, Xpos), MyStringFormat)
                     Tousinn = Tousinn + 12
                 End If
-                If (MasFlags_O And 4) <> 0 Then
+                If (MasFlags_O And 2) <> 0 Then
                     ' The DWA区分 text goes on a second line inside the same 10-high row.
                     .DrawString(Format(fncNullDataD(Rs3.Fields("タンパク質").Value, "0.0"), "##0.0") & vbCrLf & fncNullString(Rs3.Fields("DWA区分").Value, "") _
                                             , printFont, System.Drawing.Brushes.Black, New Rectangle(Tousinn, ypos, 11, Xpos), MyStringFormat)
                     Tousinn = Tousinn + 12
                 End If
-                If (MasFlags_O And 8) <> 0 Then
+                If (MasFlags_O And 4) <> 0 Then
                     .DrawString(Format(fncNullDataD(Rs3.Fields("水分").Value, "0.0"), "##0.0"), printFont, System.Drawing.Brushes.Black, New Rectangle(Tousinn, ypos, 11, Xpos), MyStringFormat)
                     Tousinn = Tousinn + 12
                 End If

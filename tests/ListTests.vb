@@ -300,7 +300,10 @@ Public Class ListTests
                                   p.Check1.Checked = True
                                   texts.Add(PrintThroughPreview(Sub() PrintSamples(p)))
                                   p.Option1_1.Checked = True
+                                  If rice = 3 Then MasFlags_O = 3 ' その他 shows 食味値 and タンパク質 only
                                   texts.Add(PrintThroughPreview(Sub() PrintSamples(p)))
+                                  Cn.Execute("UPDATE " & Pre(rice) & "_絞り込み SET 自由項目１コード = -1, 前自由項目１コード = 1, 後自由項目１コード = 1")
+                                  mCn1.Execute("DELETE FROM TM_自由項目４") ' a free-item list left empty
                                   texts.Add(PrintThroughPreview(Sub() PrintSummary(p)))
                                   p.SSRibbon1_1.PerformClick()
                               End Sub)
@@ -311,6 +314,7 @@ Public Class ListTests
         Assert.Contains("受付ｺｰﾄﾞ000000000102", t(0)) ' a sheet per sample, with its taste result
         Assert.Contains("食味計52", t(0))
         Assert.Contains("6.2", t(1))                 ' the list
+        If rice = 3 Then Assert.DoesNotContain("19.5", t(1)) ' アミロース is not shown under タンパク質
         Assert.Contains("受付コード101～102", t(2))  ' the summary of the search
     End Sub
 
