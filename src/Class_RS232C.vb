@@ -131,9 +131,9 @@ Err_handler:
         bytSend = sendcode.GetBytes(strCommand)
 
         Try
-            Me.objPort.DiscardInBuffer()    'ストリームバッファクリア
-            Me.objPort.DiscardOutBuffer()
-            Me.objPort.Write(strCommand)
+            Form_RS232C.Port2.DiscardInBuffer()    'ストリームバッファクリア
+            Form_RS232C.Port2.DiscardOutBuffer()
+            Form_RS232C.Port2.Write(strCommand)
         Catch ex As Exception
             ''評価器ケーブル未接続
             Communication_Write_Port2 = False
