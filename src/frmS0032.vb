@@ -307,15 +307,15 @@ Public Class frmS0032
 
         setMessage(2, strMes)
 
-        ' Deletion depends only on the answer, not on the results above. For each type it removes
-        ' the sample folders listed in the source database and then the database; Master.mdb is
-        ' not touched.
-        If setMessage(4, "移動元データを削除しますか？") Then
+        ' Deletion is offered unless the chosen folder is the live data folder, and runs only for
+        ' the types whose import did not fail. For each it removes the sample folders listed in
+        ' the source database and then the database; Master.mdb is not touched.
+        If modS001.DataFolder <> modS001.filePath5 AndAlso setMessage(4, "移動元データを削除しますか？") Then
             'データの削除
-            DeleteGazouFile("W")
-            DeleteGazouFile("B")
-            DeleteGazouFile("J")
-            DeleteGazouFile("O")
+            If import_cnt(0) >= 0 Then DeleteGazouFile("W")
+            If import_cnt(1) >= 0 Then DeleteGazouFile("B")
+            If import_cnt(2) >= 0 Then DeleteGazouFile("J")
+            If import_cnt(3) >= 0 Then DeleteGazouFile("O")
         End If
 
         Me.Cursor = System.Windows.Forms.Cursors.Default
@@ -506,6 +506,7 @@ Public Class frmS0032
 
                 'フィールド数のチェック
                 If rsSoku.Fields.Count <> rsMaster.Fields.Count Then
+                    conm.RollbackTrans()
                     Return -2
                 End If
 
@@ -513,10 +514,12 @@ Public Class frmS0032
                 For i = 0 To rsSoku.Fields.Count - 1
                     'フィールド名チェック
                     If rsSoku.Fields(i).Name <> rsMaster.Fields(i).Name Then
+                        conm.RollbackTrans()
                         Return -2
                     End If
                     'フィールドタイプのチェック
                     If rsSoku.Fields(i).Type <> rsMaster.Fields(i).Type Then
+                        conm.RollbackTrans()
                         Return -2
                     End If
                 Next i
@@ -885,8 +888,9 @@ Public Class frmS0032
 
         'MASTERDBからのインポート
         If ImportMasterDB() Then
-            ' Only Master.mdb is offered for deletion, and only after a successful import.
-            If setMessage(4, "マスタ読み込みに成功しました。" & vbCrLf & "移動元ファイルを削除しますか？") Then
+            ' Only Master.mdb is offered for deletion, and only after a successful import from a
+            ' folder other than the live data folder.
+            If modS001.DataFolder <> modS001.filePath5 AndAlso setMessage(4, "マスタ読み込みに成功しました。" & vbCrLf & "移動元ファイルを削除しますか？") Then
                 objFSO = CreateObject("Scripting.FileSystemObject")
 
                 Try
@@ -992,6 +996,7 @@ Public Class frmS0032
 
                 'フィールド数が一致しないならエラー
                 If listSoku.Count <> listMas.Count Then
+                    conm.RollbackTrans()
                     Return False
                 End If
 
@@ -1000,6 +1005,7 @@ Public Class frmS0032
 
                     'フィールド名チェック
                     If listSoku(i) <> listMas(i) Then
+                        conm.RollbackTrans()
                         Return False
                     End If
 

@@ -85,7 +85,7 @@ Public Class MaintenanceTests
         Dim src = Path.Combine(DataDir, "from")
         MakeDatabases(src)
         File.Delete(Path.Combine(src, "BData.mdb"))
-        File.Delete(Path.Combine(src, "JData.mdb"))
+        Open(Path.Combine(src, "JData.mdb")).Execute("ALTER TABLE TDJ_食味判定 ADD COLUMN 追加 INTEGER")
         AddRow(mCn2, "TDW_Main", "ソフトNo", 12345, "サンプルNo", 1, "受付日付", #4/1/2024#)
         Dim cn = Open(Path.Combine(src, "WData.mdb"))
         For s = 1 To 2
@@ -104,6 +104,8 @@ Public Class MaintenanceTests
         Assert.Equal(1, Run(f, "ImportSokuteiDB", a))
         Assert.Equal(2, a(1))
         Assert.Equal(-1, Run(f, "ImportSokuteiDB", "TDB", 0))
+        Assert.Equal(-2, Run(f, "ImportSokuteiDB", "TDJ", 0)) ' a table unlike the live one, its transaction ended
+        mCn6.BeginTrans() : mCn6.RollbackTrans()
         Assert.Equal(0, Run(f, "ImportSokuteiDB", "TDO", 0))
         Assert.True(Run(f, "UpdateSampleInfo", "TDW"))
         Assert.Equal({"サンプルNo=1;受付日付=" & CStr(#4/1/2024#), "サンプルNo=2;受付日付=" & CStr(#5/1/2024#)}, Rows(mCn2, "TDW_Main", "サンプルNo", "受付日付"))
@@ -144,6 +146,11 @@ Public Class MaintenanceTests
         ' a folder without Master.mdb
         modS001.DataFolder = DataDir & "\nothing\"
         Assert.False(Run(f, "ImportMasterDB"))
+        ' a table unlike the live one: refused, its transaction ended
+        Open(Path.Combine(src, "Master.mdb")).Execute("ALTER TABLE TM_品種 ADD COLUMN 追加 INTEGER")
+        modS001.DataFolder = src & "\"
+        Assert.False(Run(f, "ImportMasterDB"))
+        mCn1.BeginTrans() : mCn1.RollbackTrans()
     End Sub
 
     <Fact>
