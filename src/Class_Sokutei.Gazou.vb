@@ -101,6 +101,7 @@ Partial Public Class Class_Sokutei
             rs.Update()
         Next i
         rs.Close()
+        cn.Close()
 
 
         '測定データフィールドの更新
